@@ -10,6 +10,7 @@ for proj in tests/*/*.*proj; do
   name=$(basename "${proj%.*}")
   grep -q "$name" cManager.slnx || continue
   dll="$(dirname "$proj")/bin/Debug/net48/$name.dll"
+  [ -n "${BUILD_SLOT:-}" ] && dll="/tmp/build/$BUILD_SLOT/$name/bin/Debug/net48/$name.dll"
   echo "== $name"
   mono "$runner" "$dll" -noshadow || status=1
 done

@@ -169,7 +169,7 @@ namespace NorteVo
 
 
                 // Send the request to the SMS provider API.
-                var client = new RestClient("https://api.comapi.com/apispaces/");
+                var client = new RestClient(System.Configuration.ConfigurationManager.AppSettings["ComapiBaseURL"] ?? "https://api.comapi.com/apispaces/");
                 var request = new RestRequest(string.Format("{0}/messages", pAPISpace), RestSharp.Method.Post);
                 request.AddHeader("cache-control", "no-cache");
                 request.AddHeader("content-type", "application/json");
