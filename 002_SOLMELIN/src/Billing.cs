@@ -44,9 +44,9 @@ namespace SOLMELIN
 		/// cost are filled in only when they are zero, so values given by the caller are kept.
 		/// Those derived values are written back to the properties.
 		/// </summary>
-		public int AddUpdate(string pConn, string pUserID, string pClientID, decimal pUserCaseChargingRate, decimal pUserCaseCorrespondenceRate, int pMinutesPerUnit,
-			LAAFee? pPreparationLAAFee, LAAFee? pCorrespondenceLAAFee,
-			VATRates pVATRates, bool pCreateLinkedFinancialTransaction)
+		public int AddUpdate(string pConn, string pUserID, string pClientID, decimal pUserCaseChargingRate = 0, decimal pUserCaseCorrespondenceRate = 0, int pMinutesPerUnit = 0,
+			LAAFee? pPreparationLAAFee = null, LAAFee? pCorrespondenceLAAFee = null,
+			VATRates pVATRates = null, bool pCreateLinkedFinancialTransaction = false)
 		{
 			// With no start time, the entry is treated as zero length ending at EndTime. This
 			// keeps the elapsed-time sum below from using DateTime.MinValue.

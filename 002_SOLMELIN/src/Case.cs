@@ -14,14 +14,8 @@ using RestSharp;
 using System.Threading.Tasks;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
-using Xero.NetStandard.OAuth2.Client;
-using Xero.NetStandard.OAuth2.Api;
-using Xero.NetStandard.OAuth2.Token;
-using Xero.NetStandard.OAuth2.Model.Accounting;
-using Xero.NetStandard.OAuth2.Model.PayrollNz;
 using System.Web;
 using System.Collections.Generic;
-using Xero.NetStandard.OAuth2;
 using System.Security;
 using System.Web.Security;
 

@@ -53,7 +53,7 @@ namespace SOLMELIN
         /// <summary>
         /// Rate and MinimumCharge are taken as given, with no -1 default.
         /// </summary>
-        public CodeList(string pCode, string pDescription, decimal pRate, decimal pMinimumCharge, string pTag1, string pTag2)
+        public CodeList(string pCode, string pDescription, decimal pRate, decimal pMinimumCharge, string pTag1, string pTag2 = null)
         {
             this.Code = pCode;
             this.Description = pDescription;

@@ -4,7 +4,6 @@ using System.Linq;
 using Newtonsoft.Json.Serialization;
 using Newtonsoft.Json;
 using RestSharp;
-using RestSharp.Serialization.Json;
 using SOLMELIN.Vehicle;
 using System.Net;
 using System.Net.Http;

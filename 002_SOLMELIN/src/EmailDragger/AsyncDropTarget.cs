@@ -120,7 +120,7 @@ namespace SOLMELIN.EmailDragger
                 }
             }
 
-            _ = Task.Run(async () =>
+            _ = System.Threading.Tasks.Task.Run(async () =>
             {
                 string[] paths = new string[0];
                 int hResult = 0;
@@ -134,7 +134,7 @@ namespace SOLMELIN.EmailDragger
                     else
                     {
                         // Try CF_HDROP, then fall back to the virtual-file path.
-                        await Task.Delay(500); // give the source a brief head start
+                        await System.Threading.Tasks.Task.Delay(500); // give the source a brief head start
                         if (dataObj != null)
                         {
                             // Any CF_HDROP failure counts as "no paths", so the worker goes on to

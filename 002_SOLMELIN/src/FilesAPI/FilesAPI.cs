@@ -7,7 +7,6 @@ using System.Text.Json;
 using System.Net;
 using System.IO;
 using Newtonsoft.Json;
-using Xero.NetStandard.OAuth2.Model.PaymentServices;
 
 namespace SOLMELIN.FilesAPI
 {

@@ -1,19 +1,17 @@
 using Newtonsoft.Json;
 using RestSharp;
-using VELRIDEX.Constants;
 using SOLMELIN.baseAPI;
-using SOLMELIN.Classes;
-using SOLMELIN.OIC.Classes;
 using SOLMELIN.OIC.Responses;
-using RMRDL.Models;
 using System;
 using System.Collections.Generic;
 using System.Web.Script.Serialization;
 using System.Windows.Forms;
-using static SOLMELIN.Classes.Enums;
 
 namespace SOLMELIN.OIC
 {
+    // Inside the namespace, so that the claim-body classes win over SOLMELIN's own Accident and PoliceDetails.
+    using SOLMELIN.OIC.Classes;
+
     /// <summary>
     /// Thin wrapper over the claims portal REST API. Every method builds a fresh baseApiCaller per
     /// call, so no connection, token or state is kept between calls, and the caller passes the base

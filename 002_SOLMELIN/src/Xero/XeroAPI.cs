@@ -3,6 +3,7 @@ using SOLMELIN.Xero.Model;
 using Xero.NetStandard.OAuth2.Api;
 using Xero.NetStandard.OAuth2.Token;
 using System;
+using System.Collections.Generic;
 using System.Threading.Tasks;
 using Xero.NetStandard.OAuth2.Model.Accounting;
 
@@ -92,6 +93,59 @@ namespace SOLMELIN.Xero
                 fromTime,
                 (t, tenantId, time, where, order) => _apiInstance.GetInvoicesAsync(t, tenantId, time, where, order)
             );
+        }
+
+        /// <summary>
+        /// The tenant-id forms below send the caller's tenant id instead of the one held here.
+        /// </summary>
+        public async Task<Invoices> GetInvoiceAsync(string token, string tenantId, Guid invoiceID)
+        {
+            return await _apiInstance.GetInvoiceAsync(token, tenantId, invoiceID);
+        }
+
+        public async Task<Invoices> GetInvoicesAsync(string token, string tenantId, DateTime fromTime)
+        {
+            return await _apiInstance.GetInvoicesAsync(token, tenantId, fromTime, null, null);
+        }
+
+        public async Task<Payments> GetPaymentsAsync(string token, string tenantId, DateTime fromTime)
+        {
+            return await _apiInstance.GetPaymentsAsync(token, tenantId, fromTime, null, null);
+        }
+
+        /// <summary>
+        /// The filter and get-by-id forms take no token: they use the last Xero token that
+        /// oAuthAPI.GetXeroTokenAsync fetched, so a caller that gets a new token after a 401 is
+        /// heard on its next call. pSummaryOnly asks for invoices without line items. The where
+        /// filter is limited to dates from pFromDate and, unless it is DateTime.MinValue, up to
+        /// pToDate.
+        /// </summary>
+        public async Task<Invoices> Invoices_GetFiltered(bool pSummaryOnly, string pWhere, string pOrder, List<string> pStatuses, DateTime pFromDate, DateTime pToDate)
+        {
+            string where = (string.IsNullOrEmpty(pWhere) ? "" : pWhere + " && ") + "Date >= " + XeroDate(pFromDate)
+                + (pToDate == DateTime.MinValue ? "" : " && Date <= " + XeroDate(pToDate));
+            return await _apiInstance.GetInvoicesAsync(oAuth.oAuthAPI.LastXeroToken?.access_token, _xeroTenantId, null, where,
+                string.IsNullOrEmpty(pOrder) ? null : pOrder, statuses: pStatuses, summaryOnly: pSummaryOnly);
+        }
+
+        /// <summary>
+        /// Bank transactions changed since pModifiedSince. The list call has no summary form and
+        /// cannot filter on line-item account codes, so pSummaryOnly and pAccountCodes do not narrow
+        /// it; the caller matches the codes on each line.
+        /// </summary>
+        public async Task<BankTransactions> BankTransactions_GetFiltered(bool pSummaryOnly, string pAccountCodes, DateTime pModifiedSince)
+        {
+            return await _apiInstance.GetBankTransactionsAsync(oAuth.oAuthAPI.LastXeroToken?.access_token, _xeroTenantId, pModifiedSince, null, null);
+        }
+
+        public async Task<BankTransactions> BankTransaction_GetById(Guid bankTransactionID)
+        {
+            return await _apiInstance.GetBankTransactionAsync(oAuth.oAuthAPI.LastXeroToken?.access_token, _xeroTenantId, bankTransactionID);
+        }
+
+        private static string XeroDate(DateTime d)
+        {
+            return string.Format("DateTime({0},{1:00},{2:00})", d.Year, d.Month, d.Day);
         }
 
         /// <summary>

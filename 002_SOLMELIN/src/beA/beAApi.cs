@@ -7,7 +7,6 @@ using Org.BouncyCastle.Utilities.Encoders;
 using SOLMELIN.beAAPI;
 using SOLMELIN.beAAPI.Classes;
 using NorteVo;
-using NorteVo.BouncyCastleLibBridge;
 using RestSharp;
 using System;
 using System.Collections.Generic;
@@ -28,7 +27,7 @@ namespace SOLMELIN.beA
         public T CallAPI<T>(RestClient client, string endpoint, string bexIdent, string json)
         {
             beAClient beac = new beAClient();
-            var emptyValue =  beac.APIExecute<T>(client, Method.POST, endpoint, bexIdent, json);
+            var emptyValue =  beac.APIExecute<T>(client, Method.Post, endpoint, bexIdent, json);
             return emptyValue;
         }
 

@@ -12,6 +12,11 @@ namespace SOLMELIN.oAuth
     public class oAuthAPI
     {
         /// <summary>
+        /// The token last fetched by GetXeroTokenAsync; XeroAPI's calls that take no token use it.
+        /// </summary>
+        public static tokenResponse LastXeroToken { get; private set; }
+
+        /// <summary>
         /// Uses the client-credentials grant through the Xero library. expires_on is formatted with
         /// the current culture, so anything that parses it back must use the same culture.
         /// </summary>
@@ -38,6 +43,7 @@ namespace SOLMELIN.oAuth
                 tokenResponse resp = new tokenResponse();
                 resp.access_token = xeroToken.AccessToken;
                 resp.expires_on = xeroToken.ExpiresAtUtc.ToString();
+                LastXeroToken = resp;
 
                 //Return
                 return resp;
