@@ -36,7 +36,7 @@ Partial Public Class ClaimsPortal
         Dim tClaimsAPI As New API.Claims
         Dim tClaimsAPI2 As New API.Claims
         Dim tNotificationsAPI As Notifications = New Notifications
-        Dim tAPIResponseNotifications As Model.BulkNotifications
+        Dim tAPIResponseNotifications As Model.NotificationsResponse
         ' The notification list is fetched once per call and then processed as a snapshot.
         tAPIResponseNotifications = tClaimsAPI.getNotifications(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID, pBulkTransferNotifications)
         Dim tNotificationList As List(Of Model.Notification) = tAPIResponseNotifications.NotificationsList

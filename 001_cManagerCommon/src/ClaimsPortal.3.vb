@@ -250,7 +250,7 @@ Partial Public Class ClaimsPortal
                                 End Try
 
                                 Dim vMatchedPerson As Boolean = False
-                                Dim vOrg As New Org
+                                Dim vOrg As New SOLMELIN.Org
                                 vOrg.ID = vDInsurer.InsuranceCompanyID
 
                                 ' The first contact whose forename and surname both match exactly,

@@ -19,7 +19,7 @@ Partial Public Class ClaimsPortal
         Optional pClaimData As SOLMELIN.ClaimsPortal.Model.GetClaimClaimData = Nothing, Optional pAPIType As String = gClaimsPortal_ClaimAPIType, Optional pAPIVersion As String = gClaimsPortal_ClaimAPIVersion) As DateTime
         If IsNothing(pClaimData) Then
             Dim lClaimApi = New SOLMELIN.ClaimsPortal.API.Claims
-            pClaimData = lClaimApi.getClaim(baseUrl:=gClaimsPortal_BaseURL, APIType:=pAPIType, APIVersion:=pAPIVersion, authToken:=gClaimsPortal_AuthToken, userAlternateId:=pUser.AlternateID, claimId:=pApplicationId)
+            pClaimData = lClaimApi.getClaim(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID, pApplicationId)
         End If
 
         Dim newTimeOut As String = ""
@@ -59,7 +59,7 @@ Partial Public Class ClaimsPortal
 
         Dim lInterimPack As New SOLMELIN.InterimSettlementPack
         Dim lClaimData As SOLMELIN.ClaimsPortal.Model.GetClaimClaimData = Nothing
-        lClaimData = lClaimApi.getClaim(baseUrl:=gClaimsPortal_BaseURL, APIType:=pAPIType, APIVersion:=pAPIVersion, authToken:=gClaimsPortal_AuthToken, userAlternateId:=pUser.AlternateID, claimId:=pApplicationID)
+        lClaimData = lClaimApi.getClaim(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID, pApplicationID)
 
         ' Only the first interim pack in the portal list is used. First throws if the list is
         ' empty. PackID together with CaseID selects which stored pack Read loads.
@@ -169,7 +169,7 @@ Partial Public Class ClaimsPortal
         Dim lClaimApi = New SOLMELIN.ClaimsPortal.API.Claims
         ' Each pack handler fetches the claim itself, so a call always reflects the portal's
         ' current state.
-        Dim lClaimData As SOLMELIN.ClaimsPortal.Model.GetClaimClaimData = lClaimApi.getClaim(baseUrl:=gClaimsPortal_BaseURL, APIType:=pAPIType, APIVersion:=pAPIVersion, authToken:=gClaimsPortal_AuthToken, userAlternateId:=pUser.AlternateID, claimId:=pApplicationID)
+        Dim lClaimData As SOLMELIN.ClaimsPortal.Model.GetClaimClaimData = lClaimApi.getClaim(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID, pApplicationID)
         Dim lSettlementPack As New SOLMELIN.SettlementPack
 
         lSettlementPack.CaseID = pCase.ID
@@ -287,7 +287,7 @@ Partial Public Class ClaimsPortal
         If gDebug Then ptxtStatus = ptxtStatus & "Processing CourtProceedingsPack CaseID " & pCase.ID.ToString & " ApplicationID: " & pApplicationID & Environment.NewLine
 
         Dim lClaimApi = New SOLMELIN.ClaimsPortal.API.Claims
-        Dim lClaimData As SOLMELIN.ClaimsPortal.Model.GetClaimClaimData = lClaimApi.getClaim(baseUrl:=gClaimsPortal_BaseURL, APIType:=pAPIType, APIVersion:=pAPIVersion, authToken:=gClaimsPortal_AuthToken, userAlternateId:=pUser.AlternateID, claimId:=pApplicationID)
+        Dim lClaimData As SOLMELIN.ClaimsPortal.Model.GetClaimClaimData = lClaimApi.getClaim(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID, pApplicationID)
         Dim lSettlementPack As New SOLMELIN.SettlementPack
 
         lSettlementPack.CaseID = pCase.ID

@@ -33,7 +33,7 @@ Partial Public Class ClaimsPortal
             pClaim = response.ClaimsList.First
         End If
 
-        Dim CaseDocuments As List(Of SOLMELIN.CaseDocument) = pCase.GetCaseDocuments(gConn)
+        Dim CaseDocuments As List(Of SOLMELIN.CaseDocument) = pCase.GetCaseDocuments(gConn, Nothing, Nothing, Nothing, Nothing)
 
         If CaseDocuments IsNot Nothing Then
             For Each caseDoc As SOLMELIN.CaseDocument In CaseDocuments

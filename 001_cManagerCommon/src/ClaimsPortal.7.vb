@@ -65,7 +65,7 @@ Partial Public Class ClaimsPortal
             ' Any error while fetching documents is caught here, so the resend response is still
             ' returned.
             Try
-                pCase.GetCaseDocuments(gConn)
+                pCase.GetCaseDocuments(gConn, Nothing, Nothing, Nothing, Nothing)
                 Dim oDocuments As New API.Documents
                 Dim response = oDocuments.getPrintableDocumentList(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID, pCase.AlternativeID.Substring(0, 16))
 

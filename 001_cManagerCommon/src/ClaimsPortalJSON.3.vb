@@ -140,13 +140,13 @@ Partial Public Class ClaimsPortalJSON
             ' "Other".
             Select Case pClientInsurance.Cover
                 Case "C"c
-                    OutputInputRepairs.DetailsOfTheInsurance = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.DetailsOfTheInsuranceEnum.Comprehensive
+                    OutputInputRepairs.DetailsOfTheInsurance = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.DetailsOfTheInsuranceEnum.NUMBER_0
                 Case "T"c
-                    OutputInputRepairs.DetailsOfTheInsurance = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.DetailsOfTheInsuranceEnum.Thirdpaytyfireandtheft
+                    OutputInputRepairs.DetailsOfTheInsurance = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.DetailsOfTheInsuranceEnum.NUMBER_2
                 Case "F"c
-                    OutputInputRepairs.DetailsOfTheInsurance = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.DetailsOfTheInsuranceEnum.ThirdPartyOnly
+                    OutputInputRepairs.DetailsOfTheInsurance = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.DetailsOfTheInsuranceEnum.NUMBER_1
                 Case Else
-                    OutputInputRepairs.DetailsOfTheInsurance = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.DetailsOfTheInsuranceEnum.Other
+                    OutputInputRepairs.DetailsOfTheInsurance = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.DetailsOfTheInsuranceEnum.NUMBER_3
                     Select Case pClientInsurance.PolicyType
                         Case "H"c
                             OutputInputRepairs.OtherDetails = "Household"
@@ -174,26 +174,26 @@ Partial Public Class ClaimsPortalJSON
             End If
 
             If pCVehicle.TotalLoss = "Y"c Then
-                OutputInputRepairs.TotalLoss = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.TotalLossEnum.Yes
+                OutputInputRepairs.TotalLoss = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.TotalLossEnum._0
             ElseIf pCVehicle.TotalLoss = "N"c Then
-                OutputInputRepairs.TotalLoss = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.TotalLossEnum.No
+                OutputInputRepairs.TotalLoss = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.TotalLossEnum._1
                 ' RepairStatus must match these texts exactly, including case and spaces.
                 ' Validation only ensured it is not blank, so any other text is sent as Notknown.
                 Select Case pCVehicle.RepairStatus
                     Case "Not Known"
-                        OutputInputRepairs.RepairsPosition = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.RepairsPositionEnum.Notknown
+                        OutputInputRepairs.RepairsPosition = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.RepairsPositionEnum.NUMBER_3
                     Case "Complete"
-                        OutputInputRepairs.RepairsPosition = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.RepairsPositionEnum.Complete
+                        OutputInputRepairs.RepairsPosition = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.RepairsPositionEnum.NUMBER_0
                     Case "Authorised"
-                        OutputInputRepairs.RepairsPosition = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.RepairsPositionEnum.Authorised
+                        OutputInputRepairs.RepairsPosition = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.RepairsPositionEnum.NUMBER_1
                     Case "Not Yet Authorised"
-                        OutputInputRepairs.RepairsPosition = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.RepairsPositionEnum.Notyetauthorised
+                        OutputInputRepairs.RepairsPosition = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.RepairsPositionEnum.NUMBER_2
                     Case Else
-                        OutputInputRepairs.RepairsPosition = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.RepairsPositionEnum.Notknown
+                        OutputInputRepairs.RepairsPosition = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.RepairsPositionEnum.NUMBER_3
                 End Select
             Else
                 ' Any TotalLoss value other than "Y" or "N" is sent as Poete.
-                OutputInputRepairs.TotalLoss = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.TotalLossEnum.Poete
+                OutputInputRepairs.TotalLoss = SOLMELIN.ClaimsPortal.Model.CtInputRepairs.TotalLossEnum._2
             End If
 
             If pCVehicle.DefInsurerInspectRepair = "Y"c Then

@@ -289,9 +289,9 @@ Partial Public Class ClaimsPortalJSON
                 ' The match is exact and case-sensitive. Only "NHS" gives Item1; any other
                 ' non-blank sub type, including "nhs", gives Item2.
                 If vTmpOrgDetails.SubType = "NHS" Then
-                    vTmpHospType = SOLMELIN.ClaimsPortal.Model.CtInputHospitalR3.HospitalTypeEnum.Item1
+                    vTmpHospType = SOLMELIN.ClaimsPortal.Model.CtInputHospitalR3.HospitalTypeEnum._0
                 Else
-                    vTmpHospType = SOLMELIN.ClaimsPortal.Model.CtInputHospitalR3.HospitalTypeEnum.Item2
+                    vTmpHospType = SOLMELIN.ClaimsPortal.Model.CtInputHospitalR3.HospitalTypeEnum._1
                 End If
 
                 vTmpHospAddress = New SOLMELIN.ClaimsPortal.Model.CtHospitalAddress2(Nothing, Nothing, Nothing, Nothing)
@@ -325,9 +325,9 @@ Partial Public Class ClaimsPortalJSON
         If pCase.RehabRecommended = "Y"c Then
 
             If pAPIType = "rta" Then
-                vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum.Item1
+                vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum._0
             Else
-                vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum.Item1
+                vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum._0
             End If
 
             vTmpRehab.RehabilitationTreatment = System.Text.Encoding.UTF8.GetString(thisRMRXMLUtils.StringToByteArray(pCase.RehabRecommendedDetails))
@@ -343,16 +343,16 @@ Partial Public Class ClaimsPortalJSON
 
             If pCase.RehabRecommended = "N"c Then
                 If pAPIType = "rta" Then
-                    vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum.Item2
+                    vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum._1
                 Else
-                    vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum.Item2
+                    vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum._1
                 End If
 
             Else
                 If pAPIType = "rta" Then
-                    vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum.Item3
+                    vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum._3
                 Else
-                    vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum.Item3
+                    vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum._3
                 End If
 
                 vTmpRehab.RehabilitationNeeds = False
@@ -371,9 +371,9 @@ Partial Public Class ClaimsPortalJSON
         Else
 
             If pAPIType = "rta" Then
-                vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum.Item3
+                vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum._3
             Else
-                vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum.Item3
+                vTmpRehab.RehabilitationUndertaken = SOLMELIN.ClaimsPortal.Model.CtInputRehabilitation.RehabilitationUndertakenEnum._3
             End If
 
             vTmpRehab.RehabilitationNeeds = False

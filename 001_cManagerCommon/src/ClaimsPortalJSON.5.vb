@@ -136,13 +136,13 @@ Partial Public Class ClaimsPortalJSON
                 ' Ltd", and an empty middle name leaves a trailing space.
                 If IsCorporate(pDefendant.Title) Then
                     wDefendantCompDetails = SetDefendantCompanyDetails(False, pDefendant.HouseID, pDefendant.Street1, pDefendant.Street2, pDefendant.District, pDefendant.Town, pDefendant.County, pDefendant.Country, pDefendant.Postcode, pDefendant.Forename & " " & pDefendant.MiddleName, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, pAPIType)
-                    wDefendantStatus = SOLMELIN.ClaimsPortal.Model.CtInputDefendantDetails.DefendantStatusEnum.Organisation
+                    wDefendantStatus = SOLMELIN.ClaimsPortal.Model.CtInputDefendantDetails.DefendantStatusEnum.B
 
                     If pCase.CaseSubType = "A" Then Encoding.UTF8.GetString(thisRMRXMLUtils.StringToByteArray(pDefendant.Surname))
                 Else
 
                     wDefendantPersonalDetails = SetDefendantPersonalDetails("Defendant", pDefendant.HouseID, pDefendant.Street1, pDefendant.Street2, pDefendant.District, pDefendant.Town, pDefendant.County, pDefendant.Country, pDefendant.Postcode, pDefendant.MiddleName, pDefendant.Gender, pDefendant.Surname, pDefendant.Title, pDefendant.Forename, pDefendant.DateofBirth, pAPIType)
-                    wDefendantStatus = SOLMELIN.ClaimsPortal.Model.CtInputDefendantDetails.DefendantStatusEnum.Individual
+                    wDefendantStatus = SOLMELIN.ClaimsPortal.Model.CtInputDefendantDetails.DefendantStatusEnum.P
                 End If
 
                 ' For insured defendants, approx age stays 0 and description and how-obtained stay

@@ -182,7 +182,7 @@ Partial Public Class ClaimsPortalJSON
 
         Dim s2cl As InterimSettlementPackRequestClaimantLosses = SetInterimClaimantLossesToDate(pInterimSettlementPack.InterimLosses, False)
 
-        Dim s2st As New InterimSettlementPackRequestStatementOfTruth(True, InterimSettlementPackRequestStatementOfTruth.SignatoryTypeEnum.LipsoClaimant)
+        Dim s2st As New InterimSettlementPackRequestStatementOfTruth(True, InterimSettlementPackRequestStatementOfTruth.SignatoryTypeEnum.C)
 
         Return New InterimSettlementPackRequest([cstr], s2mr, s2ip, s2cl, s2st)
 

@@ -177,7 +177,7 @@ Partial Public Class ClaimsPortalJSON
                 thisOtherPartyWit.GetDetails(gConn, pCase.ID)
 
 
-                thisclsOtherPartyCompleteDetailsWit.OpType = SOLMELIN.ClaimsPortal.Model.CtInputOtherParty.OpTypeEnum.Witness
+                thisclsOtherPartyCompleteDetailsWit.OpType = SOLMELIN.ClaimsPortal.Model.CtInputOtherParty.OpTypeEnum.W
                 ' New Date passes the default Date value, because no date of birth is sent for
                 ' witnesses.
                 thisclsOtherPartyCompleteDetailsWit.PersonalDetails = SetOtherPartyersonalDetails("Other Party", thisOtherPartyWit.HouseID, thisOtherPartyWit.Street1, thisOtherPartyWit.Street2, thisOtherPartyWit.District, thisOtherPartyWit.Town, thisOtherPartyWit.County, thisOtherPartyWit.Country, thisOtherPartyWit.Postcode, thisOtherPartyWit.MiddleName, thisOtherPartyWit.Gender, thisOtherPartyWit.Surname, thisOtherPartyWit.Title, thisOtherPartyWit.Forename, New Date, pAPItype)
@@ -194,7 +194,7 @@ Partial Public Class ClaimsPortalJSON
             Dim thisSpot As Integer = -1
             For Each tOthPart As ThirdParty In pOtherPartiesDetails
                 Dim thisclsOtherPartyCompleteDetails = New SOLMELIN.ClaimsPortal.Model.CtInputOtherParty
-                thisclsOtherPartyCompleteDetails.OpType = SOLMELIN.ClaimsPortal.Model.CtInputOtherParty.OpTypeEnum.OtherParty
+                thisclsOtherPartyCompleteDetails.OpType = SOLMELIN.ClaimsPortal.Model.CtInputOtherParty.OpTypeEnum.O
 
                 thisSpot += 1
                 ' OpOther and a responsibility flag are set only when a defendant record matches

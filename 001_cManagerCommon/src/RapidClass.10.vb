@@ -95,7 +95,7 @@ Partial Public Class RapidClass
     Public Function DownloadDocument_ELPL(ByVal pUser As User, ByVal pCase As [Case],
                                       ByVal pDocumentID As String, ByVal pSaveFileName As String) As RapidClassResponse
         Dim lReturnValue As New RapidClassResponse
-        pSaveFileName = MakeValidFileName(pSaveFileName, 0)
+        pSaveFileName = FileUtils.MakeValidFileName(pSaveFileName, 0)
         ' The name has the form "Case <ID> <short date with / turned into -> <short time with :
         ' removed> <name>", so it holds no path separators or colons. For example, a case ID of 42
         ' at 14:30 gives "...1430 report.pdf". Both formats follow the current culture.

@@ -414,7 +414,7 @@ Partial Public Class RapidClass
                                                         Catch ex As Exception
                                                         End Try
                                                         Dim vOrgPersonFound As Boolean = False
-                                                        Dim vThisOrg As New Org
+                                                        Dim vThisOrg As New SOLMELIN.Org
 
                                                         ' The handler is searched for among the contacts of
                                                         ' the insurer already on the record.
@@ -582,7 +582,7 @@ Partial Public Class RapidClass
                                                 Dim tmpNewInsuranceCo As PIPWSWebReference.organisation = vOrgResponse.ReturnData
                                                 tmpNewInsuranceCoName = tmpNewInsuranceCo.organisationName
 
-                                                Dim myNewOrg As New Org
+                                                Dim myNewOrg As New SOLMELIN.Org
                                                 Dim tmpTypeOfOrganisation As String = ""
 
                                                 ' Organisations are stored as type "Insurance" for
@@ -731,7 +731,7 @@ Partial Public Class RapidClass
                                                             End Try
 
                                                             Dim vOrgPersonFound As Boolean = False
-                                                            Dim vThisOrg As New Org
+                                                            Dim vThisOrg As New SOLMELIN.Org
                                                             vThisOrg.ID = thisDefInsurance.InsuranceCompanyID
 
                                                             For Each vHandlerDetails As BasicPersonDetails In vThisOrg.GetOrgContacts(gConn)
@@ -787,7 +787,7 @@ Partial Public Class RapidClass
                                                                 vContactDefendantSolicitor.Postcode = thisinsurerAddressPostCode
                                                                 vContactDefendantSolicitor.Add(gConn, pUser.ID, vCase.ID)
                                                                 thisDefInsurance.ClaimHandler = vContactDefendantSolicitor.ID
-                                                                vThisOrg = New Org
+                                                                vThisOrg = New SOLMELIN.Org
                                                                 vThisOrg.ID = thisDefInsurance.InsuranceCompanyID
                                                                 vThisOrg.AddOrgContact(gConn, thisDefInsurance.InsuranceCompanyID, thisDefInsurance.ClaimHandler)
                                                             End If

@@ -258,7 +258,7 @@ Partial Public Class RapidClass
                                     End Try
 
                                     Dim vCHSet As Boolean = False
-                                    Dim vOrg As New Org
+                                    Dim vOrg As New SOLMELIN.Org
                                     vOrg.ID = vIns.InsuranceCompanyID
                                     ' The first contact of the insurer organisation whose forename
                                     ' and surname both match is used. Contacts with a blank ID are

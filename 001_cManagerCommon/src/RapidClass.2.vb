@@ -35,7 +35,7 @@ Partial Public Class RapidClass
         FullFilePath = pCase.Dir & "\" & FileName
         Dim FileNo As Integer
 
-        While IO.File.Exists(FullFilePath)
+        While System.IO.File.Exists(FullFilePath)
             FileNo = FileNo + 1
             FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & FileNo.ToString & ") " & pSaveFileName
             FullFilePath = pCase.Dir & "\" & FileName
@@ -264,7 +264,7 @@ Partial Public Class RapidClass
         Dim FullFilePath As String = pCase.Dir & "\" & FileName
 
         Dim FileNo As Integer
-        While IO.File.Exists(FullFilePath)
+        While System.IO.File.Exists(FullFilePath)
             FileNo = FileNo + 1
             FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & FileNo.ToString & ") " & pSaveFileName
             FullFilePath = pCase.Dir & "\" & FileName

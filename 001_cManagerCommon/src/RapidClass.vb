@@ -386,7 +386,7 @@ Partial Public Class RapidClass
                         ' Ok result is still returned.
                         Try
                             ' The case's documents are loaded before the downloads below.
-                            pCase.GetCaseDocuments(gConn)
+                            pCase.GetCaseDocuments(gConn, Nothing, Nothing, Nothing, Nothing)
 
                             Dim lDocListResponse As RapidClassResponse = GetDocumentList(pUser, pCase, pnewApplicationId)
                             ' Attachments are downloaded only when the list call returns code 0. A

@@ -233,7 +233,7 @@ Public Class RapidXMLClass
         writer.WriteStartElement("ClaimantRepresentative")
 
         Dim YourCompanyDetails As New BasicOrgDetails
-        YourCompanyDetails = New Org With {.ID = gYourCompanyOrgID}.GetOrgDetails(gConn, False)
+        YourCompanyDetails = New SOLMELIN.Org With {.ID = gYourCompanyOrgID}.GetOrgDetails(gConn, False)
         If YourCompanyDetails.Name = Nothing OrElse YourCompanyDetails.Name.Trim = "" Then
             Throw New Exception("Company Name is required")
         End If
@@ -443,7 +443,7 @@ Public Class RapidXMLClass
         End If
 
         Dim YourCompanyDetails As New BasicOrgDetails
-        YourCompanyDetails = New Org With {.ID = gYourCompanyOrgID}.GetOrgDetails(gConn, False)
+        YourCompanyDetails = New SOLMELIN.Org With {.ID = gYourCompanyOrgID}.GetOrgDetails(gConn, False)
 
         If YourCompanyDetails.Name = Nothing OrElse YourCompanyDetails.Name.Trim = "" Then
             Throw New Exception("Company Name is required")
@@ -510,7 +510,7 @@ Public Class RapidXMLClass
         End If
 
         Dim YourCompanyDetails As New BasicOrgDetails
-        YourCompanyDetails = New Org With {.ID = gYourCompanyOrgID}.GetOrgDetails(gConn, False)
+        YourCompanyDetails = New SOLMELIN.Org With {.ID = gYourCompanyOrgID}.GetOrgDetails(gConn, False)
 
         If YourCompanyDetails.Name = Nothing OrElse YourCompanyDetails.Name.Trim = "" Then
             Throw New Exception("Company Name is required")
@@ -1132,7 +1132,7 @@ Public Class RapidXMLClass
         End If
 
         Dim CompanyDetails As BasicOrgDetails
-        CompanyDetails = New Org With {.ID = pInsurerID}.GetOrgDetails(gConn, False)
+        CompanyDetails = New SOLMELIN.Org With {.ID = pInsurerID}.GetOrgDetails(gConn, False)
 
         If CompanyDetails.Name = Nothing OrElse CompanyDetails.Name.Trim = "" Then
             Throw New Exception("Defendant's  Insurance Company Name is required")
@@ -1361,7 +1361,7 @@ Public Class RapidXMLClass
         ' Each hospital needs a name, a postcode and a type. The name and postcode are trimmed, so
         ' they must not be Nothing.
         If HospitalAttendance = "1" Then
-            Dim HospitalDetails As New Org
+            Dim HospitalDetails As New SOLMELIN.Org
             For Each H As CaseHospital In pCase.CaseHospitals
                 Dim thisHospitalDetails As BasicOrgDetails
                 HospitalDetails.ID = H.HospitalID
@@ -1609,7 +1609,7 @@ Public Class RapidXMLClass
             ' it.
             If pCVehicle.ClaimThruClientAltCompany = "Y" Then
                 Dim AltCompanyDets As BasicOrgDetails
-                AltCompanyDets = New Org With {.ID = pCase.AltCompanyID}.GetOrgDetails(gConn, False)
+                AltCompanyDets = New SOLMELIN.Org With {.ID = pCase.AltCompanyID}.GetOrgDetails(gConn, False)
                 If AltCompanyDets.Name = Nothing OrElse AltCompanyDets.Name.Trim = "" Then
                     Throw New Exception("Alternative Insurer Company Name is required")
                 End If
@@ -1650,7 +1650,7 @@ Public Class RapidXMLClass
                         End If
 
                         Dim AVProviderDets As New BasicOrgDetails
-                        AVProviderDets = New Org With {.ID = pAltVeh.ProviderID}.GetOrgDetails(gConn, False)
+                        AVProviderDets = New SOLMELIN.Org With {.ID = pAltVeh.ProviderID}.GetOrgDetails(gConn, False)
                         If AVProviderDets.Name = Nothing OrElse AVProviderDets.Name.Trim = "" Then
                             Throw New Exception("Replacement Vehicle Provider Company Name is required")
                         End If
@@ -2058,7 +2058,7 @@ Public Class RapidXMLClass
             If pPoliceDetails.WhoCalledPolice <> Nothing AndAlso pPoliceDetails.WhoCalledPolice.Trim <> "" Then
                 writer.WriteStartElement("PoliceDetails")
                 Dim PoliceStationDetails As BasicOrgDetails
-                PoliceStationDetails = New Org With {.ID = pPoliceDetails.PoliceStationID}.GetOrgDetails(gConn, False)
+                PoliceStationDetails = New SOLMELIN.Org With {.ID = pPoliceDetails.PoliceStationID}.GetOrgDetails(gConn, False)
                 If PoliceStationDetails.Name = Nothing OrElse PoliceStationDetails.Name.Trim = "" Then
                     Throw New Exception("Police Station Name is required")
                 End If
@@ -2144,7 +2144,7 @@ Public Class RapidXMLClass
         End If
 
         Dim CompanyDetails As BasicOrgDetails
-        CompanyDetails = New Org With {.ID = pInsurerID}.GetOrgDetails(gConn, False)
+        CompanyDetails = New SOLMELIN.Org With {.ID = pInsurerID}.GetOrgDetails(gConn, False)
 
         If CompanyDetails.Name = Nothing OrElse CompanyDetails.Name.Trim = "" Then
             Throw New Exception(pEntity & ": Company Name is required")
@@ -2309,7 +2309,7 @@ Public Class RapidXMLClass
             If pCaseFunding.FundingUndertaken = "Y" And pCaseFunding.InsurancePolicyTaken = "Y" Then
                 writer.WriteAttributeString("Section29", "1")
                 Dim FundingCoDets As BasicOrgDetails
-                FundingCoDets = New Org With {.ID = pFundingInsCo.InsuranceCompanyID}.GetOrgDetails(gConn, False)
+                FundingCoDets = New SOLMELIN.Org With {.ID = pFundingInsCo.InsuranceCompanyID}.GetOrgDetails(gConn, False)
                 If FundingCoDets.Name = Nothing OrElse FundingCoDets.Name.Trim = "" Then
                     Throw New Exception("Funding Insurance Company Name is required")
                 End If
@@ -2335,7 +2335,7 @@ Public Class RapidXMLClass
                 writer.WriteAttributeString("MembershipOrganisation", "1")
                 Dim FundingOrgDets As BasicOrgDetails
 
-                FundingOrgDets = New Org With {.ID = pFundingMemberOrg.InsuranceCompanyID}.GetOrgDetails(gConn, False)
+                FundingOrgDets = New SOLMELIN.Org With {.ID = pFundingMemberOrg.InsuranceCompanyID}.GetOrgDetails(gConn, False)
 
                 If FundingOrgDets.Name = Nothing OrElse FundingOrgDets.Name.Trim = "" Then
                     Throw New Exception("Membership Organisation Name is required")

@@ -1283,8 +1283,8 @@ Public Class bEA
                                                     ' first match's folder is deleted.
                                                     If att.AttachmentFullFileName.StartsWith(gSecureMailPath & "\Outbox\" & oMessage.CaseID.ToString()) Then
                                                         strOutboxFolder = oMessage.CaseID.ToString() & "_" & att.AttachmentFullFileName
-                                                        Dim outboxFile As New IO.FileInfo(att.AttachmentFullFileName)
-                                                        IO.Directory.Delete(outboxFile.DirectoryName)
+                                                        Dim outboxFile As New System.IO.FileInfo(att.AttachmentFullFileName)
+                                                        System.IO.Directory.Delete(outboxFile.DirectoryName)
                                                         Exit For
                                                     End If
                                                 End If

@@ -145,12 +145,18 @@ Public Class cManagerSettings
     Public Shared gClaimsPortal_Client_ID As String
     Public Shared gClaimsPortal_APIVersion_RTA As String
     Public Shared gClaimsPortal_APIVersion_ELPL As String
+    ''' <summary>
+    ''' Defaults of the optional API type and version arguments (GetRapidTimeOut): the road accident API, version 1.
+    ''' </summary>
+    Public Const gClaimsPortal_ClaimAPIType As String = "rta"
+    Public Const gClaimsPortal_ClaimAPIVersion As String = "1"
     Public Shared gDefault_ISOCountryCode As String
     Public Shared gDefault_Country As String
     Public Shared gDefault_ISOCurrencyCode As String
     Public Shared gDefault_ISOLanguageCode As String
     Public Shared gbeA_BaseURL As String
     Public Shared gbeA_bexIdent As String
+    Public Shared gXeroTenantID As String
     Public Shared gDVSACLIENT_SECRET As String
     Public Shared gDVSAAccessToken As String
     Public Shared gDVSAAccessTokenExpiry As Date
@@ -549,6 +555,7 @@ Public Class cManagerSettings
             gDefault_ISOLanguageCode = Nothing
             gbeA_BaseURL = Nothing
             gbeA_bexIdent = Nothing
+            gXeroTenantID = Nothing
             ' A fresh empty list, not Nothing, for the same reason as the fee earner and
             ' supervisor lists.
             gbeA_TokenAndSessions = New List(Of (String, String, String))

@@ -11,11 +11,6 @@ Imports System.Xml.Serialization
 
 Namespace PIPWSWebReference
     
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.9032.0"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Web.Services.WebServiceBindingAttribute(Name:="PIPBinding", [Namespace]:="http://wstk.pip.crif.com/"),  _
-     System.Xml.Serialization.XmlIncludeAttribute(GetType(baseDTO))>  _
     Partial Public Class PIPService
         Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
         

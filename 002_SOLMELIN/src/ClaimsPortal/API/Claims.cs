@@ -161,11 +161,11 @@ namespace SOLMELIN.ClaimsPortal.API
         /// <summary>
         /// Reads the full claim data for one claim with a GET on the claim's own route.
         /// </summary>
-        public GetClaimClaimData getClaim(string baseUrl, string apiType, string apiVersion, string authToken, string userAlternateId, string claimID)
+        public GetClaimClaimData getClaim(string ClaimBase_URL, string apiType, string apiVersion, string token, string loginAs, string claimID)
         {
             try
             {
-                SOLMELIN.baseAPI.baseApiCaller caller = new SOLMELIN.baseAPI.baseApiCaller(baseUrl, authToken, null, userAlternateId, null);
+                SOLMELIN.baseAPI.baseApiCaller caller = new SOLMELIN.baseAPI.baseApiCaller(ClaimBase_URL, token, null, loginAs, null);
                 var result = caller.Get<GetClaimClaimData>($"/api/{apiType}-static/v{apiVersion}/claims/{claimID}");
                 return result;
             }

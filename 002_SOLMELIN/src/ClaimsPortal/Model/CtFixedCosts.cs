@@ -1,0 +1,9 @@
+using System.Runtime.Serialization;
+
+namespace SOLMELIN.ClaimsPortal.Model
+{
+    [DataContract(Name = "ctFixedCosts")]
+    public class CtFixedCosts
+    {
+    }
+}
