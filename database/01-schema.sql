@@ -615,8 +615,8 @@ CREATE TABLE IF NOT EXISTS beaMessages (
   ID INT NOT NULL AUTO_INCREMENT, OutgoingMessage TINYINT(1) NOT NULL DEFAULT 0, CaseID INT, Status VARCHAR(10),
   StatusMessage VARCHAR(500), SenderID VARCHAR(150), UserID VARCHAR(50), MessageTime DATETIME(3), SendDateTime DATETIME(3),
   SaveToDrafts TINYINT(1) NOT NULL DEFAULT 0, MessageType VARCHAR(50), Subject VARCHAR(500), OurRef VARCHAR(150), YourRef VARCHAR(150),
-  MessageBody LONGTEXT, Urgent TINYINT(1) NOT NULL DEFAULT 0, EEBRequired TINYINT(1) NOT NULL DEFAULT 0,
-  Is_EEB TINYINT(1) NOT NULL DEFAULT 0, EEBID VARCHAR(100), EEBAccept TINYINT(1) NOT NULL DEFAULT 0, EEBRejectCode VARCHAR(50),
+  MessageBody LONGTEXT, Urgent TINYINT(1) NOT NULL DEFAULT 0, EEBRequired TINYINT(1),
+  Is_EEB TINYINT(1) NOT NULL DEFAULT 0, EEBID VARCHAR(100), EEBAccept TINYINT(1), EEBRejectCode VARCHAR(50),
   EEBRejectReason VARCHAR(500), xj TINYINT(1) NOT NULL DEFAULT 0, beAMessageID VARCHAR(20), DeliveryConfirmation LONGTEXT,
   BillingID INT, RetryCount INT NOT NULL DEFAULT 0, LockUser VARCHAR(50), LastUpdatedTime DATETIME(3), LastUpdatedUser VARCHAR(50),
   OriginalID INT, DueDate DATETIME(3), EEBOriginMessageID VARCHAR(100),
@@ -658,5 +658,44 @@ CREATE TABLE IF NOT EXISTS Insurance (
   ID INT NOT NULL AUTO_INCREMENT, CaseID INT, InsuranceType VARCHAR(20), PersonID VARCHAR(10), InsuranceCompanyID VARCHAR(10),
   ClaimHandler VARCHAR(10), ClaimRefNo VARCHAR(50), PolicyNumber VARCHAR(50), PolicyStartDate DATETIME(3), Cover VARCHAR(1),
   PolicyType VARCHAR(1), LevelOfCover VARCHAR(50), LastUpdatedTime DATETIME(3), LastUpdatedUser VARCHAR(50),
+  PRIMARY KEY (ID), KEY (CaseID)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+-- Stage 2 settlement pack of a case (class SettlementPack), in uspGetSettlementPack order.
+CREATE TABLE IF NOT EXISTS SettlementPacks (
+  CaseID INT NOT NULL, InterimPaymentReceived DECIMAL(19,4), CRUDeductions DECIMAL(19,4), CRUReference VARCHAR(50), CRUComments LONGTEXT,
+  NetValueOfferToDate DECIMAL(19,4), LossesOfferedToDate DECIMAL(19,4), DefendantFinalOffer DECIMAL(19,4), ClaimantFinalOffer DECIMAL(19,4),
+  AgreementReached TINYINT(1) NOT NULL DEFAULT 0, AgreedNetAmount DECIMAL(19,4), AgreedGrossAmount DECIMAL(19,4), DateOfAgreement DATETIME(3),
+  S2OfferComments LONGTEXT, S2InterimPaymentAmount DECIMAL(19,4), S2LossComments LONGTEXT, DisbursementsAgreedAndPaid TINYINT(1) NOT NULL DEFAULT 0,
+  CRUBenefitsReceived DECIMAL(19,4), CRUBenefitsComments LONGTEXT, UpToDateCRUCertificate TINYINT(1) NOT NULL DEFAULT 0, CRUCertificateComments LONGTEXT,
+  Stage1CostsPaid TINYINT(1) NOT NULL DEFAULT 0, Stage2CostsPaid TINYINT(1) NOT NULL DEFAULT 0,
+  LastUpdatedTime DATETIME(3), LastUpdatedUser VARCHAR(50),
+  PRIMARY KEY (CaseID)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+-- Interim settlement packs of a case (class InterimSettlementPack), in uspGetInterimSettlementPack order.
+CREATE TABLE IF NOT EXISTS InterimSettlementPacks (
+  CaseID INT NOT NULL, PackID INT NOT NULL, DateOfRequest DATETIME(3), DateOfResponse DATETIME(3), ValueOfInterimRequest DECIMAL(19,4),
+  ReasonsForInterimPaymentRequest LONGTEXT, ValueOfInterimPaymentAgreed DECIMAL(19,4), ResponseToInterimPaymentRequest LONGTEXT,
+  CRUDeductions DECIMAL(19,4), CRUReference VARCHAR(50), CRUComments LONGTEXT, LossesOffered DECIMAL(19,4), LossesOfferedToDate DECIMAL(19,4),
+  NetValueOfOfferToDate DECIMAL(19,4), TotalHeadsOfNetDamages DECIMAL(19,4),
+  LastUpdatedTime DATETIME(3), LastUpdatedUser VARCHAR(50),
+  PRIMARY KEY (CaseID, PackID)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+-- Heads of loss of both pack kinds: PackType 'S2' (PackID 0) or 'ISP'; Section names the list.
+CREATE TABLE IF NOT EXISTS PackLosses (
+  ID INT NOT NULL AUTO_INCREMENT, CaseID INT NOT NULL, PackType VARCHAR(10) NOT NULL, PackID INT NOT NULL DEFAULT 0,
+  Section VARCHAR(20) NOT NULL, Type VARCHAR(10), LossType VARCHAR(100), EvidenceFilename VARCHAR(500), GrossValue DECIMAL(19,4),
+  PercContribNegDeductions DECIMAL(18,4), GrossValueAfterContrib DECIMAL(19,4), Comments LONGTEXT, Agreed TINYINT(1) NOT NULL DEFAULT 0,
+  AmountInDispute DECIMAL(19,4), Interest DECIMAL(19,4), PercInterestRate DECIMAL(18,4), TariffType INT, InjuryDuration INT,
+  ExcepCircUplift TINYINT(1) NOT NULL DEFAULT 0, ExcepCircUpliftPercent INT, ExcepCircUpliftReason LONGTEXT,
+  PRIMARY KEY (ID), KEY (CaseID, PackType, PackID)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+-- Disbursements claimed in a case's settlement pack.
+CREATE TABLE IF NOT EXISTS PackDisbursements (
+  ID INT NOT NULL AUTO_INCREMENT, CaseID INT NOT NULL, DisbursementID VARCHAR(50), Type VARCHAR(20), DocumentID VARCHAR(100),
+  DisbursementDetails LONGTEXT, AmountClaimed DECIMAL(19,4), AmountPaid DECIMAL(19,4), ReasonNotPaid LONGTEXT,
   PRIMARY KEY (ID), KEY (CaseID)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;

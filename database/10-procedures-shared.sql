@@ -251,3 +251,164 @@ BEGIN
 END//
 
 DELIMITER ;
+
+DELIMITER //
+
+-- Settlement packs (classes SettlementPack, InterimSettlementPack) ----------------------------
+-- The update procedures save the pack row and clear its loss (and, for S2, disbursement) rows;
+-- the caller then re-adds the current rows with uspAddPackLoss / uspAddPackDisbursement.
+DROP PROCEDURE IF EXISTS uspGetSettlementPack//
+CREATE PROCEDURE uspGetSettlementPack(`CaseID` INT)
+BEGIN
+  SELECT s.InterimPaymentReceived, s.CRUDeductions, s.CRUReference, s.CRUComments, s.NetValueOfferToDate, s.LossesOfferedToDate,
+    s.DefendantFinalOffer, s.ClaimantFinalOffer, s.AgreementReached, s.AgreedNetAmount, s.AgreedGrossAmount, s.DateOfAgreement,
+    s.S2OfferComments, s.S2InterimPaymentAmount, s.S2LossComments, s.DisbursementsAgreedAndPaid, s.CRUBenefitsReceived,
+    s.CRUBenefitsComments, s.UpToDateCRUCertificate, s.CRUCertificateComments, s.Stage1CostsPaid, s.Stage2CostsPaid
+  FROM SettlementPacks s WHERE s.CaseID = CaseID;
+  SELECT l.Section, l.Type, l.LossType, l.EvidenceFilename, l.GrossValue, l.PercContribNegDeductions, l.GrossValueAfterContrib,
+    l.Comments, l.Agreed, l.AmountInDispute, l.Interest, l.PercInterestRate, l.TariffType, l.InjuryDuration, l.ExcepCircUplift,
+    l.ExcepCircUpliftPercent, l.ExcepCircUpliftReason
+  FROM PackLosses l WHERE l.CaseID = CaseID AND l.PackType = 'S2' ORDER BY l.ID;
+  SELECT d.DisbursementID, d.Type, d.DocumentID, d.DisbursementDetails, d.AmountClaimed, d.AmountPaid, d.ReasonNotPaid
+  FROM PackDisbursements d WHERE d.CaseID = CaseID ORDER BY d.ID;
+END//
+
+DROP PROCEDURE IF EXISTS uspUpdateSettlementPack//
+CREATE PROCEDURE uspUpdateSettlementPack(`CaseID` INT, `InterimPaymentReceived` DECIMAL(19,4), `CRUDeductions` DECIMAL(19,4),
+  `CRUReference` VARCHAR(50), `CRUComments` LONGTEXT, `NetValueOfferToDate` DECIMAL(19,4), `LossesOfferedToDate` DECIMAL(19,4),
+  `DefendantFinalOffer` DECIMAL(19,4), `ClaimantFinalOffer` DECIMAL(19,4), `AgreementReached` TINYINT(1), `AgreedNetAmount` DECIMAL(19,4),
+  `AgreedGrossAmount` DECIMAL(19,4), `DateOfAgreement` DATETIME(3), `S2OfferComments` LONGTEXT, `S2InterimPaymentAmount` DECIMAL(19,4),
+  `S2LossComments` LONGTEXT, `DisbursementsAgreedAndPaid` TINYINT(1), `CRUBenefitsReceived` DECIMAL(19,4), `CRUBenefitsComments` LONGTEXT,
+  `UpToDateCRUCertificate` TINYINT(1), `CRUCertificateComments` LONGTEXT, `Stage1CostsPaid` TINYINT(1), `Stage2CostsPaid` TINYINT(1),
+  `UserID` VARCHAR(50))
+BEGIN
+  INSERT IGNORE INTO SettlementPacks (CaseID) VALUES (CaseID);
+  UPDATE SettlementPacks s SET s.InterimPaymentReceived = InterimPaymentReceived, s.CRUDeductions = CRUDeductions,
+    s.CRUReference = CRUReference, s.CRUComments = CRUComments, s.NetValueOfferToDate = NetValueOfferToDate,
+    s.LossesOfferedToDate = LossesOfferedToDate, s.DefendantFinalOffer = DefendantFinalOffer, s.ClaimantFinalOffer = ClaimantFinalOffer,
+    s.AgreementReached = IFNULL(AgreementReached, 0), s.AgreedNetAmount = AgreedNetAmount, s.AgreedGrossAmount = AgreedGrossAmount,
+    s.DateOfAgreement = DateOfAgreement, s.S2OfferComments = S2OfferComments, s.S2InterimPaymentAmount = S2InterimPaymentAmount,
+    s.S2LossComments = S2LossComments, s.DisbursementsAgreedAndPaid = IFNULL(DisbursementsAgreedAndPaid, 0),
+    s.CRUBenefitsReceived = CRUBenefitsReceived, s.CRUBenefitsComments = CRUBenefitsComments,
+    s.UpToDateCRUCertificate = IFNULL(UpToDateCRUCertificate, 0), s.CRUCertificateComments = CRUCertificateComments,
+    s.Stage1CostsPaid = IFNULL(Stage1CostsPaid, 0), s.Stage2CostsPaid = IFNULL(Stage2CostsPaid, 0),
+    s.LastUpdatedTime = NOW(3), s.LastUpdatedUser = UserID
+  WHERE s.CaseID = CaseID;
+  DELETE l FROM PackLosses l WHERE l.CaseID = CaseID AND l.PackType = 'S2';
+  DELETE d FROM PackDisbursements d WHERE d.CaseID = CaseID;
+END//
+
+DROP PROCEDURE IF EXISTS uspGetInterimSettlementPack//
+CREATE PROCEDURE uspGetInterimSettlementPack(`CaseID` INT, `PackID` INT)
+BEGIN
+  SELECT i.DateOfRequest, i.DateOfResponse, i.ValueOfInterimRequest, i.ReasonsForInterimPaymentRequest, i.ValueOfInterimPaymentAgreed,
+    i.ResponseToInterimPaymentRequest, i.CRUDeductions, i.CRUReference, i.CRUComments, i.LossesOffered, i.LossesOfferedToDate,
+    i.NetValueOfOfferToDate, i.TotalHeadsOfNetDamages
+  FROM InterimSettlementPacks i WHERE i.CaseID = CaseID AND i.PackID = PackID;
+  SELECT l.Section, l.Type, l.LossType, l.EvidenceFilename, l.GrossValue, l.PercContribNegDeductions, l.GrossValueAfterContrib,
+    l.Comments, l.Agreed, l.AmountInDispute, l.Interest, l.PercInterestRate, l.TariffType, l.InjuryDuration, l.ExcepCircUplift,
+    l.ExcepCircUpliftPercent, l.ExcepCircUpliftReason
+  FROM PackLosses l WHERE l.CaseID = CaseID AND l.PackType = 'ISP' AND l.PackID = PackID ORDER BY l.ID;
+END//
+
+DROP PROCEDURE IF EXISTS uspUpdateInterimSettlementPack//
+CREATE PROCEDURE uspUpdateInterimSettlementPack(`CaseID` INT, `PackID` INT, `DateOfRequest` DATETIME(3), `DateOfResponse` DATETIME(3),
+  `ValueOfInterimRequest` DECIMAL(19,4), `ReasonsForInterimPaymentRequest` LONGTEXT, `ValueOfInterimPaymentAgreed` DECIMAL(19,4),
+  `ResponseToInterimPaymentRequest` LONGTEXT, `CRUDeductions` DECIMAL(19,4), `CRUReference` VARCHAR(50), `CRUComments` LONGTEXT,
+  `LossesOffered` DECIMAL(19,4), `LossesOfferedToDate` DECIMAL(19,4), `NetValueOfOfferToDate` DECIMAL(19,4),
+  `TotalHeadsOfNetDamages` DECIMAL(19,4), `UserID` VARCHAR(50))
+BEGIN
+  INSERT IGNORE INTO InterimSettlementPacks (CaseID, PackID) VALUES (CaseID, PackID);
+  UPDATE InterimSettlementPacks i SET i.DateOfRequest = DateOfRequest, i.DateOfResponse = DateOfResponse,
+    i.ValueOfInterimRequest = ValueOfInterimRequest, i.ReasonsForInterimPaymentRequest = ReasonsForInterimPaymentRequest,
+    i.ValueOfInterimPaymentAgreed = ValueOfInterimPaymentAgreed, i.ResponseToInterimPaymentRequest = ResponseToInterimPaymentRequest,
+    i.CRUDeductions = CRUDeductions, i.CRUReference = CRUReference, i.CRUComments = CRUComments, i.LossesOffered = LossesOffered,
+    i.LossesOfferedToDate = LossesOfferedToDate, i.NetValueOfOfferToDate = NetValueOfOfferToDate,
+    i.TotalHeadsOfNetDamages = TotalHeadsOfNetDamages, i.LastUpdatedTime = NOW(3), i.LastUpdatedUser = UserID
+  WHERE i.CaseID = CaseID AND i.PackID = PackID;
+  DELETE l FROM PackLosses l WHERE l.CaseID = CaseID AND l.PackType = 'ISP' AND l.PackID = PackID;
+END//
+
+DROP PROCEDURE IF EXISTS uspAddPackLoss//
+CREATE PROCEDURE uspAddPackLoss(`CaseID` INT, `PackType` VARCHAR(10), `PackID` INT, `Section` VARCHAR(20), `Type` VARCHAR(10),
+  `LossType` VARCHAR(100), `EvidenceFilename` VARCHAR(500), `GrossValue` DECIMAL(19,4), `PercContribNegDeductions` DECIMAL(18,4),
+  `GrossValueAfterContrib` DECIMAL(19,4), `Comments` LONGTEXT, `Agreed` TINYINT(1), `AmountInDispute` DECIMAL(19,4), `Interest` DECIMAL(19,4),
+  `PercInterestRate` DECIMAL(18,4), `TariffType` INT, `InjuryDuration` INT, `ExcepCircUplift` TINYINT(1), `ExcepCircUpliftPercent` INT,
+  `ExcepCircUpliftReason` LONGTEXT)
+BEGIN
+  INSERT INTO PackLosses (CaseID, PackType, PackID, Section, Type, LossType, EvidenceFilename, GrossValue, PercContribNegDeductions,
+    GrossValueAfterContrib, Comments, Agreed, AmountInDispute, Interest, PercInterestRate, TariffType, InjuryDuration, ExcepCircUplift,
+    ExcepCircUpliftPercent, ExcepCircUpliftReason)
+  VALUES (CaseID, PackType, IFNULL(PackID, 0), Section, Type, LossType, EvidenceFilename, GrossValue, PercContribNegDeductions,
+    GrossValueAfterContrib, Comments, IFNULL(Agreed, 0), AmountInDispute, Interest, PercInterestRate, TariffType, InjuryDuration,
+    IFNULL(ExcepCircUplift, 0), ExcepCircUpliftPercent, ExcepCircUpliftReason);
+END//
+
+DROP PROCEDURE IF EXISTS uspAddPackDisbursement//
+CREATE PROCEDURE uspAddPackDisbursement(`CaseID` INT, `DisbursementID` VARCHAR(50), `Type` VARCHAR(20), `DocumentID` VARCHAR(100),
+  `DisbursementDetails` LONGTEXT, `AmountClaimed` DECIMAL(19,4), `AmountPaid` DECIMAL(19,4), `ReasonNotPaid` LONGTEXT)
+BEGIN
+  INSERT INTO PackDisbursements (CaseID, DisbursementID, Type, DocumentID, DisbursementDetails, AmountClaimed, AmountPaid, ReasonNotPaid)
+  VALUES (CaseID, DisbursementID, Type, DocumentID, DisbursementDetails, AmountClaimed, AmountPaid, ReasonNotPaid);
+END//
+
+-- Case search (Utilities.GetCasesList). NULL or 0 means "any". InventoryRef is the case number,
+-- MatterType the case type, ListType 'Open' or 'Closed', PrefixOurRef the start of the case's own
+-- reference (SecondaryID); the dates bound the open date; DocSearchText looks in the case's
+-- documents; CourtReference matches the reference held with an organisation on the case (a case
+-- comes once per matching organisation). Newest cases first, at most MaxRows when given.
+-- No branch table is held: Branch is NULL.
+DROP PROCEDURE IF EXISTS uspGetCasesList//
+CREATE PROCEDURE uspGetCasesList(`InventoryRef` VARCHAR(50), `MatterType` VARCHAR(10), `BranchID` VARCHAR(10), `FeeEarnerID` VARCHAR(50),
+  `ClientID` VARCHAR(10), `OpponentName` VARCHAR(100), `SearchText` VARCHAR(255), `Status` VARCHAR(20), `ListType` VARCHAR(20),
+  `DocSearchText` VARCHAR(255), `PrefixOurRef` VARCHAR(20), `StartDate` DATETIME(3), `EndDate` DATETIME(3), `KeyFieldID1` INT,
+  `KeyFieldValue1` VARCHAR(255), `KeyFieldID2` INT, `KeyFieldValue2` VARCHAR(255), `CourtReference` VARCHAR(100),
+  `IncludeDeleted` TINYINT(1), `MaxRows` INT)
+BEGIN
+  DECLARE vMax INT DEFAULT IF(IFNULL(MaxRows, 0) > 0, MaxRows, 2147483647);
+  SELECT c.ID, c.ClientID, NULLIF(CONCAT_WS(' ', p.Title, p.Forename, p.MiddleName, p.Surname), '') AS Name,
+    COALESCE(NULLIF(p.Mobile, ''), NULLIF(p.HomePhone, ''), p.WorkPhone) AS ClientPhone,
+    oc.Name AS ClientInsuranceName, ic.ClaimRefNo AS ClientInsuranceRef, od.Name AS DefendantInsuranceName, id.ClaimRefNo AS DefendantInsuranceRef,
+    NULLIF(CONCAT_WS(', ', p.HouseID, p.Street1, p.Street2, p.District, p.Town, p.County, p.Postcode), '') AS Address,
+    c.Incident AS IncidentDate, c.`Open` AS OpenDate, c.Status, c.FeeEarnerID AS FE, p.Email AS EmailAddress,
+    NULLIF(CONCAT_WS(' ', dp.Forename, dp.Surname), '') AS OtherPartyName,
+    (SELECT cp.Ref FROM CasePersons cp WHERE cp.CaseID = c.ID AND cp.PersonID = d.DefendantID ORDER BY cp.ID LIMIT 1) AS OtherPartyRef,
+    c.BranchID, CAST(NULL AS CHAR(100)) AS Branch, c.UFN, k1.FieldValue AS KeyFieldValue1, k2.FieldValue AS KeyFieldValue2,
+    c.`Close` AS CloseDate, c.ReOpen AS ReopenDate
+  FROM Cases c
+    LEFT JOIN Persons p ON p.ID = c.ClientID
+    LEFT JOIN Insurance ic ON ic.ID = (SELECT MAX(i.ID) FROM Insurance i WHERE i.CaseID = c.ID AND i.InsuranceType = 'Client')
+    LEFT JOIN Orgs oc ON oc.ID = ic.InsuranceCompanyID
+    LEFT JOIN Insurance id ON id.ID = (SELECT MAX(i.ID) FROM Insurance i WHERE i.CaseID = c.ID AND i.InsuranceType = 'Defendant')
+    LEFT JOIN Orgs od ON od.ID = id.InsuranceCompanyID
+    LEFT JOIN CaseDefendants d ON d.CaseID = c.ID AND d.DefendantID =
+      (SELECT d2.DefendantID FROM CaseDefendants d2 WHERE d2.CaseID = c.ID ORDER BY d2.PrimaryDefendant DESC, d2.DefendantID LIMIT 1)
+    LEFT JOIN Persons dp ON dp.ID = d.DefendantID
+    LEFT JOIN DynamicFieldValues k1 ON k1.ID = (SELECT MIN(v.ID) FROM DynamicFieldValues v WHERE v.CaseID = c.ID AND v.FieldID = KeyFieldID1)
+    LEFT JOIN DynamicFieldValues k2 ON k2.ID = (SELECT MIN(v.ID) FROM DynamicFieldValues v WHERE v.CaseID = c.ID AND v.FieldID = KeyFieldID2)
+    LEFT JOIN CaseOrgs co ON CourtReference IS NOT NULL AND co.CaseID = c.ID AND co.Ref = CourtReference
+  WHERE (InventoryRef IS NULL OR CAST(c.ID AS CHAR) = TRIM(InventoryRef))
+    AND (MatterType IS NULL OR c.CaseType = MatterType)
+    AND (BranchID IS NULL OR CAST(c.BranchID AS CHAR) = BranchID)
+    AND (FeeEarnerID IS NULL OR c.FeeEarnerID = FeeEarnerID)
+    AND (ClientID IS NULL OR c.ClientID = ClientID)
+    AND (OpponentName IS NULL OR CONCAT_WS(' ', dp.Forename, dp.Surname) LIKE CONCAT('%', OpponentName, '%') OR od.Name LIKE CONCAT('%', OpponentName, '%'))
+    AND (SearchText IS NULL OR CONCAT_WS(' ', p.Forename, p.MiddleName, p.Surname, p.HouseID, p.Street1, p.Town, p.Postcode, p.Email,
+      c.AlternativeID, c.SecondaryID, c.OICReference, c.UFN, c.Description) LIKE CONCAT('%', SearchText, '%'))
+    AND (Status IS NULL OR c.Status = Status)
+    AND (ListType IS NULL OR (ListType = 'Open' AND c.Status <> 'CLOSED') OR (ListType = 'Closed' AND c.Status = 'CLOSED')
+      OR ListType NOT IN ('Open', 'Closed'))
+    AND (DocSearchText IS NULL OR EXISTS (SELECT 1 FROM CaseDocuments cd WHERE cd.CaseID = c.ID
+      AND CONCAT_WS(' ', cd.Title, cd.Description, cd.Filename) LIKE CONCAT('%', DocSearchText, '%')))
+    AND (PrefixOurRef IS NULL OR c.SecondaryID LIKE CONCAT(PrefixOurRef, '%'))
+    AND (StartDate IS NULL OR c.`Open` >= StartDate)
+    AND (EndDate IS NULL OR c.`Open` <= EndDate)
+    AND (IFNULL(KeyFieldID1, 0) = 0 OR KeyFieldValue1 IS NULL OR k1.FieldValue LIKE CONCAT('%', KeyFieldValue1, '%'))
+    AND (IFNULL(KeyFieldID2, 0) = 0 OR KeyFieldValue2 IS NULL OR k2.FieldValue LIKE CONCAT('%', KeyFieldValue2, '%'))
+    AND (CourtReference IS NULL OR co.ID IS NOT NULL)
+    AND (IFNULL(IncludeDeleted, 0) OR c.PendingDelete = 0)
+  ORDER BY c.ID DESC
+  LIMIT vMax;
+END//
+
+DELIMITER ;

@@ -11,13 +11,19 @@ INSERT IGNORE INTO Orgs (ID, Name, TypeOfOrganisation, Status, LastUpdatedTime, 
 VALUES ('O1', 'Our Firm', 'Company', 'Active', NOW(3), 'SYSTEM');
 
 -- System parameters (code 9000) read by FormSubs.readDBSettings; frmRegistry saves the rest.
+-- SystemTimeZoneID names the zone as this machine knows it (Mono on Linux has no "GMT Standard Time").
 INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue, IntValue, RealValue, TextValue, LastUpdatedTime, LastUpdatedUser) VALUES
+ (9000, 'CompanyName', '', 'Our Firm', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'MinutesPerUnit', '', 'Minutes per unit used to calculate fees', 6, NULL, NULL, NOW(3), 'SYSTEM'),
+ (9000, 'BCCEmailAddress', '', '', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'SystemSMTPServer', '', '', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'SystemSMTPServerPort', '', NULL, 25, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'SystemSMTPServerUseSSL', '', 'FALSE', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'SystemEmailUserName', '', '', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'SystemEmailPassword', '', '', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
+ (9000, 'UserSMTPServer', '', '', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
+ (9000, 'UserSMTPServerPort', '', NULL, 25, NULL, NULL, NOW(3), 'SYSTEM'),
+ (9000, 'UserSMTPServerUseSSL', '', 'FALSE', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'SMTPLoggingEnabled', '', 'FALSE', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'SMSProvider', '', 'None', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'CMSPathOpen', '', '/tmp/cmanager/Cases/Open', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
@@ -26,7 +32,7 @@ INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue, IntValue, RealValue, TextV
  (9000, 'SecureMailPath', '', '/tmp/cmanager/SecureMail', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'DefaultBranchID', '', NULL, 1, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'YourCompanyOrgID', '', 'O1', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
- (9000, 'SystemTimeZoneID', '', 'GMT Standard Time', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
+ (9000, 'SystemTimeZoneID', '', 'Europe/London', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'CaseDeletionApprovalRequired', '', 'FALSE', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'CaseDeletionPostponeMonths', '', NULL, 6, NULL, NULL, NOW(3), 'SYSTEM'),
  (9000, 'ContinueWithoutFolders', '', 'FALSE', NULL, NULL, NULL, NOW(3), 'SYSTEM'),
