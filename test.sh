@@ -4,8 +4,9 @@ set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build cManager.slnx -nologo -v:q
-# The database tests go through the SQL Server stand-in (stubs/SqlServer) in front of MariaDB.
+# The folders are the ones the seed names (code 9000 CMSPath*). The database tests go through the SQL Server stand-in (stubs/SqlServer) in front of MariaDB.
 database/run-db.sh reset
+mkdir -p /tmp/cmanager/System /tmp/cmanager/Cases/Open /tmp/cmanager/Cases/Closed /tmp/cmanager/SecureMail
 trap 'database/run-db.sh stop >/dev/null' EXIT
 runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 status=0; passed=0; failed=0
@@ -15,7 +16,7 @@ for proj in tests/*/*.*proj; do
   dll="$(dirname "$proj")/bin/Debug/net48/$name.dll"
   [ -n "${BUILD_SLOT:-}" ] && dll="/tmp/build/$BUILD_SLOT/$name/bin/Debug/net48/$name.dll"
   echo "== $name"
-  mono "$runner" "$dll" -noshadow | tee /tmp/xunit-$name.log || status=1
+  xvfb-run -a mono "$runner" "$dll" -noshadow | tee /tmp/xunit-$name.log || status=1
   line=$(grep -E "^ +$name +Total:" /tmp/xunit-$name.log | tail -1)
   total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); bad=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line")
   errs=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")

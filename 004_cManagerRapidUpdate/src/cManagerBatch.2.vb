@@ -166,7 +166,7 @@ Partial Public Class cManagerBatch
             Dim tmpStream As System.IO.Stream
             Dim myStreamReader As System.IO.StreamReader
 
-            newRequest = CType(System.Net.WebRequest.Create("https://www.downloads.example/cManager/InsurerIDList_" & pApiType.ToUpper & ".txt"), System.Net.HttpWebRequest)
+            newRequest = CType(System.Net.WebRequest.Create(My.Settings.InsurerListBaseURL & "InsurerIDList_" & pApiType.ToUpper & ".txt"), System.Net.HttpWebRequest)
             ' Timeout in milliseconds. 60000 is 60 seconds.
             newRequest.Timeout = 60000
             endresponse = CType(newRequest.GetResponse(), System.Net.HttpWebResponse)

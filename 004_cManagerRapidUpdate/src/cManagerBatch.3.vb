@@ -51,7 +51,7 @@ Partial Public Class cManagerBatch
 
         Try
 
-            Dim myHttpWebRequest As Net.HttpWebRequest = Net.WebRequest.Create("http://www.orglists.example/cManager/" & pOrgType & "List.txt")
+            Dim myHttpWebRequest As Net.HttpWebRequest = Net.WebRequest.Create(My.Settings.OrgListBaseURL & pOrgType & "List.txt")
             myHttpWebRequest.Timeout = 60000
             Dim myHttpWebResponse As Net.HttpWebResponse = myHttpWebRequest.GetResponse()
             Dim myStreamReader As New StreamReader(myHttpWebResponse.GetResponseStream())
@@ -243,7 +243,7 @@ Partial Public Class cManagerBatch
                 End If
                 thisCase = New SOLMELIN.Case
                 thisCase.ID = objCase.ID
-                thisCase.Read(gConn, "", gCMSPathOpen, gCMSPathClosed,, gRapidProcessVersion, gRapidProcessVersion_ELPL,, gContinueWithoutFolders,
+                thisCase.Read(gConn, "", gCMSPathOpen, gCMSPathClosed, False, gRapidProcessVersion, gRapidProcessVersion_ELPL, Nothing, gContinueWithoutFolders,
                     gAppVersionMajor & "." & gAppVersionMinor, gDeviceName, gIPAddress)
 
                 Dim strLockMessage As String = ""
@@ -269,7 +269,7 @@ Partial Public Class cManagerBatch
 
                     oic.GetMessagesForCase(gOIC_BaseURL, gOIC_AuthToken, thisCase.AlternativeID, pUser, thisCase)
 
-                    oic.OICCheckAndDownloadDocuments(gOIC_FileBaseURL, gOIC_AuthToken, txtStatus.Text, thisCase, thisCase.AlternativeID, pBatchUser:=pUser)
+                    oic.OICCheckAndDownloadDocuments(gOIC_FileBaseURL, gOIC_AuthToken, txtStatus.Text, thisCase, thisCase.AlternativeID, Nothing, pUser)
 
                     Dim getClaim As SOLMELIN.OIC.Responses.getClaimResponse = OICAPIObject.getClaim(gOIC_BaseURL, gOIC_AuthToken, thisCase.AlternativeID)
 
@@ -323,7 +323,7 @@ Partial Public Class cManagerBatch
         txtStatus.Text &= Date.Now.ToLongTimeString & "  Processing RTA Claims List...." & DateAndTime.Now.ToString & Environment.NewLine
         objPIPsearchClaimCriteria = New cManagerCommon.PIPWSWebReference.searchClaimCriteria
         rtnValue = oRapid.SearchClaims(pUser, objPIPsearchClaimCriteria)
-        If rtnValue.ResponseCode <> cManagerCommon.PIPWSWebReference.responseCode.success Then Throw New Exception(rtnValue.Message & " : " & rtnValue.ResponseString)
+        If rtnValue.ResponseCode <> cManagerCommon.PIPWSWebReference.responseCode.Ok Then Throw New Exception(rtnValue.Message & " : " & rtnValue.ResponseString)
         Dim pipClaims As cManagerCommon.PIPWSWebReference.claim() = rtnValue.ReturnData
         If pipClaims Is Nothing Then
             txtStatus.Text &= ".........." & "No RTA Claims Found on raPId System for Branch " & Environment.NewLine
@@ -337,7 +337,7 @@ Partial Public Class cManagerBatch
         objELPLsearchClaimCriteria = New cManagerCommon.ELPLWSWebReference.searchClaimCriteria
         rtnValue = oRapid.SearchClaims_ELPL(pUser, objELPLsearchClaimCriteria)
 
-        If rtnValue.ResponseCode <> cManagerCommon.PIPWSWebReference.responseCode.success Then Throw New Exception(rtnValue.Message & " : " & rtnValue.ResponseString)
+        If rtnValue.ResponseCode <> cManagerCommon.PIPWSWebReference.responseCode.Ok Then Throw New Exception(rtnValue.Message & " : " & rtnValue.ResponseString)
         Dim elplClaims As cManagerCommon.PIPWSWebReference.claim() = rtnValue.ReturnData
         If elplClaims Is Nothing Then
             txtStatus.Text &= ".........." & "No ELPL Claims Found on raPId System for Branch " & Environment.NewLine

@@ -76,9 +76,9 @@ Partial Public Class cManagerBatch
                     ' The per-user Try lets one user's failure be logged while the remaining users
                     ' are still processed.
                     Try
-                        ' A message counts for confirmation only if it already has a beA ID and a
-                        ' non-blank IDNumber. It is tied to the user through LastUpdatedUser.
-                        Dim beaOutgoing As List(Of beaMessage) = beAOutboxMessages.Where(Function(m) m.LastUpdatedUser = crtUser.ID AndAlso Not m.beAID = Guid.Empty AndAlso Not String.IsNullOrWhiteSpace(m.IDNumber)).ToList
+                        ' A message counts for confirmation only if it already has a beA message ID
+                        ' and a non-blank sender ID. It is tied to the user through LastUpdatedUser.
+                        Dim beaOutgoing As List(Of beaMessage) = beAOutboxMessages.Where(Function(m) m.LastUpdatedUser = crtUser.ID AndAlso Not String.IsNullOrEmpty(m.beAMessageID) AndAlso Not String.IsNullOrWhiteSpace(m.SenderID)).ToList
 
                         'bea Messages
                         If Not beaOutgoing Is Nothing AndAlso beaOutgoing.Count > 0 Then
@@ -138,10 +138,10 @@ Partial Public Class cManagerBatch
                     strUserID = crtUser.ID
 
                     Try
-                        ' Unsent messages are those with an empty beA ID whose IDNumber equals
-                        ' this user's SecureID. Messages with any other IDNumber are never sent
-                        ' under this user.
-                        Dim selOutboxMessagesToSend As List(Of beaMessage) = beAOutboxMessages.Where(Function(m) m.LastUpdatedUser = crtUser.ID AndAlso m.beAID = Guid.Empty AndAlso m.IDNumber = crtUser.SecureID).ToList
+                        ' Unsent messages are those with an empty beA message ID whose sender ID
+                        ' equals this user's SecureID. Messages with any other sender ID are never
+                        ' sent under this user.
+                        Dim selOutboxMessagesToSend As List(Of beaMessage) = beAOutboxMessages.Where(Function(m) m.LastUpdatedUser = crtUser.ID AndAlso String.IsNullOrEmpty(m.beAMessageID) AndAlso m.SenderID = crtUser.SecureID).ToList
 
                         If selOutboxMessagesToSend IsNot Nothing AndAlso selOutboxMessagesToSend.Count > 0 Then
                             txtStatus.Text += DateTime.Now.ToLongTimeString & " Sending beA message for user : " & crtUser.ID & Environment.NewLine

@@ -27,7 +27,7 @@ Partial Public Class cManagerBatch
         Countries.Add("england-and-wales")
 
         Dim CountryToProcess As String = "england-and-wales"
-        Dim apiUrl As String = "https://www.gov.uk/bank-holidays.json"
+        Dim apiUrl As String = My.Settings.BankHolidaysURL
 
         Try
             ' Fetch and parse JSON
@@ -181,7 +181,7 @@ Partial Public Class cManagerBatch
 
         Try
 
-            Dim xIV As Task(Of Invoices) = Task.Run(Function() thisXeroApi.GetInvoicesAsync(thisXeroAuthToken, gXeroTenantID, pifModifiedSince))
+            Dim xIV As Task(Of Invoices) = System.Threading.Tasks.Task.Run(Function() thisXeroApi.GetInvoicesAsync(thisXeroAuthToken, gXeroTenantID, pifModifiedSince))
             xIV.Wait()
             For Each lInvoice In xIV.Result._Invoices 'list of Invoices modified since last run
 
@@ -254,7 +254,7 @@ Partial Public Class cManagerBatch
         Try
 
             Dim XeroApi As New XeroAPI
-            Dim lXPay As Task(Of Payments) = Task.Run(Function() thisXeroApi.GetPaymentsAsync(thisXeroAuthToken, gXeroTenantID, pifModifiedSince))
+            Dim lXPay As Task(Of Payments) = System.Threading.Tasks.Task.Run(Function() thisXeroApi.GetPaymentsAsync(thisXeroAuthToken, gXeroTenantID, pifModifiedSince))
             lXPay.Wait()
             For Each lPayment In lXPay.Result._Payments
 
@@ -313,7 +313,7 @@ Partial Public Class cManagerBatch
             Try
                 ' Exceptions thrown inside Task.Run reach Wait wrapped in an AggregateException,
                 ' which is why the catch looks at InnerException for the ApiException.
-                Dim lXIV As Task(Of Invoices) = Task.Run(Function() thisXeroApi.GetInvoiceAsync(thisXeroAuthToken, gXeroTenantID, pInvoiceID))
+                Dim lXIV As Task(Of Invoices) = System.Threading.Tasks.Task.Run(Function() thisXeroApi.GetInvoiceAsync(thisXeroAuthToken, gXeroTenantID, pInvoiceID))
                 lXIV.Wait()
                 lXeroInvoice = lXIV.Result._Invoices(0)
 
