@@ -31,14 +31,37 @@ start_stand_ins() {
   local sql="mariadb --no-defaults -uroot --socket=${DB_DIR:-/tmp/cmanager-db}/mysqld.sock ${CASE_DB:-cmanager}"
   $sql -N -e "SELECT CharValue FROM Parms WHERE Code = 9000 AND ID IN ('CMSPathOpen', 'CMSPathClosed', 'CMSPathSystem', 'SecureMailPath') AND CharValue <> ''" \
     | while read -r d; do mkdir -p "$d"; done
+  # Point the jobs at the web-services stand-in: its token endpoints and Xero (the clients it holds
+  # are in stubs/WebServices/data.json); secrets are stored encrypted, as the settings dialog does.
+  local ws=http://127.0.0.1:${WS_PORT:-18480}
+  set_parm() {
+    $sql -e "SET @c = $1, @i = '$2', @v = '$3'; PREPARE s FROM 'REPLACE INTO Parms (Code, ID, SubID, CharValue, LastUpdatedTime, LastUpdatedUser) VALUES (?, ?, '''', ?, NOW(3), ''SYSTEM'')'; EXECUTE s USING @c, @i, @v"
+  }
+  set_parm 6 AUTHURL "$ws/claimsportal/oauth/token"
+  set_parm 6 CLIENTID "$(V=CMANAGER-CP-TEST enc)"
+  set_parm 6 CLIENTSECRET "$(V=cp-test-secret enc)"
+  set_parm 200019 AUTHURL "$ws/oic/oauth/token"
+  set_parm 200019 CLIENTID "$(V=CMANAGER-OIC-TEST enc)"
+  set_parm 200019 CLIENTSECRET "$(V=oic-test-secret enc)"
+  set_parm 200054 ClientID "$(V=CMANAGER-XERO-TEST enc)"
+  set_parm 200054 ClientSecret "$(V=xero-test-secret enc)"
+  $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (200054, 'Scope', '', ''), (200054, 'TenantID', '', ''), (200054, 'LastRun', '', ''), (200054, 'InvoicesACs', '', '200,310'), (200054, 'BankTransACs', '', '310,800')"
+  python3 - "$EXE.config" "$ws" <<'PY'
+import re, sys
+path, ws = sys.argv[1], sys.argv[2]
+text = re.sub(r'\s*<appSettings>.*?</appSettings>', '', open(path, encoding='utf-8-sig').read(), flags=re.S)
+app = ('\n  <appSettings>\n    <add key="XeroApiBaseURL" value="%s/xero/api.xro/2.0" />\n'
+       '    <add key="XeroIdentityURL" value="%s/xero/identity/connect/token" />\n  </appSettings>') % (ws, ws)
+open(path, 'w', encoding='utf-8').write(text.replace('</configSections>', '</configSections>' + app, 1))
+PY
 }
+enc() { csharp -r:"$BIN/NorteVo.dll" -e "print(NorteVo.TDES.EncryptString(System.Environment.GetEnvironmentVariable(\"V\")));" ; }
 start_stand_ins
 
 # --- company database entry ---------------------------------------------------------------------
 # Mono keeps My.Settings in ~/.local/share/<company>/<exe>_Url_<sha1 of the exe's file URL>/user.config.
 if [ -n "${CMANAGER_COMPANY:-}" ]; then
   IFS='|' read -r c_name c_server c_db c_user c_pwd <<<"$CMANAGER_COMPANY"
-  enc() { csharp -r:"$BIN/NorteVo.dll" -e "print(NorteVo.TDES.EncryptString(System.Environment.GetEnvironmentVariable(\"V\")));" ; }
   c_user=$(V=$c_user enc); c_pwd=$(V=$c_pwd enc)
   dir=${XDG_DATA_HOME:-$HOME/.local/share}/cManagerRapidUpdate/cManagerRapidUpdate.exe_Url_$(printf %s "file://$EXE" | sha1sum | cut -c1-40)
   mkdir -p "$dir"
@@ -47,6 +70,7 @@ if [ -n "${CMANAGER_COMPANY:-}" ]; then
 <configuration>
   <userSettings><cManagerRapidUpdate.My.MySettings>
   <setting name="UpgradeSettings" serializeAs="String"><value>False</value></setting>
+  <setting name="BankHolidaysURL" serializeAs="String"><value>http://127.0.0.1:${WS_PORT:-18480}/bank-holidays.json</value></setting>
   <setting name="CompanyDatabaseList" serializeAs="Xml">
     <value>
 <ArrayOfString xmlns:xsd="http://www.w3.org/2001/XMLSchema" xmlns:xsi="http://www.w3.org/2001/XMLSchema-instance">

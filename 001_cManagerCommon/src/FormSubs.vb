@@ -161,10 +161,11 @@ Public Module FormSubs
 
     ''' <summary>
     ''' Xero client-credentials token from code 200054 rows ClientID and ClientSecret (encrypted)
-    ''' and Scope.
+    ''' and Scope. Run on the thread pool: waiting for it on the form's own thread would deadlock.
     ''' </summary>
     Public Function GetXeroToken() As oAuth.tokenResponse
-        Return New oAuth.oAuthAPI().GetXeroTokenAsync(ParmChar(200054, "Scope"), ParmSecret(200054, "ClientID"), ParmSecret(200054, "ClientSecret")).Result
+        Dim lScope As String = ParmChar(200054, "Scope"), lClientID As String = ParmSecret(200054, "ClientID"), lClientSecret As String = ParmSecret(200054, "ClientSecret")
+        Return System.Threading.Tasks.Task.Run(Function() New oAuth.oAuthAPI().GetXeroTokenAsync(lScope, lClientID, lClientSecret)).Result
     End Function
 
     ''' <summary>
