@@ -834,7 +834,7 @@ BEGIN
     SELECT c.ID, c.FeeEarnerID, c.ClientID INTO OUTCaseID, FeeEarnerID, ClientID FROM Cases c
     WHERE c.AlternativeID LIKE CONCAT(AlternativeIDKey, '%') ORDER BY c.ID DESC LIMIT 1;
   END IF;
-  SET OUTCaseID = IFNULL(OUTCaseID, 0);
+  SET FeeEarnerID = IF(OUTCaseID IS NULL, 'NOTFOUND', FeeEarnerID), OUTCaseID = IFNULL(OUTCaseID, 0);
 END//
 
 DROP PROCEDURE IF EXISTS uspGetCaseIDFromAlternativeID//

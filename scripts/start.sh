@@ -40,9 +40,19 @@ start_stand_ins() {
   set_parm 6 AUTHURL "$ws/claimsportal/oauth/token"
   set_parm 6 CLIENTID "$(V=CMANAGER-CP-TEST enc)"
   set_parm 6 CLIENTSECRET "$(V=cp-test-secret enc)"
+  # Claims Portal REST base URL and API versions (stubs/WebServices/claimsportal.json); the REST path
+  # (9000 UseClaimsPortalAPIs) is the default unless a choice is saved.
+  set_parm 6 URL "$ws"
+  set_parm 6 APIVERSION_RTA 1
+  set_parm 6 APIVERSION_ELPL 1
+  $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (9000, 'UseClaimsPortalAPIs', '', 'TRUE')"
   set_parm 200019 AUTHURL "$ws/oic/oauth/token"
   set_parm 200019 CLIENTID "$(V=CMANAGER-OIC-TEST enc)"
   set_parm 200019 CLIENTSECRET "$(V=oic-test-secret enc)"
+  set_parm 200019 URL "$ws/oic"
+  set_parm 200019 FILEURL "$ws/oic-files"
+  # The OIC notifications poll starts from its saved stamp (code 200021 Notification): a day back on the first start.
+  $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (200021, 'Notification', '', DATE_FORMAT(NOW() - INTERVAL 1 DAY, '%Y%m%dT%H%i%s.000 GMT'))"
   set_parm 200054 ClientID "$(V=CMANAGER-XERO-TEST enc)"
   set_parm 200054 ClientSecret "$(V=xero-test-secret enc)"
   $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (200054, 'Scope', '', ''), (200054, 'TenantID', '', ''), (200054, 'LastRun', '', ''), (200054, 'InvoicesACs', '', '200,310'), (200054, 'BankTransACs', '', '310,800')"
@@ -71,6 +81,8 @@ if [ -n "${CMANAGER_COMPANY:-}" ]; then
   <userSettings><cManagerRapidUpdate.My.MySettings>
   <setting name="UpgradeSettings" serializeAs="String"><value>False</value></setting>
   <setting name="BankHolidaysURL" serializeAs="String"><value>http://127.0.0.1:${WS_PORT:-18480}/bank-holidays.json</value></setting>
+  <setting name="InsurerListBaseURL" serializeAs="String"><value>http://127.0.0.1:${WS_PORT:-18480}/lists/</value></setting>
+  <setting name="OrgListBaseURL" serializeAs="String"><value>http://127.0.0.1:${WS_PORT:-18480}/lists/</value></setting>
   <setting name="CompanyDatabaseList" serializeAs="Xml">
     <value>
 <ArrayOfString xmlns:xsd="http://www.w3.org/2001/XMLSchema" xmlns:xsi="http://www.w3.org/2001/XMLSchema-instance">

@@ -769,9 +769,9 @@ Public Class OIC
           ptxtStatus = ptxtStatus & System.DateTime.Now.ToLongTimeString & " Processing OIC Assignment: " & assignment.assignmentID & " Claim ID: " & assignment.claimID
           ' Assignments with blank instructions get no case lookup and no task.
           If Not String.IsNullOrWhiteSpace(assignment.instructions) Then
-            aCase.AlternativeID = assignment.claimID
-            ' aCase is reused for every item. Each lookup must set FeeEarnerID and ID afresh, with
-            ' "NOTFOUND" marking a claim that has no case.
+            aCase = New SOLMELIN.Case With {.AlternativeID = assignment.claimID}
+            ' A fresh case for every item: the lookup goes by ID once one is set. "NOTFOUND" marks
+            ' a claim that has no case.
             aCase.GetCaseFeeEarnerAndCaseID(cManagerSettings.gConn)
             If aCase.FeeEarnerID = "NOTFOUND" Then
               ptxtStatus = ptxtStatus & "..........Claim not found on cManager Database" & System.Environment.NewLine
@@ -875,7 +875,7 @@ Public Class OIC
           ' of the new start.
           Try
             ptxtStatus = ptxtStatus & System.DateTime.Now.ToLongTimeString & " Processing OIC Notification: " & notification.notificationType & " Claim ID: " & notification.claimID & System.Environment.NewLine
-            aCase.AlternativeID = notification.claimID
+            aCase = New SOLMELIN.Case With {.AlternativeID = notification.claimID}
             aCase.GetCaseFeeEarnerAndCaseID(cManagerSettings.gConn)
             If aCase.FeeEarnerID = "NOTFOUND" Then
               ptxtStatus = ptxtStatus & "..........Claim not found on cManager Database" & System.Environment.NewLine

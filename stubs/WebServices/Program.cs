@@ -6,6 +6,9 @@
 //   /xero/api.xro/2.0/...            Xero accounting API                            (Xero.cs)
 //   /claimsportal/oauth/token        Claims Portal REST token endpoint              (Tokens.cs)
 //   /oic/oauth/token                 OIC portal token endpoint                      (Tokens.cs)
+//   /oic/claims/api/..., /oic-files/claims/api/file/...  OIC portal API (oic.json) (Oic.cs)
+//   /lists/{name}.txt                insurer and organisation lists (lists.json)   (Lists.cs)
+//   /api/{rta|elpl}-static|-cr/v{n}/...  Claims Portal REST API (claimsportal.json) (ClaimsPortalRest.cs)
 // Answers come from the request and from what the stand-in holds: an in-memory store seeded from
 // data.json (--data <file>, default data.json beside the program); changes are kept in memory only.
 // Start: dotnet WebServicesStandIn.dll [--urls http://127.0.0.1:18480] [--data data.json] (or run.sh).
@@ -24,4 +27,7 @@ BankHolidays.Map(app);
 Bundesbank.Map(app, store);
 Xero.Map(app, store);
 Tokens.Map(app, store);
+Oic.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
+Lists.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
+ClaimsPortalRest.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
 app.Run();

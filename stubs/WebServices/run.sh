@@ -36,7 +36,7 @@ start() {
       || { cat "$WS_DIR/build.log" >&2; exit 1; }
   fi
   # Restart when it was started before the last build or with another seed file.
-  if running && { [ "$DLL" -nt "$WS_DIR/ws.pid" ] || [ "$WS_DATA" -nt "$WS_DIR/ws.pid" ]; }; then stop >/dev/null; fi
+  if running && { [ "$DLL" -nt "$WS_DIR/ws.pid" ] || [ -n "$(find "$HERE" -maxdepth 1 -name "*.json" -newer "$WS_DIR/ws.pid")" ]; }; then stop >/dev/null; fi
   if ! running; then
     setsid dotnet "$DLL" --urls "$URL" --data "$WS_DATA" >"$WS_DIR/ws.log" 2>&1 < /dev/null &
     echo $! >"$WS_DIR/ws.pid"

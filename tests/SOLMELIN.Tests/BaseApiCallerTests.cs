@@ -18,7 +18,7 @@ namespace SOLMELIN.Tests
                 var served = System.Threading.Tasks.Task.Run(() =>
                 {
                     var context = listener.GetContext();
-                    var body = Encoding.UTF8.GetBytes("{\"error\":\"claim locked\"}");
+                    var body = Encoding.UTF8.GetBytes("{\"code\":\"LOCKED\",\"description\":\"Claim locked\"}");
                     context.Response.StatusCode = 409;
                     context.Response.OutputStream.Write(body, 0, body.Length);
                     context.Response.Close();
@@ -29,7 +29,7 @@ namespace SOLMELIN.Tests
                 var ex = Assert.Throws<BaseAPICallerException>(() => caller.Post<object>("/api/rta-static/v1/claims/42/lock-claim"));
 
                 Assert.Equal(HttpStatusCode.Conflict, ex.StatusCode);
-                Assert.Equal("{\"error\":\"claim locked\"}", ex.ResponseBody);
+                Assert.Equal("(409)Claim locked", ex.Message);
                 Assert.Equal("Bearer tok|user1", served.Result);
             }
             finally

@@ -5,7 +5,9 @@ namespace SOLMELIN.baseAPI
 {
     /// <summary>
     /// Thrown by baseApiCaller when the service answers with an error status; carries the status
-    /// code and the response body the service sent.
+    /// code and the response body the service sent. The message is "(status)description", the
+    /// form the batch compares (e.g. "(404)Case not found for the given parameter ID - "), with the
+    /// whole body where it has no description.
     /// </summary>
     public class BaseAPICallerException : Exception
     {
@@ -13,10 +15,16 @@ namespace SOLMELIN.baseAPI
         public string ResponseBody { get; private set; }
 
         public BaseAPICallerException(HttpStatusCode statusCode, string responseBody)
-            : base((int)statusCode + " " + statusCode + ": " + responseBody)
+            : base("(" + (int)statusCode + ")" + Description(responseBody))
         {
             StatusCode = statusCode;
             ResponseBody = responseBody;
+        }
+
+        private static string Description(string responseBody)
+        {
+            try { return (string)Newtonsoft.Json.Linq.JObject.Parse(responseBody)["description"] ?? responseBody; }
+            catch (Exception) { return responseBody; }
         }
     }
 }
