@@ -55,6 +55,16 @@ start_stand_ins() {
   $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (200021, 'Notification', '', DATE_FORMAT(NOW() - INTERVAL 1 DAY, '%Y%m%dT%H%i%s.000 GMT'))"
   set_parm 200054 ClientID "$(V=CMANAGER-XERO-TEST enc)"
   set_parm 200054 ClientSecret "$(V=xero-test-secret enc)"
+  # Mail: an SMTP sink on loopback (Debian's python3-aiosmtpd) keeps what the program sends (error
+  # reports, fee-earner e-mails) as a maildir in /tmp/cmanager-mail.
+  local smtp_port=${SMTP_PORT:-8025}
+  if ! (exec 3<>"/dev/tcp/127.0.0.1/$smtp_port") 2>/dev/null; then
+    mkdir -p /tmp/cmanager-mail/tmp /tmp/cmanager-mail/new /tmp/cmanager-mail/cur
+    setsid /usr/bin/python3 -m aiosmtpd -n -l "127.0.0.1:$smtp_port" -c aiosmtpd.handlers.Mailbox /tmp/cmanager-mail >/dev/null 2>&1 &
+  fi
+  set_parm 9000 SystemSMTPServer "$(V=127.0.0.1 enc)"
+  set_parm 9000 SystemEmailUserName "$(V=cmanager@localhost enc)"
+  $sql -e "SET @p = $smtp_port; PREPARE s FROM 'UPDATE Parms SET IntValue = ? WHERE Code = 9000 AND ID = ''SystemSMTPServerPort'''; EXECUTE s USING @p"
   $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (200054, 'Scope', '', ''), (200054, 'TenantID', '', ''), (200054, 'LastRun', '', ''), (200054, 'InvoicesACs', '', '200,310'), (200054, 'BankTransACs', '', '310,800')"
   python3 - "$EXE.config" "$ws" <<'PY'
 import re, sys
