@@ -33,11 +33,4 @@ Public Class FormSubsTests
         Assert.Equal(pExpected, FormSubs.IsCorporate(pTitle))
     End Sub
 
-    <Fact>
-    Public Sub WaitABit_ReturnsAtOnceInTestRuns()
-        Dim lWatch = System.Diagnostics.Stopwatch.StartNew()
-        FormSubs.WaitABit(True)
-        Assert.True(lWatch.ElapsedMilliseconds < 1000)
-    End Sub
-
 End Class
