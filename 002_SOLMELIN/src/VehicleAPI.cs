@@ -113,7 +113,7 @@ namespace SOLMELIN
 
             // The registration and key go into the query string unescaped, so characters such as
             // '&' or spaces would change the request.
-            string url = string.Format("https://uk1.ukvehicledata.co.uk/api/datapackage/{0}?v=2&api_nullitems=1&key_vrm={1}&auth_apikey={2}", "VehicleData", pVRN, pAPIKey);
+            string url = string.Format((System.Configuration.ConfigurationManager.AppSettings["UKVDBaseURL"] ?? "https://uk1.ukvehicledata.co.uk") + "/api/datapackage/{0}?v=2&api_nullitems=1&key_vrm={1}&auth_apikey={2}", "VehicleData", pVRN, pAPIKey);
             var request = System.Net.WebRequest.Create(url);
             
             // GetResponse throws WebException on an HTTP error status, before any JSON is read.
@@ -182,7 +182,7 @@ namespace SOLMELIN
             System.Globalization.CultureInfo cultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture;
             System.Globalization.TextInfo textInfo = cultureInfo.TextInfo;
 
-            string url = string.Format("https://uk1.ukvehicledata.co.uk/api/datapackage/{0}?v=2&api_nullitems=1&key_vrm={1}&auth_apikey={2}", "VehicleDataIRL", pVRN, pAPIKey);
+            string url = string.Format((System.Configuration.ConfigurationManager.AppSettings["UKVDBaseURL"] ?? "https://uk1.ukvehicledata.co.uk") + "/api/datapackage/{0}?v=2&api_nullitems=1&key_vrm={1}&auth_apikey={2}", "VehicleDataIRL", pVRN, pAPIKey);
             var request = System.Net.WebRequest.Create(url);
 
             var response = (HttpWebResponse)request.GetResponse();
@@ -238,7 +238,7 @@ namespace SOLMELIN
             {
                 var reqDVLA = new DVLARequest();
                 reqDVLA.registrationNumber = pVRN;
-                var baseApi = new baseAPI.baseApiCaller("https://driver-vehicle-licensing.api.gov.uk", null, pAPIKey, null, null);
+                var baseApi = new baseAPI.baseApiCaller(System.Configuration.ConfigurationManager.AppSettings["DVLABaseURL"] ?? "https://driver-vehicle-licensing.api.gov.uk", null, pAPIKey, null, null);
                 var resDVLA = baseApi.Post<DVLA>("/vehicle-enquiry/v1/vehicles", reqDVLA, false);
 
                 vd.vrn = resDVLA.registrationNumber;

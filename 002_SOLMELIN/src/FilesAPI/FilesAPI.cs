@@ -67,14 +67,14 @@ namespace SOLMELIN.FilesAPI
             }
         }
         /// <summary>
-        /// The uri argument is overwritten before use, so every upload goes to the fixed endpoint.
+        /// The uri argument is overwritten before use, so every upload goes to the FilesAPIURL setting's endpoint.
         /// Returns false only when the token is empty; every other failure throws.
         /// </summary>
         public Boolean UploadFile(String auth_uri, String username, String password, String uri, Stream stream, String fileName, String fileType, String subFolder)
         {
             try
             {
-                uri = "https://dev.files.api.example/api/v1/Files";
+                uri = System.Configuration.ConfigurationManager.AppSettings["FilesAPIURL"] ?? "https://dev.files.api.example/api/v1/Files";
                 String token = GetToken(auth_uri, username, password);
 
                 if (string.IsNullOrEmpty(token))

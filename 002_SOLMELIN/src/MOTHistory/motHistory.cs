@@ -25,7 +25,7 @@ namespace SOLMELIN.MOTHistory
         public motHistoryResponse getMOTHistory(string pDVSAMOTAccessToken, string vrn)
         {
             //M1 Prod Value
-            string baseURL = @"https://history.mot.api.gov.uk/";
+            string baseURL = System.Configuration.ConfigurationManager.AppSettings["MOTHistoryBaseURL"] ?? @"https://history.mot.api.gov.uk/";
 
             try
             {

@@ -201,13 +201,14 @@ namespace SOLMELIN.oAuth
 
         /// <summary>
         /// Client-credentials token for the test authority. Only the secret comes from the caller;
-        /// the scope, token endpoint and client id are fixed here.
+        /// the scope and client id are fixed here, the token endpoint is
+        /// the DVSATokenURL setting.
         /// </summary>
         public tokenResponse GetDVSAToken(string client_secret)
         {
             //Always hard coded
             string scope = "https://tapi.dvsa.gov.uk/.default";
-            string auth_uri = "https://login.microsoftonline.com/a455b827-244f-4c97-b5b4-ce5d13b4d00c/oauth2/v2.0/token";
+            string auth_uri = System.Configuration.ConfigurationManager.AppSettings["DVSATokenURL"] ?? "https://login.microsoftonline.com/a455b827-244f-4c97-b5b4-ce5d13b4d00c/oauth2/v2.0/token";
             string client_id = "YOUR_DVSA_CLIENT_ID";
 
             try
