@@ -17,6 +17,8 @@ SLOT=${BUILD_SLOT:-start}
 BIN=/tmp/build/$SLOT/cManagerRapidUpdate/bin/Debug/net48
 EXE=$BIN/cManagerRapidUpdate.exe
 export MONO_IOMAP=all
+# bEA.SignCmsOpenSSL runs "cmd.exe /c openssl.exe ...": stubs/WindowsShell/cmd.exe stands in for the Windows shell.
+export PATH="$ROOT/stubs/WindowsShell:$PATH"
 
 (cd "$ROOT" && BUILD_SLOT=$SLOT dotnet build 004_cManagerRapidUpdate/src/cManagerRapidUpdate.vbproj -nologo -v q >/tmp/cmanager-start-build.log 2>&1) \
   || { cat /tmp/cmanager-start-build.log >&2; exit 1; }
@@ -45,6 +47,8 @@ start_stand_ins() {
   set_parm 6 URL "$ws"
   set_parm 6 APIVERSION_RTA 1
   set_parm 6 APIVERSION_ELPL 1
+  set_parm 6 URL_A2A "$ws/claimsportal/soap/pip"
+  set_parm 6 URL_ELPL "$ws/claimsportal/soap/elpl"
   $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (9000, 'UseClaimsPortalAPIs', '', 'TRUE')"
   set_parm 200019 AUTHURL "$ws/oic/oauth/token"
   set_parm 200019 CLIENTID "$(V=CMANAGER-OIC-TEST enc)"
@@ -55,6 +59,13 @@ start_stand_ins() {
   $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (200021, 'Notification', '', DATE_FORMAT(NOW() - INTERVAL 1 DAY, '%Y%m%dT%H%i%s.000 GMT'))"
   set_parm 200054 ClientID "$(V=CMANAGER-XERO-TEST enc)"
   set_parm 200054 ClientSecret "$(V=xero-test-secret enc)"
+  # beA gateway (stubs/WebServices/Bea.cs, bea.json) and its test user BEATEST: the held postbox's SecureID and,
+  # as Users.Certificate, the test key and certificate (bea-test-user.pem, test data) as PKCS#12 without password.
+  set_parm 19 URL "$ws/bea/"
+  set_parm 19 BEXIDENT "$(V=CMANAGER-BEA-TEST enc)"
+  set_parm 19 UNC ""   # drive-letter mapping of outbox attachment paths: none here
+  local p12; p12=$(openssl pkcs12 -export -in "$ROOT/stubs/WebServices/bea-test-user.pem" -passout pass: -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1 | base64 -w0)
+  $sql -e "SET @c = FROM_BASE64('$p12'), @i = 'BEATEST', @s = 'DE.BRAK.TEST.1001'; PREPARE s FROM 'INSERT IGNORE INTO Users (ID, Surname, Forename, FeeEarner, Revoked, SecureID, Certificate, LastUpdatedTime, LastUpdatedUser) VALUES (?, ''Anwalt'', ''Test'', ''Y'', ''N'', ?, ?, NOW(3), ''SYSTEM'')'; EXECUTE s USING @i, @s, @c"
   # Mail: an SMTP sink on loopback (Debian's python3-aiosmtpd) keeps what the program sends (error
   # reports, fee-earner e-mails) as a maildir in /tmp/cmanager-mail.
   local smtp_port=${SMTP_PORT:-8025}

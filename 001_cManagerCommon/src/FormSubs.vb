@@ -76,6 +76,13 @@ Public Module FormSubs
             gRapidURL_a2a = ParmChar(6, "URL_A2A", "")
             gRapidURL_elpl = ParmChar(6, "URL_ELPL", "")
             gRapidBranchPath = ParmChar(6, "BranchPath")
+            ' The A2A login, user|||||password\\\\\asUser, as RapidClass's GetToken reloads it.
+            Dim lRapidUser As String = ParmChar(6, "RAPIDUSER", "")
+            If lRapidUser.Contains("|||||") AndAlso lRapidUser.Contains("\\\\\") Then
+                gRapidUserID = lRapidUser.Substring(0, lRapidUser.IndexOf("|||||"))
+                gRapidPassword = lRapidUser.Substring(lRapidUser.IndexOf("|||||") + 5, lRapidUser.IndexOf("\\\\\") - gRapidUserID.Length - 5)
+                gRapidDefaultAsUser = lRapidUser.Substring(lRapidUser.IndexOf("\\\\\") + 5)
+            End If
             gRapidProcessVersion = ParmReal(6, "ProcVer")
             gRapidProcessVersion_ELPL = ParmReal(6, "ProcVer_ELPL")
             gRapid_InsurerListVersion_RTA = ParmChar(6, "InsurerListVersion_RTA")

@@ -39,10 +39,18 @@ static class ClaimsPortalRest
 
     static DateTime? Date(JsonNode n) => n != null && DateTime.TryParse((string)n, out var d) ? d : null;
 
-    public static void Map(WebApplication app, string dataDir)
+    static JsonObject held;
+
+    /// <summary>The held portal (claimsportal.json in dataDir), shared with the SOAP services; lock it to use it.</summary>
+    public static JsonObject Store(string dataDir)
     {
         string dataFile = Path.Combine(dataDir, "claimsportal.json");
-        var store = File.Exists(dataFile) ? JsonNode.Parse(File.ReadAllText(dataFile)).AsObject() : new JsonObject();
+        return held ??= File.Exists(dataFile) ? JsonNode.Parse(File.ReadAllText(dataFile)).AsObject() : new JsonObject();
+    }
+
+    public static void Map(WebApplication app, string dataDir)
+    {
+        var store = Store(dataDir);
 
         JsonObject Section(string type) => store[type] as JsonObject;
         JsonArray List(JsonObject section, string name) => (section[name] ??= new JsonArray()).AsArray();

@@ -9,6 +9,8 @@
 //   /oic/claims/api/..., /oic-files/claims/api/file/...  OIC portal API (oic.json) (Oic.cs)
 //   /lists/{name}.txt                insurer and organisation lists (lists.json)   (Lists.cs)
 //   /api/{rta|elpl}-static|-cr/v{n}/...  Claims Portal REST API (claimsportal.json) (ClaimsPortalRest.cs)
+//   /claimsportal/soap/{pip|elpl}    Claims Portal A2A SOAP services (claimsportal.json) (ClaimsPortalSoap.cs)
+//   /bea/{bex_|bea_ endpoint}        beA gateway (bea.json, bea-test-user.pem)        (Bea.cs)
 // Answers come from the request and from what the stand-in holds: an in-memory store seeded from
 // data.json (--data <file>, default data.json beside the program); changes are kept in memory only.
 // Start: dotnet WebServicesStandIn.dll [--urls http://127.0.0.1:18480] [--data data.json] (or run.sh).
@@ -30,4 +32,6 @@ Tokens.Map(app, store);
 Oic.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
 Lists.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
 ClaimsPortalRest.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
+ClaimsPortalSoap.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
+Bea.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
 app.Run();
