@@ -130,6 +130,8 @@ BEGIN
   UPDATE beaMessages m SET m.LockUser = NULL WHERE m.ID = ID;
 END//
 
+-- Sent and Failed keep LastUpdatedUser: the outbox job (004 cManagerBatch.7) confirms and resends a user's
+-- messages picked by LastUpdatedUser = that user, while these are called with the batch's name ("BatchUser").
 DROP PROCEDURE IF EXISTS uspMarkbeaMessageAsSent//
 CREATE PROCEDURE uspMarkbeaMessageAsSent(
   `ID` INT,
@@ -137,7 +139,7 @@ CREATE PROCEDURE uspMarkbeaMessageAsSent(
   `beAMessageID` VARCHAR(20))
 BEGIN
   UPDATE beaMessages m SET m.Status = 'Sending', m.beAMessageID = beAMessageID, m.SendDateTime = NOW(3), m.StatusMessage = NULL,
-    m.LastUpdatedTime = NOW(3), m.LastUpdatedUser = UserID
+    m.LastUpdatedTime = NOW(3)
   WHERE m.ID = ID;
 END//
 
@@ -160,7 +162,7 @@ CREATE PROCEDURE uspMarkbeaMessageAsFailed(
   `UserID` VARCHAR(50))
 BEGIN
   UPDATE beaMessages m SET m.Status = 'Failed', m.StatusMessage = StatusMessage, m.RetryCount = IFNULL(RetryCount, 0), m.LockUser = NULL,
-    m.LastUpdatedTime = NOW(3), m.LastUpdatedUser = UserID
+    m.LastUpdatedTime = NOW(3)
   WHERE m.ID = ID;
 END//
 

@@ -2,7 +2,7 @@
 // POST {gbeA_BaseURL = parameter row 19 URL = /bea/}<endpoint>, header bex-ident (row 19 BEXIDENT), form
 // field j = Base64 of the JSON request; answers are JSON with status 200, a refused call says why in "error".
 //   bex_version                    {}
-//   bex_login_step1 {thumbprint}   -> tokenPAOS, challengeVal (a UUID), challengeValidation (Base64 bytes)
+//   bex_login_step1 {thumbprint}   -> tokenPAOS, challengeVal (a UUID), challengeValidation (Base64 of a random text)
 //   bex_login_step2 {tokenPAOS,userCert,challengeSigned,validationSigned}: both challenges CMS-signed (detached)
 //                                  by the postbox's registered certificate -> safeId, sessionKey and validationKey
 //                                  (RSA-OAEP-SHA1 for that certificate, Base64), tokenValidation
@@ -83,7 +83,8 @@ static class Bea
         var directory = (bea["directory"] ??= new JsonArray()).AsArray();
         var certs = postboxes.ToDictionary(p => (string)p["postboxSafeId"],
             p => X509Certificate2.CreateFromPem(File.ReadAllText(Path.Combine(seedDir, (string)p["certificateFile"]))));
-        int nextId = messages.Select(m => int.TryParse((string)m["messageId"], out int n) ? n : 0).DefaultIfEmpty(90000000).Max() + 1;
+        // New message IDs follow the clock, so that IDs given out before a restart (kept in the case database) are not given again.
+        long nextId = Math.Max(messages.Select(m => long.TryParse((string)m["messageId"], out long n) ? n : 0).DefaultIfEmpty(0).Max() + 1, DateTimeOffset.UtcNow.ToUnixTimeSeconds());
 
         JsonObject Postbox(string safeId) => postboxes.FirstOrDefault(p => (string)p["postboxSafeId"] == safeId)?.AsObject();
         JsonObject FolderOwner(string folderId) => postboxes.FirstOrDefault(p => p["folder"].AsArray().Any(f => (string)f["id"] == folderId))?.AsObject();
