@@ -7,7 +7,10 @@ dotnet build cManager.slnx -nologo -v:q
 # The folders are the ones the seed names (code 9000 CMSPath*). The database tests go through the SQL Server stand-in (stubs/SqlServer) in front of MariaDB.
 database/run-db.sh reset
 mkdir -p /tmp/cmanager/System /tmp/cmanager/Cases/Open /tmp/cmanager/Cases/Closed /tmp/cmanager/SecureMail
-trap 'database/run-db.sh stop >/dev/null' EXIT
+# The jobs' web services (stubs/WebServices, restarted: fresh like the data) and, for beA's login signing, the Windows shell stand-in.
+trap 'stubs/WebServices/run.sh stop >/dev/null; database/run-db.sh stop >/dev/null' EXIT
+stubs/WebServices/run.sh stop >/dev/null; stubs/WebServices/run.sh start
+export PATH="$PWD/stubs/WindowsShell:$PATH"
 runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 status=0; passed=0; failed=0
 for proj in tests/*/*.*proj; do

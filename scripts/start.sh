@@ -76,7 +76,7 @@ start_stand_ins() {
   set_parm 9000 SystemSMTPServer "$(V=127.0.0.1 enc)"
   set_parm 9000 SystemEmailUserName "$(V=cmanager@localhost enc)"
   $sql -e "SET @p = $smtp_port; PREPARE s FROM 'UPDATE Parms SET IntValue = ? WHERE Code = 9000 AND ID = ''SystemSMTPServerPort'''; EXECUTE s USING @p"
-  $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (200054, 'Scope', '', ''), (200054, 'TenantID', '', ''), (200054, 'LastRun', '', ''), (200054, 'InvoicesACs', '', '200,310'), (200054, 'BankTransACs', '', '310,800')"
+  $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (200054, 'Scope', '', ''), (200054, 'TenantID', '', ''), (200054, 'LastRun', '1', ''), (200054, 'InvoicesACs', '', '200,310'), (200054, 'BankTransACs', '', '310,800')"
   python3 - "$EXE.config" "$ws" <<'PY'
 import re, sys
 path, ws = sys.argv[1], sys.argv[2]
