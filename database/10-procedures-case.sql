@@ -497,8 +497,6 @@ CREATE PROCEDURE uspRetrieveCase(
   `DeviceName` VARCHAR(250),
   `IPAddress` VARCHAR(50))
 BEGIN
-  DECLARE vLinked INT;
-  DECLARE vRates INT;
   IF CompleteExpireTasksOnOpen THEN
     UPDATE Tasks t SET t.Status = 'C', t.CompletedDate = NOW(3), t.CompletedUserID = UserID
     WHERE t.CaseID = CaseID AND t.ExpireOnOpen = 1 AND t.Status <> 'C' AND t.Deleted = 0;
@@ -511,11 +509,9 @@ BEGIN
   SELECT h.CaseID, h.ClientID, h.HospitalID, h.ContactID, h.Ref, h.DaysDetained
   FROM CaseHospitals h JOIN Cases c ON c.ID = h.CaseID AND c.ClientID = h.ClientID WHERE h.CaseID = CaseID;
   SELECT p.ID FROM ClaimPacks p WHERE p.CaseID = CaseID AND p.PackType = 'ISP' ORDER BY p.ID;
-  SELECT COUNT(*) INTO vLinked FROM LinkedCases l
+  SELECT COUNT(*) AS LinkedCaseCount FROM LinkedCases l
   WHERE l.GroupID IN (SELECT g.GroupID FROM LinkedCases g WHERE g.CaseID = CaseID) AND l.CaseID <> CaseID;
-  SELECT vLinked AS LinkedCaseCount;
-  SELECT COUNT(*) INTO vRates FROM CaseChargingRates r WHERE r.CaseID = CaseID;
-  SELECT vRates AS CaseChargingRateCount;
+  SELECT COUNT(*) AS CaseChargingRateCount FROM CaseChargingRates r WHERE r.CaseID = CaseID;
   SELECT t.ID, t.Tag FROM CaseTags t WHERE t.CaseID = CaseID ORDER BY t.Tag;
 END//
 

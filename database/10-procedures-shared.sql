@@ -1,5 +1,5 @@
--- Procedures of the SOLMELIN classes the first commit lacked (Parm, Org, ThirdParty, Utilities) and of
--- 001 FormSubs, as listed in database/PROCEDURES.md.
+-- Procedures of the SOLMELIN classes the first commit lacked (Parm, Org, ThirdParty, Insurance, settlement packs,
+-- Utilities) and of 001 FormSubs.
 DELIMITER //
 
 -- Parameters (Parm) -------------------------------------------------------------------------
@@ -219,10 +219,6 @@ BEGIN
   UPDATE InsightUsers u SET u.TempPassword = TempPassword WHERE u.ID = UserID;
 END//
 
-DELIMITER ;
-
-DELIMITER //
-
 -- Insurance (class Insurance) ---------------------------------------------------------------
 DROP PROCEDURE IF EXISTS uspGetDefendantInsurance//
 CREATE PROCEDURE uspGetDefendantInsurance(`CaseID` INT, `PersonID` VARCHAR(10))
@@ -249,10 +245,6 @@ BEGIN
     i.Cover = Cover, i.PolicyType = PolicyType, i.LevelOfCover = LevelOfCover, i.LastUpdatedTime = NOW(3), i.LastUpdatedUser = UserID
   WHERE i.ID = OutID;
 END//
-
-DELIMITER ;
-
-DELIMITER //
 
 -- Settlement packs (classes SettlementPack, InterimSettlementPack) ----------------------------
 -- The update procedures save the pack row and clear its loss (and, for S2, disbursement) rows;

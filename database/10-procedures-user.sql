@@ -226,11 +226,8 @@ DROP PROCEDURE IF EXISTS uspGetBeaUserPendMessageCount//
 CREATE PROCEDURE uspGetBeaUserPendMessageCount(
   `UserID` VARCHAR(50))
 BEGIN
-  CREATE OR REPLACE TEMPORARY TABLE tmpPend (Cnt INT, UserID VARCHAR(50), DueDate DATETIME(3));
-  INSERT INTO tmpPend SELECT COUNT(*), UserID, MIN(IFNULL(m.DueDate, m.LastUpdatedTime))
+  SELECT COUNT(*) AS Cnt, UserID, MIN(IFNULL(m.DueDate, m.LastUpdatedTime)) AS DueDate
   FROM beaMessages m WHERE m.Status = 'PendApprov' AND m.UserID = UserID HAVING COUNT(*) > 0;
-  SELECT t.Cnt, t.UserID, t.DueDate FROM tmpPend t;
-  DROP TEMPORARY TABLE tmpPend;
 END//
 
 DROP PROCEDURE IF EXISTS uspUpdateResource//

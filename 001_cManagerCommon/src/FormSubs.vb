@@ -114,39 +114,31 @@ Public Module FormSubs
     End Function
 
     Private Function ParmChar(pCode As Integer, pID As String, Optional pDefault As String = Nothing) As String
-        Dim lParm As Parm = FindParm(pCode, pID)
-        If lParm Is Nothing OrElse String.IsNullOrEmpty(lParm.CharValue) Then Return pDefault
-        Return lParm.CharValue
+        Dim lValue As String = FindParm(pCode, pID)?.CharValue
+        Return If(String.IsNullOrEmpty(lValue), pDefault, lValue)
     End Function
 
     Private Function ParmSecret(pCode As Integer, pID As String) As String
         Dim lValue As String = ParmChar(pCode, pID)
-        If String.IsNullOrEmpty(lValue) Then Return lValue
-        Return TDES.DecryptString(lValue)
+        Return If(String.IsNullOrEmpty(lValue), lValue, TDES.DecryptString(lValue))
     End Function
 
     Private Function ParmTextSecret(pCode As Integer, pID As String) As String
-        Dim lParm As Parm = FindParm(pCode, pID)
-        If lParm Is Nothing OrElse String.IsNullOrEmpty(lParm.TextValue) Then Return Nothing
-        Return TDES.DecryptString(lParm.TextValue)
+        Dim lValue As String = FindParm(pCode, pID)?.TextValue
+        Return If(String.IsNullOrEmpty(lValue), Nothing, TDES.DecryptString(lValue))
     End Function
 
     Private Function ParmFlag(pCode As Integer, pID As String, pDefault As Boolean) As Boolean
         Dim lValue As String = ParmChar(pCode, pID)
-        If lValue Is Nothing Then Return pDefault
-        Return lValue.Trim.Equals("TRUE", StringComparison.OrdinalIgnoreCase)
+        Return If(lValue Is Nothing, pDefault, lValue.Trim.Equals("TRUE", StringComparison.OrdinalIgnoreCase))
     End Function
 
     Private Function ParmInt(pCode As Integer, pID As String, pDefault As Integer) As Integer
-        Dim lParm As Parm = FindParm(pCode, pID)
-        If lParm Is Nothing Then Return pDefault
-        Return lParm.IntValue
+        Return If(FindParm(pCode, pID)?.IntValue, pDefault)
     End Function
 
     Private Function ParmReal(pCode As Integer, pID As String) As Decimal
-        Dim lParm As Parm = FindParm(pCode, pID)
-        If lParm Is Nothing Then Return 0
-        Return CDec(lParm.RealValue)
+        Return CDec(If(FindParm(pCode, pID)?.RealValue, 0))
     End Function
 
     ''' <summary>

@@ -31,8 +31,6 @@ namespace SOLMELIN
                 conn.Open();
                 using (SqlDataReader dr = cmd.ExecuteReader())
                     dt.Load(dr);
-                // The parameters belong to the caller's list; free them for reuse.
-                cmd.Parameters.Clear();
             }
             return dt;
         }

@@ -21,13 +21,7 @@ namespace NorteVo
             string smtpServer = null, int smtpServerPort = 25, bool smtpUseSSL = false, string smtpUserName = null, string smtpPassword = null)
         {
             string report = BuildReport(ex, pInfo, pUserID, pAppName, pAppVersion, pCompanyName);
-            try
-            {
-                Trace.WriteLine(report);
-            }
-            catch (Exception)
-            {
-            }
+            Trace.WriteLine(report);
 
             if (pShowMessage)
             {
@@ -48,7 +42,7 @@ namespace NorteVo
                 }
                 catch (Exception mailEx)
                 {
-                    try { Trace.WriteLine("Error report not mailed: " + mailEx.Message); } catch (Exception) { }
+                    Trace.WriteLine("Error report not mailed: " + mailEx.Message);
                 }
             }
         }

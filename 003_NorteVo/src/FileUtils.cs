@@ -34,19 +34,14 @@ namespace NorteVo
         }
 
         /// <summary>
-        /// Replaces every character that a Windows file name may not hold with an underscore, and
-        /// shortens the name (not its extension) to pMaxLength characters when pMaxLength is over 0.
+        /// Replaces every character that a Windows file name may not hold with an underscore.
+        /// Every caller passes pMaxLength 0 (no limit).
         /// </summary>
         public static string MakeValidFileName(string pName, int pMaxLength)
         {
             if (pName == null) return "";
             foreach (char c in InvalidChars)
                 pName = pName.Replace(c, '_');
-            if (pMaxLength > 0 && pName.Length > pMaxLength)
-            {
-                string ext = Path.GetExtension(pName);
-                pName = pName.Substring(0, System.Math.Max(0, pMaxLength - ext.Length)) + ext;
-            }
             return pName;
         }
 

@@ -1,6 +1,5 @@
 using System;
 using System.Data.SqlClient;
-using System.IO;
 using System.Management;
 
 namespace NorteVo
@@ -8,23 +7,11 @@ namespace NorteVo
     public static class Utils
     {
         /// <summary>
-        /// Reads a binary column in chunks and returns its bytes.
+        /// The bytes of a binary column.
         /// </summary>
         public static byte[] GetBytesFromSQLReader(SqlDataReader pReader, int pColumn)
         {
-            const int chunk = 8192;
-            byte[] buffer = new byte[chunk];
-            long offset = 0;
-            long read;
-            using (var ms = new MemoryStream())
-            {
-                while ((read = pReader.GetBytes(pColumn, offset, buffer, 0, chunk)) > 0)
-                {
-                    ms.Write(buffer, 0, (int)read);
-                    offset += read;
-                }
-                return ms.ToArray();
-            }
+            return pReader.GetSqlBinary(pColumn).Value;
         }
 
         /// <summary>

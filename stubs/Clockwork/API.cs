@@ -31,8 +31,7 @@ namespace Clockwork
             var sent = new XElement("SMS", new XElement("To", sms.To), new XElement("Content", sms.Message));
             if (!string.IsNullOrEmpty(From)) sent.Add(new XElement("From", From));
             XElement resp = Post("xml/send", new XElement("Message", new XElement("Key", _key), sent)).Element("SMS_Resp");
-            var result = new SMSResult { SMS = sms };
-            if (resp == null) throw new Exception("Invalid response from the SMS service.");
+            var result = new SMSResult();
             string errNo = (string)resp.Element("ErrNo");
             if (string.IsNullOrEmpty(errNo))
             {
@@ -75,7 +74,6 @@ namespace Clockwork
 
     public class SMSResult
     {
-        public SMS SMS { get; set; }
         public bool Success { get; set; }
         public string ID { get; set; }
         public int ErrorCode { get; set; }

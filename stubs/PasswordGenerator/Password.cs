@@ -10,7 +10,7 @@ namespace PasswordGenerator
     public class Password
     {
         private readonly List<string> _sets = new List<string>();
-        private int _length = 16;
+        private int _length;
 
         public Password IncludeLowercase() { _sets.Add("abcdefghijklmnopqrstuvwxyz"); return this; }
 
@@ -24,8 +24,6 @@ namespace PasswordGenerator
 
         public string Next()
         {
-            if (_sets.Count == 0) IncludeLowercase();
-            if (_length < _sets.Count) throw new ArgumentException("Length is shorter than the number of character sets.");
             string all = string.Concat(_sets);
             var chars = new List<char>();
             using (var rng = new RNGCryptoServiceProvider())

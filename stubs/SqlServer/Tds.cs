@@ -13,27 +13,16 @@ namespace SqlServerStandIn;
 sealed class TdsType
 {
     public byte Type; public int Len; public byte Prec, Scale; public byte[] Collation;
-    public List<(string Name, TdsType Type, bool Default)> Columns;
+    public List<TdsType> Columns;
 
     public static readonly byte[] DefaultCollation = { 0x09, 0x04, 0xD0, 0x00, 0x34 }; // SQL_Latin1_General_CP1_CI_AS
-    public bool Plp => Len == 0xFFFF && Type is 0xA5 or 0xA7 or 0xAD or 0xAF or 0xE7 or 0xEF;
+    public bool Plp => Len == 0xFFFF && Type is 0xA5 or 0xA7 or 0xAF or 0xE7 or 0xEF;
     public static TdsType Int(int len) => new() { Type = 0x26, Len = len };
     public static TdsType NVarChar(long chars, bool fixedLen = false) =>
         new() { Type = fixedLen ? (byte)0xEF : (byte)0xE7, Len = chars * 2 > 8000 || chars <= 0 ? 0xFFFF : (int)chars * 2, Collation = DefaultCollation };
 
-    /// <summary>The nullable form a server uses for a RETURNVALUE of this (request) type.</summary>
-    public TdsType ForOutput() => Type switch
-    {
-        0x30 or 0x34 or 0x38 or 0x7F => Int(Len),
-        0x32 => new() { Type = 0x68, Len = 1 },
-        0x3B or 0x3E => new() { Type = 0x6D, Len = Len },
-        0x3C or 0x7A => new() { Type = 0x6E, Len = Len },
-        0x3A or 0x3D => new() { Type = 0x6F, Len = Len },
-        0xA7 or 0xAF => new() { Type = (byte)(Type + 0x40), Len = Plp || Len > 4000 ? 0xFFFF : Len * 2, Collation = Collation }, // varchar -> nvarchar
-        0xF3 => NVarChar(0),
-        0x6A or 0x6C when Prec == 0 => new() { Type = Type, Len = 17, Prec = 38, Scale = Scale },
-        _ => this,
-    };
+    /// <summary>The type of a RETURNVALUE of this (request) type: (var)char goes back as n(var)char.</summary>
+    public TdsType ForOutput() => Type is 0xA7 or 0xAF ? new() { Type = (byte)(Type + 0x40), Len = Plp || Len > 4000 ? 0xFFFF : Len * 2, Collation = Collation } : this;
 }
 
 /// <summary>Reads a request message.</summary>
@@ -56,16 +45,10 @@ sealed class TdsReader
         var t = new TdsType { Type = U8() };
         switch (t.Type)
         {
-            case 0x1F: break;                                           // NULLTYPE
-            case 0x30: case 0x32: t.Len = 1; break;                     // INT1, BIT
-            case 0x34: t.Len = 2; break;                                // INT2
-            case 0x38: case 0x3A: case 0x3B: case 0x7A: t.Len = 4; break; // INT4, DATETIM4, FLT4, MONEY4
-            case 0x7F: case 0x3C: case 0x3D: case 0x3E: t.Len = 8; break; // INT8, MONEY, DATETIME, FLT8
-            case 0x24: case 0x26: case 0x68: case 0x6D: case 0x6E: case 0x6F: t.Len = U8(); break;
+            case 0x26: case 0x68: case 0x6D: case 0x6E: case 0x6F: t.Len = U8(); break;   // INTN, BITN, FLTN, MONEYN, DATETIMN
             case 0x6A: case 0x6C: t.Len = U8(); t.Prec = U8(); t.Scale = U8(); break;
-            case 0x28: break;                                           // DATE
-            case 0x29: case 0x2A: case 0x2B: t.Scale = U8(); break;     // TIME, DATETIME2, DATETIMEOFFSET
-            case 0xA5: case 0xAD: t.Len = U16(); break;                 // BIGVARBINARY, BIGBINARY
+            case 0x29: t.Scale = U8(); break;                           // TIME
+            case 0xA5: t.Len = U16(); break;                            // BIGVARBINARY
             case 0xA7: case 0xAF: case 0xE7: case 0xEF: t.Len = U16(); t.Collation = Bytes(5); break;
             case 0xF3:                                                  // table-valued parameter
                 BVarChar(); BVarChar(); BVarChar();
@@ -74,13 +57,9 @@ sealed class TdsReader
                 if (n != 0xFFFF)
                     for (int i = 0; i < n; i++)
                     {
-                        U32(); var flags = U16(); var ct = TypeInfo();
-                        t.Columns.Add((BVarChar(), ct, (flags & 0x200) != 0));
+                        U32(); U16(); t.Columns.Add(TypeInfo()); BVarChar();   // user type, flags, type, name
                     }
-                for (byte tok; (tok = U8()) != 0;)
-                    if (tok == 0x10) { int k = U16(); Pos += 3 * k; }   // TVP_ORDER_UNIQUE
-                    else if (tok == 0x11) { int k = U16(); Pos += 2 * k; } // TVP_COLUMN_ORDERING
-                    else throw new NotSupportedException($"TVP token 0x{tok:X2}");
+                if (U8() != 0) throw new NotSupportedException("TVP ordering is not supported");
                 break;
             default: throw new NotSupportedException($"parameter type 0x{t.Type:X2} is not supported");
         }
@@ -92,18 +71,15 @@ sealed class TdsReader
     {
         switch (t.Type)
         {
-            case 0x1F: return DBNull.Value;
-            case 0x30: case 0x32: case 0x34: case 0x38: case 0x7F: case 0x3A: case 0x3B: case 0x7A: case 0x3C: case 0x3D: case 0x3E:
-                return Decode(t, Bytes(t.Len));
-            case 0xA5: case 0xAD: case 0xA7: case 0xAF: case 0xE7: case 0xEF:
+            case 0xA5: case 0xA7: case 0xAF: case 0xE7: case 0xEF:
                 byte[] raw;
                 if (t.Plp) { raw = Plp(); if (raw == null) return DBNull.Value; }
                 else { int n = U16(); if (n == 0xFFFF) return DBNull.Value; raw = Bytes(n); }
-                return t.Type is 0xA5 or 0xAD ? raw : t.Type is 0xE7 or 0xEF ? Encoding.Unicode.GetString(raw) : Encoding.Latin1.GetString(raw);
+                return t.Type is 0xA5 ? raw : t.Type is 0xE7 or 0xEF ? Encoding.Unicode.GetString(raw) : Encoding.Latin1.GetString(raw);
             case 0xF3:
                 var rows = new List<object[]>();
                 while (U8() == 0x01)
-                    rows.Add(t.Columns.Select(c => c.Default ? DBNull.Value : Value(c.Type)).ToArray());
+                    rows.Add(t.Columns.Select(Value).ToArray());
                 return rows;
             default:
                 int len = U8();
@@ -126,41 +102,27 @@ sealed class TdsReader
     {
         switch (t.Type)
         {
-            case 0x30: case 0x34: case 0x38: case 0x7F: case 0x26:
+            case 0x26:
                 return v.Length switch { 1 => v[0], 2 => BinaryPrimitives.ReadInt16LittleEndian(v), 4 => BinaryPrimitives.ReadInt32LittleEndian(v), _ => (object)BinaryPrimitives.ReadInt64LittleEndian(v) };
-            case 0x32: case 0x68: return v[0] != 0;
-            case 0x3B: case 0x3E: case 0x6D:
+            case 0x68: return v[0] != 0;
+            case 0x6D:
                 return v.Length == 4 ? BinaryPrimitives.ReadSingleLittleEndian(v) : (object)BinaryPrimitives.ReadDoubleLittleEndian(v);
-            case 0x3C: case 0x7A: case 0x6E:
-                return v.Length == 4 ? BinaryPrimitives.ReadInt32LittleEndian(v) / 10000m
-                    : (((long)BinaryPrimitives.ReadInt32LittleEndian(v) << 32) | BinaryPrimitives.ReadUInt32LittleEndian(v.AsSpan(4))) / 10000m;
-            case 0x3A: case 0x3D: case 0x6F:
-                if (v.Length == 4)
-                    return Base1900.AddDays(BinaryPrimitives.ReadUInt16LittleEndian(v)).AddMinutes(BinaryPrimitives.ReadUInt16LittleEndian(v.AsSpan(2)));
+            case 0x6E:
+                return (((long)BinaryPrimitives.ReadInt32LittleEndian(v) << 32) | BinaryPrimitives.ReadUInt32LittleEndian(v.AsSpan(4))) / 10000m;
+            case 0x6F:
                 return Base1900.AddDays(BinaryPrimitives.ReadInt32LittleEndian(v))
                     .AddTicks((long)Math.Round(BinaryPrimitives.ReadUInt32LittleEndian(v.AsSpan(4)) * (TimeSpan.TicksPerSecond / 300.0)));
             case 0x6A: case 0x6C:
                 var mag = new BigInteger(v.AsSpan(1), isUnsigned: true);
                 if (v[0] == 0) mag = -mag;
                 return ToDecimal(mag, t.Scale);
-            case 0x24: return new Guid(v);
-            case 0x28: return DateTime.MinValue.AddDays(Int24(v, 0));
-            case 0x29: return new TimeSpan(Time(v, v.Length, t.Scale));
-            case 0x2A: return DateTime.MinValue.AddDays(Int24(v, v.Length - 3)).AddTicks(Time(v, v.Length - 3, t.Scale));
-            case 0x2B:
-                var utc = DateTime.MinValue.AddDays(Int24(v, v.Length - 5)).AddTicks(Time(v, v.Length - 5, t.Scale));
-                return utc.AddMinutes(BinaryPrimitives.ReadInt16LittleEndian(v.AsSpan(v.Length - 2)));
+            case 0x29:
+                long x = 0;
+                for (int i = v.Length - 1; i >= 0; i--) x = (x << 8) | v[i];
+                for (int s = t.Scale; s < 7; s++) x *= 10;
+                return new TimeSpan(x);
         }
         throw new NotSupportedException($"type 0x{t.Type:X2}");
-    }
-
-    static int Int24(byte[] v, int at) => v[at] | v[at + 1] << 8 | v[at + 2] << 16;
-    static long Time(byte[] v, int len, int scale)
-    {
-        long x = 0;
-        for (int i = len - 1; i >= 0; i--) x = (x << 8) | v[i];
-        for (int s = scale; s < 7; s++) x *= 10;
-        return x;
     }
 
     public static object ToDecimal(BigInteger unscaled, int scale)
@@ -228,11 +190,11 @@ sealed class TdsWriter
         U8(t.Type);
         switch (t.Type)
         {
-            case 0x24: case 0x26: case 0x68: case 0x6D: case 0x6E: case 0x6F: U8(t.Len); break;
+            case 0x26: case 0x68: case 0x6D: case 0x6E: case 0x6F: U8(t.Len); break;
             case 0x6A: case 0x6C: U8(17); U8(t.Prec); U8(t.Scale); break;
-            case 0x29: case 0x2A: case 0x2B: U8(t.Scale); break;
-            case 0xA5: case 0xAD: U16(t.Len); break;
-            case 0xA7: case 0xAF: case 0xE7: case 0xEF: U16(t.Len); Bytes(t.Collation ?? TdsType.DefaultCollation); break;
+            case 0x29: case 0x2A: U8(t.Scale); break;
+            case 0xA5: U16(t.Len); break;
+            case 0xE7: case 0xEF: U16(t.Len); Bytes(t.Collation ?? TdsType.DefaultCollation); break;
         }
     }
 
@@ -245,7 +207,7 @@ sealed class TdsWriter
         if (v is null or DBNull)
         {
             if (t.Plp) I64(-1);
-            else if (t.Type is 0xA5 or 0xAD or 0xA7 or 0xAF or 0xE7 or 0xEF) U16(0xFFFF);
+            else if (t.Type is 0xA5 or 0xE7 or 0xEF) U16(0xFFFF);
             else U8(0);
             return;
         }
@@ -264,14 +226,12 @@ sealed class TdsWriter
                 break;
             case 0x6E:
                 var m = (long)Math.Round(Convert.ToDecimal(v, ci) * 10000m);
-                U8(t.Len);
-                if (t.Len == 4) I32(checked((int)m)); else { I32((int)(m >> 32)); I32((int)m); }
+                U8(8); I32((int)(m >> 32)); I32((int)m);
                 break;
             case 0x6F:
                 var dt = ToDateTime(v);
                 if (dt < Base1900) { U8(0); break; }                  // zero or out-of-range dates: NULL
-                U8(t.Len);
-                if (t.Len == 4) { U16((dt.Date - Base1900).Days); U16((int)dt.TimeOfDay.TotalMinutes); break; }
+                U8(8);
                 int days = (dt.Date - Base1900).Days, ticks = (int)Math.Round(dt.TimeOfDay.Ticks * 300.0 / TimeSpan.TicksPerSecond);
                 if (ticks >= 300 * 86400) { days++; ticks = 0; }
                 I32(days); I32(ticks);
@@ -284,14 +244,12 @@ sealed class TdsWriter
                 BigInteger.Parse(digits, ci).TryWriteBytes(mag, out _, isUnsigned: true);
                 U8(17); U8(dec < 0 ? 0 : 1); Bytes(mag);
                 break;
-            case 0x24: U8(16); Bytes((v is Guid g ? g : Guid.Parse(Convert.ToString(v, ci))).ToByteArray()); break;
-            case 0x28: U8(3); Int24((ToDateTime(v).Date - DateTime.MinValue).Days); break;
             case 0x29: TimePart(v is TimeSpan ts ? ts.Ticks : ToDateTime(v).TimeOfDay.Ticks, t.Scale, 0); break;
             case 0x2A:
                 var d2 = ToDateTime(v);
                 TimePart(d2.TimeOfDay.Ticks, t.Scale, 3); Int24((d2.Date - DateTime.MinValue).Days);
                 break;
-            case 0xA5: case 0xAD:
+            case 0xA5:
                 var bin = v as byte[] ?? Encoding.UTF8.GetBytes(Convert.ToString(v, ci));
                 if (t.Plp) Plp(bin); else { U16(bin.Length); Bytes(bin); }
                 break;
@@ -313,8 +271,6 @@ sealed class TdsWriter
     static DateTime ToDateTime(object v) => v switch
     {
         DateTime d => d,
-        DateTimeOffset o => o.DateTime,
-        DateOnly d => d.ToDateTime(TimeOnly.MinValue),
         _ => DateTime.Parse(Convert.ToString(v, CultureInfo.InvariantCulture), CultureInfo.InvariantCulture),
     };
     void Int24(int x) { U8(x); U8(x >> 8); U8(x >> 16); }

@@ -1,6 +1,6 @@
 // Stand-in for the GOV.UK bank-holiday feed (https://www.gov.uk/bank-holidays.json), read by
 // cManagerBatch.ProcessUKBankHolidays: GET /bank-holidays.json ->
-//   {"england-and-wales":{"division":"england-and-wales","events":[{"title","date":"yyyy-MM-dd","notes","bunting"}]}}
+//   {"england-and-wales":{"events":[{"title","date":"yyyy-MM-dd"}]}} (the fields the job reads)
 // The events are worked out for the current and the next year from the England and Wales rules:
 // New Year's Day, Good Friday, Easter Monday, early May (first Monday), spring (last Monday of May),
 // summer (last Monday of August), Christmas Day and Boxing Day, with substitute days for weekends.
@@ -13,42 +13,31 @@ static class BankHolidays
         app.MapGet("/bank-holidays.json", () =>
         {
             int year = DateTime.Today.Year;
-            var events = ForYear(year).Concat(ForYear(year + 1)).Select(e => new
-            {
-                title = e.Title,
-                date = e.Date.ToString("yyyy-MM-dd"),
-                notes = e.Substitute ? "Substitute day" : "",
-                bunting = e.Title != "Good Friday"
-            });
-            return Results.Json(new Dictionary<string, object>
-            {
-                ["england-and-wales"] = new { division = "england-and-wales", events }
-            });
+            var events = ForYear(year).Concat(ForYear(year + 1)).Select(e => new { title = e.Title, date = e.Date.ToString("yyyy-MM-dd") });
+            return Results.Json(new Dictionary<string, object> { ["england-and-wales"] = new { events } });
         });
     }
 
-    static IEnumerable<(string Title, DateTime Date, bool Substitute)> ForYear(int y)
+    static IEnumerable<(string Title, DateTime Date)> ForYear(int y)
     {
         var newYear = new DateTime(y, 1, 1);
         int shift = newYear.DayOfWeek == DayOfWeek.Saturday ? 2 : newYear.DayOfWeek == DayOfWeek.Sunday ? 1 : 0;
-        yield return ("New Year’s Day", newYear.AddDays(shift), shift > 0);
+        yield return ("New Year’s Day", newYear.AddDays(shift));
 
         DateTime easter = EasterSunday(y);
-        yield return ("Good Friday", easter.AddDays(-2), false);
-        yield return ("Easter Monday", easter.AddDays(1), false);
+        yield return ("Good Friday", easter.AddDays(-2));
+        yield return ("Easter Monday", easter.AddDays(1));
 
-        yield return ("Early May bank holiday", FirstMonday(new DateTime(y, 5, 1)), false);
-        yield return ("Spring bank holiday", FirstMonday(new DateTime(y, 5, 25)), false);
-        yield return ("Summer bank holiday", FirstMonday(new DateTime(y, 8, 25)), false);
+        yield return ("Early May bank holiday", FirstMonday(new DateTime(y, 5, 1)));
+        yield return ("Spring bank holiday", FirstMonday(new DateTime(y, 5, 25)));
+        yield return ("Summer bank holiday", FirstMonday(new DateTime(y, 8, 25)));
 
         // A weekend Christmas Day moves to the 27th and a weekend Boxing Day to the 28th
         // (Christmas on a Sunday: Boxing Day stays on Monday 26th, Christmas moves to Tuesday 27th).
         var christmas = new DateTime(y, 12, 25);
-        bool christmasWeekend = christmas.DayOfWeek is DayOfWeek.Saturday or DayOfWeek.Sunday;
-        yield return ("Christmas Day", christmasWeekend ? new DateTime(y, 12, 27) : christmas, christmasWeekend);
+        yield return ("Christmas Day", christmas.DayOfWeek is DayOfWeek.Saturday or DayOfWeek.Sunday ? new DateTime(y, 12, 27) : christmas);
         var boxing = new DateTime(y, 12, 26);
-        bool boxingWeekend = boxing.DayOfWeek is DayOfWeek.Saturday or DayOfWeek.Sunday;
-        yield return ("Boxing Day", boxingWeekend ? new DateTime(y, 12, 28) : boxing, boxingWeekend);
+        yield return ("Boxing Day", boxing.DayOfWeek is DayOfWeek.Saturday or DayOfWeek.Sunday ? new DateTime(y, 12, 28) : boxing);
     }
 
     static DateTime FirstMonday(DateTime from) => from.AddDays(((int)DayOfWeek.Monday - (int)from.DayOfWeek + 7) % 7);

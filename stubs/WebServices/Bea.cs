@@ -1,7 +1,6 @@
 // Stand-in for the beA gateway (German lawyers' mailbox) as SOLMELIN beA.beAApi / beAAPI.beAClient call it:
 // POST {gbeA_BaseURL = parameter row 19 URL = /bea/}<endpoint>, header bex-ident (row 19 BEXIDENT), form
 // field j = Base64 of the JSON request; answers are JSON with status 200, a refused call says why in "error".
-//   bex_version                    {}
 //   bex_login_step1 {thumbprint}   -> tokenPAOS, challengeVal (a UUID), challengeValidation (Base64 of a random text)
 //   bex_login_step2 {tokenPAOS,userCert,challengeSigned,validationSigned}: both challenges CMS-signed (detached)
 //                                  by the postbox's registered certificate -> safeId, sessionKey and validationKey
@@ -98,7 +97,6 @@ static class Bea
             if (q["token"] != null && !sessions.TryGetValue((string)q["token"], out s)) return Error("invalid token");
             switch (op)
             {
-                case "bex_version": return new JsonObject { ["version"] = "stand-in" };
                 case "bex_login_step1":
                 {
                     string thumb = (string)q["thumbprint"];
@@ -280,9 +278,7 @@ static class Bea
             if ((string)request.Headers["bex-ident"] != (string)bea["bexIdent"]) return Results.Json(Error("bex-ident not known"), statusCode: 403);
             var form = await request.ReadFormAsync();
             string j = form["j"];
-            JsonObject q;
-            try { q = string.IsNullOrEmpty(j) ? new JsonObject() : JsonNode.Parse(Encoding.UTF8.GetString(Convert.FromBase64String(j))).AsObject(); }
-            catch (Exception e) when (e is FormatException or System.Text.Json.JsonException) { return Results.Json(Error("j is not Base64 JSON"), statusCode: 400); }
+            var q = string.IsNullOrEmpty(j) ? new JsonObject() : JsonNode.Parse(Encoding.UTF8.GetString(Convert.FromBase64String(j))).AsObject();
             lock (gate) return Results.Text(Handle(op, q).ToJsonString(), "application/json");
         });
     }

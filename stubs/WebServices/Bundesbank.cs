@@ -2,8 +2,6 @@
 // cManagerBatch.UpdateBundesBankInterestRates (argument /bundesbankurl:):
 //   GET  /bundesbank/basiszinssatz   HTML page: <div class="richtext"><table><tbody>, a header row, then
 //                                    one row per rate, newest first: <td>1,27 %</td><td>01.07.2025</td>
-//   POST /bundesbank/basiszinssatz   form rate=1,27 (or 1.27) & from=2026-01-01: adds or replaces a rate in
-//                                    the held table (the stand-in's own way to announce a new rate)
 // The held table is data.json "bundesbank.basiszinssatz": [{"from":"yyyy-MM-dd","rate":1.27}].
 using System.Globalization;
 using System.Net;
@@ -23,33 +21,14 @@ static class Bundesbank
         {
             var page = new StringBuilder("<!DOCTYPE html>\n<html lang=\"de\"><head><meta charset=\"utf-8\"><title>Basiszinssatz</title></head><body>\n");
             page.Append("<div class=\"richtext\"><h2>Basiszinssatz nach § 247 BGB</h2>\n<table><tbody>\n<tr><th>Basiszinssatz</th><th>Gültig ab</th></tr>\n");
-            lock (rates)
+            foreach (var r in rates.OrderByDescending(r => (string)r["from"], StringComparer.Ordinal))
             {
-                foreach (var r in rates.OrderByDescending(r => (string)r["from"], StringComparer.Ordinal))
-                {
-                    string rate = ((decimal)r["rate"]).ToString("0.00", CultureInfo.InvariantCulture).Replace('.', ',');
-                    string from = DateTime.ParseExact((string)r["from"], "yyyy-MM-dd", CultureInfo.InvariantCulture).ToString("dd.MM.yyyy");
-                    page.Append("<tr><td>").Append(WebUtility.HtmlEncode(rate + " %")).Append("</td><td>").Append(from).Append("</td></tr>\n");
-                }
+                string rate = ((decimal)r["rate"]).ToString("0.00", CultureInfo.InvariantCulture).Replace('.', ',');
+                string from = DateTime.ParseExact((string)r["from"], "yyyy-MM-dd", CultureInfo.InvariantCulture).ToString("dd.MM.yyyy");
+                page.Append("<tr><td>").Append(WebUtility.HtmlEncode(rate + " %")).Append("</td><td>").Append(from).Append("</td></tr>\n");
             }
             page.Append("</tbody></table></div>\n</body></html>\n");
             return Results.Content(page.ToString(), "text/html; charset=utf-8");
-        });
-
-        app.MapPost("/bundesbank/basiszinssatz", async (HttpRequest request) =>
-        {
-            var form = await request.ReadFormAsync();
-            if (!decimal.TryParse(((string)form["rate"] ?? "").Replace(',', '.'), NumberStyles.Number, CultureInfo.InvariantCulture, out decimal rate)
-                || !DateTime.TryParseExact((string)form["from"], "yyyy-MM-dd", CultureInfo.InvariantCulture, DateTimeStyles.None, out DateTime from))
-                return Results.BadRequest("rate (e.g. 1,27) and from (yyyy-MM-dd) are required");
-            string key = from.ToString("yyyy-MM-dd");
-            lock (rates)
-            {
-                var existing = rates.FirstOrDefault(r => (string)r["from"] == key);
-                if (existing != null) rates.Remove(existing);
-                rates.Add(new JsonObject { ["from"] = key, ["rate"] = rate });
-            }
-            return Results.Ok(new { from = key, rate });
         });
     }
 }

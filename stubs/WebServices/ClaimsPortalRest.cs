@@ -1,22 +1,22 @@
 // Stand-in for the Claims Portal REST API, as called by SOLMELIN.ClaimsPortal.API (Claims, Notifications,
 // Organisation, Processes, Documents) through SOLMELIN.baseAPI.baseApiCaller: base URL = parameter row 6 URL,
-// bearer token from /claimsportal/oauth/token (Tokens.cs; anything else gives 401), header loginAs (the portal lock's holder).
+// bearer token from /claimsportal/oauth/token (Tokens.cs; anything else gives 401).
 // {t} is rta or elpl, {v} one of the held apiVersions of that type (else 404).
 //   GET    /api/{t}-static/v{v}/processes/system-process-version  -> {processName, versionMajor, versionMinor}
 //   GET    /api/{t}-static/v{v}/hospital/list                      -> {hospitalsList:[{name, addressLine1..4, postCode}]}
-//   GET    /api/{t}-static/v{v}/organisation/{path}                -> organisation by organisationPath or organisationId
+//   GET    /api/{t}-static/v{v}/organisation/{path}                -> organisation by organisationPath
 //   GET    /api/{t}-static/v{v}/claims/notifications?A2Anotification=True|False  -> {notificationsList:[..]}
 //   DELETE /api/{t}-static/v{v}/claims/{id}/notifications/{guid}   removes the claim's notification
-//   POST   /api/{t}-static/v{v}/claims/search   searchClaimRequest (filters, sortField/sortOrder) -> {claimsList:[claim]}
+//   POST   /api/{t}-static/v{v}/claims/search   searchClaimRequest (applicationId, or none for all) -> {claimsList:[claim]}
 //   GET    /api/{t}-static/v{v}/claims/{id}     -> {data: claim data as held}
 //   POST   /api/{t}-static/v{v}/claims/{id}/claim-status  -> {applicationId, activityEngineGuid, phaseCacheId, phaseCacheName}
-//   POST   /api/{t}-static/v{v}/claims/{id}/lock-claim | unlock-claim | force-unlock-claim   portal lock by loginAs
+//   POST   /api/{t}-static/v{v}/claims/{id}/force-unlock-claim
 //   GET    /api/{t}-static/v{v}/claims/{id}/printable-documents | /claims/{id}/attachments/  document lists
 //   POST   /api/{t}-static/v{v}/claims/printable-documents/{guid};  GET .../claims/attachments/{guid}  one document
 //   POST   /api/{t}-cr/v{v}/claims/{id}/{action}  {activityEngineGuid}: an action held in "transitions" moves the
 //          claim to that phase with a new activityEngineGuid (a stale guid gives 409) -> successfullResponse
 // Errors come as {"error":[{code, type, severity, message}]}. Held in claimsportal.json (beside data.json): per type
-// "apiVersions", "processVersion", "hospitals", "organisations", "claims" (summary fields, branchPath, lockedBy,
+// "apiVersions", "processVersion", "hospitals", "organisations", "claims" (summary fields,
 // "data", "printableDocuments", "attachments"), "notifications" ({.., a2aNotification}); and "transitions"
 // {action: {phaseCacheId, phaseCacheName}}. Changes are kept in memory only.
 using System.Text.Json.Nodes;
@@ -36,8 +36,6 @@ static class ClaimsPortalRest
     }
 
     static bool Same(JsonNode n, string value) => string.Equals((string)n, value, StringComparison.OrdinalIgnoreCase);
-
-    static DateTime? Date(JsonNode n) => n != null && DateTime.TryParse((string)n, out var d) ? d : null;
 
     static JsonObject held;
 
@@ -77,7 +75,7 @@ static class ClaimsPortalRest
         {
             lock (store)
             {
-                var org = List(Section(t), "organisations").FirstOrDefault(o => Same(o["organisationPath"], "/" + path) || Same(o["organisationId"], path));
+                var org = List(Section(t), "organisations").FirstOrDefault(o => Same(o["organisationPath"], "/" + path));
                 return org == null ? Error(404, "ORGANISATION_NOT_FOUND", "no organisation /" + path) : Results.Json(org);
             }
         });
@@ -89,11 +87,7 @@ static class ClaimsPortalRest
             {
                 var list = new JsonArray();
                 foreach (var n in List(Section(t), "notifications").Where(n => ((bool?)n["a2aNotification"] ?? false) == a2a))
-                {
-                    var item = Copy(n, "applicationId", "notificationGuid", "notificationDateTime", "notificationMessage");
-                    if (Date(n["notificationDateTime"]) is DateTime d) item["formattedDate"] = d.ToString("dd/MM/yyyy HH:mm");
-                    list.Add(item);
-                }
+                    list.Add(Copy(n, "applicationId", "notificationGuid", "notificationDateTime", "notificationMessage"));
                 return Results.Json(new JsonObject { ["notificationsList"] = list });
             }
         });
@@ -112,24 +106,9 @@ static class ClaimsPortalRest
 
         s.MapPost("/claims/search", (string t, JsonObject request) =>
         {
-            request ??= new JsonObject();
             IEnumerable<JsonNode> claims;
             lock (store) claims = List(Section(t), "claims").Select(c => c.DeepClone()).ToList();
-            foreach (var f in new[] { "applicationId", "phaseCacheId", "crReferenceNumber" })
-                if (request[f] is JsonNode want) claims = claims.Where(c => Same(c[f], (string)want));
-            if (request["cmRreferenceNumber"] is JsonNode cm) claims = claims.Where(c => Same(c["cmReferenceNumber"], (string)cm));
-            if ((string)request["branchPath"] is string branch) claims = claims.Where(c => ((string)c["branchPath"] ?? "").StartsWith(branch, StringComparison.OrdinalIgnoreCase));
-            foreach (var (prefix, field) in new[] { ("startDate", "creationTime"), ("sentDate", "sentDate"), ("dispatchDate", "dispatchDate") })
-            {
-                if (Date(request[prefix + "From"]) is DateTime from && from.Year > 1) claims = claims.Where(c => Date(c[field]) >= from);
-                if (Date(request[prefix + "To"]) is DateTime to && to.Year > 1) claims = claims.Where(c => Date(c[field]) <= to);
-            }
-            string sort = (string)request["sortField"] switch { "startDate" => "creationTime", null => null, string other => other };
-            if (sort != null)
-            {
-                claims = claims.OrderBy(c => (string)c[sort] ?? "", StringComparer.Ordinal);
-                if ((string)request["sortOrder"] == "desc") claims = claims.Reverse();
-            }
+            if (request?["applicationId"] is JsonNode want) claims = claims.Where(c => Same(c["applicationId"], (string)want));
             var list = new JsonArray();
             foreach (var c in claims)
             {
@@ -150,31 +129,18 @@ static class ClaimsPortalRest
             }
         });
 
-        s.MapPost("/claims/{id}/{action}", (HttpRequest request, string t, string id, string action) =>
+        s.MapPost("/claims/{id}/{action}", (string t, string id, string action) =>
         {
-            string user = request.Headers["loginAs"];
             lock (store)
             {
                 var c = FindClaim(Section(t), id);
                 if (c == null) return Error(404, "CLAIM_NOT_FOUND", "no claim " + id);
-                string holder = (string)c["lockedBy"];
-                switch (action)
+                return action switch
                 {
-                    case "claim-status":
-                        return Results.Json(Copy(c, "applicationId", "activityEngineGuid", "phaseCacheId", "phaseCacheName"));
-                    case "lock-claim":
-                        if (!string.IsNullOrEmpty(holder) && holder != user) return Error(409, "CLAIM_LOCKED", "claim " + id + " is locked by " + holder);
-                        c["lockedBy"] = user ?? "";
-                        return Results.Ok();
-                    case "unlock-claim":
-                        if (!string.IsNullOrEmpty(holder) && holder != user) return Error(409, "CLAIM_LOCKED", "claim " + id + " is locked by " + holder);
-                        c["lockedBy"] = null;
-                        return Results.Ok();
-                    case "force-unlock-claim":
-                        c["lockedBy"] = null;
-                        return Results.Ok();
-                }
-                return Error(404, "NOT_FOUND", "no operation " + action);
+                    "claim-status" => Results.Json(Copy(c, "applicationId", "activityEngineGuid", "phaseCacheId", "phaseCacheName")),
+                    "force-unlock-claim" => Results.Ok(),
+                    _ => Error(404, "NOT_FOUND", "no operation " + action)
+                };
             }
         });
 

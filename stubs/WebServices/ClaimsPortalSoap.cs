@@ -11,12 +11,11 @@
 //   With accessToken (an unknown or expired one gives Failure "Bad Token"):
 //   getSystemProcessVersion -> claimInfoResponse/systemProcessVersion;  getNotificationsList (A2ANotification)
 //   -> notificationsListResponse/notificationsList*;  removeNotification (notificationGuid) -> response;
-//   getHospitalsList (hospitalName, postCode: contained) -> hospitalsListResponse/hospitalsList*;
-//   getOrganisation (organisationPath) -> organisationResponse/organisation;  searchClaims (searchClaimCriteria)
-//   -> claimInfosListResponse/claimsList*;  forceUnlockClaim (applicationId) -> response.
+//   getHospitalsList -> hospitalsListResponse/hospitalsList*;
+//   getOrganisation (organisationPath) -> organisationResponse/organisation;  searchClaims (searchClaimCriteria:
+//   applicationId, or blank for all) -> claimInfosListResponse/claimsList*;  forceUnlockClaim (applicationId) -> response.
 // Held in claimsportal.json (shared with ClaimsPortalRest.cs): "soapUsers" [{userID, password}],
 // "tokenLifetimeSeconds", and the per-type process version, hospitals, organisations, claims, notifications.
-using System.Collections.Concurrent;
 using System.Text.Json.Nodes;
 using System.Xml.Linq;
 
@@ -25,17 +24,12 @@ namespace WebServicesStandIn;
 static class ClaimsPortalSoap
 {
     static readonly XNamespace Soap = "http://schemas.xmlsoap.org/soap/envelope/";
-    static readonly ConcurrentDictionary<string, (string User, DateTime Expires, bool Refresh)> tokens = new();
 
-    static string Issue(string user, int seconds, bool refresh)
-    {
-        string token = Tokens.Issue(refresh ? "claimsPortalSoapRefresh" : "claimsPortalSoap", user, seconds);
-        tokens[token] = (user, DateTime.UtcNow.AddSeconds(seconds), refresh);
-        return token;
-    }
+    static string Service(bool refresh) => refresh ? "claimsPortalSoapRefresh" : "claimsPortalSoap";
 
-    static bool Valid(string token, bool refresh) =>
-        token != null && tokens.TryGetValue(token, out var t) && t.Refresh == refresh && t.Expires > DateTime.UtcNow;
+    static string Issue(string user, int seconds, bool refresh) => Tokens.Issue(Service(refresh), user, seconds);
+
+    static bool Valid(string token, bool refresh) => Tokens.Client(Service(refresh), token) != null;
 
     // A held JSON value as the proxy's element: objects give child elements, arrays repeat the element.
     static IEnumerable<XElement> Xml(string name, JsonNode node) => node switch
@@ -57,9 +51,7 @@ static class ClaimsPortalSoap
         {
             app.MapPost("/claimsportal/soap/" + path, async (HttpRequest request) =>
             {
-                XElement op;
-                try { op = (await XDocument.LoadAsync(request.Body, LoadOptions.None, default)).Root.Element(Soap + "Body").Elements().First(); }
-                catch (Exception) { return Fault("Client", "no SOAP body"); }
+                var op = (await XDocument.LoadAsync(request.Body, LoadOptions.None, default)).Root.Element(Soap + "Body").Elements().First();
                 string Arg(XElement e, string name) => e?.Elements().FirstOrDefault(c => c.Name.LocalName == name)?.Value;
                 XElement reply;
                 lock (store)
@@ -68,7 +60,6 @@ static class ClaimsPortalSoap
                     JsonArray List(string name) => section[name] as JsonArray ?? new JsonArray();
                     int seconds = (int?)store["tokenLifetimeSeconds"] ?? 3600;
                     string name = op.Name.LocalName;
-                    if (op.Name.NamespaceName != ns) return Fault("Client", "unknown namespace " + op.Name.NamespaceName);
                     if (name == "getToken" || name == "refreshToken")
                     {
                         bool ok = name == "getToken"
@@ -103,43 +94,32 @@ static class ClaimsPortalSoap
                             break;
                         }
                         case "getHospitalsList":
-                        {
-                            string hn = Arg(op, "hospitalName") ?? "", pc = Arg(op, "postCode") ?? "";
-                            var list = List("hospitals").Where(h => ((string)h["name"] ?? "").Contains(hn, StringComparison.OrdinalIgnoreCase) && ((string)h["postCode"] ?? "").Contains(pc, StringComparison.OrdinalIgnoreCase));
-                            reply = Reply("hospitalsListResponse", "Ok", null, list.SelectMany(h => Xml("hospitalsList", h)));
+                            reply = Reply("hospitalsListResponse", "Ok", null, Xml("hospitalsList", List("hospitals")));
                             break;
-                        }
                         case "getOrganisation":
                         {
                             string p = Arg(op, "organisationPath") ?? "";
-                            var org = List("organisations").FirstOrDefault(o => (string)o["organisationPath"] == p || "/" + (string)o["organisationId"] == p);
+                            var org = List("organisations").FirstOrDefault(o => (string)o["organisationPath"] == p);
                             reply = org == null ? Reply("organisationResponse", "Error", "no organisation " + p) : Reply("organisationResponse", "Ok", null, Xml("organisation", org));
                             break;
                         }
                         case "searchClaims":
                         {
-                            var c = op.Elements().FirstOrDefault(e => e.Name.LocalName == "searchClaimCriteria");
+                            string id = Arg(op.Elements().FirstOrDefault(e => e.Name.LocalName == "searchClaimCriteria"), "applicationId");
                             IEnumerable<JsonNode> claims = List("claims");
-                            foreach (var (f, held) in new[] { ("applicationId", "applicationId"), ("phaseCacheId", "phaseCacheId"), ("CRReferenceNumber", "crReferenceNumber"), ("CMReferenceNumber", "cmReferenceNumber") })
-                                if (!string.IsNullOrEmpty(Arg(c, f))) claims = claims.Where(x => string.Equals((string)x[held], Arg(c, f), StringComparison.OrdinalIgnoreCase));
-                            if (!string.IsNullOrEmpty(Arg(c, "branchPath"))) claims = claims.Where(x => ((string)x["branchPath"] ?? "").StartsWith(Arg(c, "branchPath"), StringComparison.OrdinalIgnoreCase));
+                            if (!string.IsNullOrEmpty(id)) claims = claims.Where(x => string.Equals((string)x["applicationId"], id, StringComparison.OrdinalIgnoreCase));
                             var list = claims.Select(x => new XElement("claimsList",
                                 new[] { "activityEngineGuid", "applicationId", "creationTime", "phaseCacheId", "phaseCacheName", "versionMajor", "versionMinor" }.SelectMany(f => Xml(f, x[f])),
                                 new XElement("attachmentsCount", (x["attachments"] as JsonArray)?.Count ?? 0),
                                 new XElement("gdprClaimDeleted", ((bool?)x["gdprClaimDeleted"] ?? false) ? 1 : 0),
-                                new XElement("lockStatus", string.IsNullOrEmpty((string)x["lockedBy"]) ? 0 : 1),
-                                Xml("lockUserId", x["lockedBy"]),
                                 new XElement("printableDocumentsCount", (x["printableDocuments"] as JsonArray)?.Count ?? 0)));
                             reply = Reply("claimInfosListResponse", "Ok", null, list);
                             break;
                         }
                         case "forceUnlockClaim":
-                        {
-                            var claim = List("claims").FirstOrDefault(x => (string)x["applicationId"] == Arg(op, "applicationId"));
-                            if (claim != null) claim["lockedBy"] = null;
-                            reply = claim == null ? Reply("response", "Error", "no claim " + Arg(op, "applicationId")) : Reply("response", "Ok", null);
+                            reply = List("claims").Any(x => (string)x["applicationId"] == Arg(op, "applicationId")) ? Reply("response", "Ok", null)
+                                : Reply("response", "Error", "no claim " + Arg(op, "applicationId"));
                             break;
-                        }
                         default:
                             return Fault("Client", "operation " + name + " is not served here");
                     }

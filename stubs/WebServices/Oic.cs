@@ -6,17 +6,14 @@
 //   GET  /oic/claims/api/assignments?dateFrom=             {"assignments":[{assignmentID,claimID,instructions}]} created since (all when blank)
 //   GET  /oic/claims/api/messages?claimID=                 {"results":[{id,category,createdDateTime}]}
 //   GET  /oic/claims/api/messages/{id}                     {"messageInfo":{id,category,createdDateTime},"author","note"}
-//   POST /oic/claims/api/messages                          {claimID,note[,category]} -> {"ActionStatus":"Success"}
 //   GET  /oic/claims/api/claim/{id}                        {"claimStatus","sla":{deadlineForLiability,..}}
 //   GET  /oic-files/claims/api/file/getFileList?claimID=   {"fileDetails":[{id,Name,Description,category,createdDateTime}]}
 //   GET  /oic-files/claims/api/file/getFile/{id}           {"fileDetails":{..,"fileStream":Base64}}
-//   POST /oic-files/claims/api/file/postFile               {claimID,Name,Description,category,fileStream} -> {"ActionStatus":"Success"}
 // Dates in the query are as the caller writes them: yyyyMMdd'T'HHmmss'.'fff' GMT'. Calls need a bearer
 // token from /oic/oauth/token (Tokens.cs). Errors come as {"code","description"}: 401 UNAUTHORIZED,
 // 400 BAD_REQUEST, 404 NOT_FOUND ("Case not found for the given parameter ID - " for an unknown claim).
 // Held in oic.json beside the data file: claims, assignments, notifications, messages, files (each row
-// names its claimID); a row without createdDateTime arrived when the stand-in started. What is posted
-// is kept in memory.
+// names its claimID); a row without createdDateTime arrived when the stand-in started.
 using System.Globalization;
 using System.Text.Json.Nodes;
 
@@ -27,7 +24,7 @@ static class Oic
     const string NotFound = "Case not found for the given parameter ID - ";
     static readonly string[] Lists = { "claims", "assignments", "notifications", "messages", "files" };
 
-    static readonly System.Text.Json.JsonSerializerOptions AsNamed = new();   // Status, ActionStatus as the readers name them
+    static readonly System.Text.Json.JsonSerializerOptions AsNamed = new();   // Status as StatusResponse names it
 
     static IResult Error(int status, string code, string description) =>
         Results.Json(new { code, description }, statusCode: status);
@@ -69,7 +66,7 @@ static class Oic
         {
             if (!ParseStamp(dateFrom, out var from) || !ParseStamp(dateTo, out var to))
                 return Error(400, "BAD_REQUEST", "dateFrom and dateTo must read yyyyMMddTHHmmss.fff GMT");
-            lock (oic) return Results.Json(new { notifications = All("notifications")
+            return Results.Json(new { notifications = All("notifications")
                 .Where(n => Created(n) >= from && Created(n) <= to).Select(n => Pick(n, "claimID", "notificationType")).ToList() });
         });
 
@@ -78,93 +75,25 @@ static class Oic
             DateTime from = DateTime.MinValue;
             if (!string.IsNullOrWhiteSpace(dateFrom) && !ParseStamp(dateFrom, out from))
                 return Error(400, "BAD_REQUEST", "dateFrom must read yyyyMMddTHHmmss.fff GMT");
-            lock (oic) return Results.Json(new { assignments = All("assignments")
+            return Results.Json(new { assignments = All("assignments")
                 .Where(a => Created(a) >= from).Select(a => Pick(a, "assignmentID", "claimID", "instructions")).ToList() });
         });
 
-        api.MapGet("/messages", (string claimID) =>
-        {
-            lock (oic)
-            {
-                if (!Known(claimID)) return Error(404, "NOT_FOUND", NotFound);
-                return Results.Json(new { results = All("messages").Where(m => (string)m["claimID"] == claimID)
-                    .Select(m => Pick(m, "id", "category", "createdDateTime")).ToList() });
-            }
-        });
+        api.MapGet("/messages", (string claimID) => !Known(claimID) ? Error(404, "NOT_FOUND", NotFound)
+            : Results.Json(new { results = All("messages").Where(m => (string)m["claimID"] == claimID).Select(m => Pick(m, "id", "category", "createdDateTime")).ToList() }));
 
         api.MapGet("/messages/{id}", (string id) =>
-        {
-            lock (oic)
-            {
-                var m = All("messages").FirstOrDefault(r => (string)r["id"] == id);
-                return m == null ? Error(404, "NOT_FOUND", "Message not found for the given parameter ID - ")
-                    : Results.Json(new { messageInfo = Pick(m, "id", "category", "createdDateTime"), author = (string)m["author"], note = (string)m["note"] });
-            }
-        });
-
-        api.MapPost("/messages", (JsonObject body, HttpRequest request) =>
-        {
-            string claimID = (string)body?["claimID"], note = (string)body?["note"];
-            if (string.IsNullOrWhiteSpace(note)) return Error(400, "BAD_REQUEST", "claimID and note are required");
-            lock (oic)
-            {
-                if (!Known(claimID)) return Error(404, "NOT_FOUND", NotFound);
-                All("messages").Add(new JsonObject
-                {
-                    ["id"] = "MSG-" + Guid.NewGuid().ToString("N")[..12].ToUpperInvariant(), ["claimID"] = claimID,
-                    ["category"] = (string)body["category"] ?? "Message", ["createdDateTime"] = DateTime.UtcNow.ToString("s") + "Z",
-                    ["author"] = Tokens.Check("oic", request), ["note"] = note
-                });
-            }
-            return Results.Json(new { ActionStatus = "Success" }, AsNamed);
-        });
+            All("messages").FirstOrDefault(r => (string)r["id"] == id) is not JsonNode m ? Error(404, "NOT_FOUND", "Message not found for the given parameter ID - ")
+                : Results.Json(new { messageInfo = Pick(m, "id", "category", "createdDateTime"), author = (string)m["author"], note = (string)m["note"] }));
 
         api.MapGet("/claim/{id}", (string id) =>
-        {
-            lock (oic)
-            {
-                var c = All("claims").FirstOrDefault(r => (string)r["claimID"] == id);
-                return c == null ? Error(404, "NOT_FOUND", NotFound) : Results.Json(Pick(c, "claimStatus", "sla"));
-            }
-        });
+            All("claims").FirstOrDefault(r => (string)r["claimID"] == id) is not JsonNode c ? Error(404, "NOT_FOUND", NotFound) : Results.Json(Pick(c, "claimStatus", "sla")));
 
-        files.MapGet("/getFileList", (string claimID) =>
-        {
-            lock (oic)
-            {
-                if (!Known(claimID)) return Error(404, "NOT_FOUND", NotFound);
-                return Results.Json(new { fileDetails = All("files").Where(f => (string)f["claimID"] == claimID)
-                    .Select(f => Pick(f, "id", "Name", "Description", "category", "createdDateTime")).ToList() });
-            }
-        });
+        files.MapGet("/getFileList", (string claimID) => !Known(claimID) ? Error(404, "NOT_FOUND", NotFound)
+            : Results.Json(new { fileDetails = All("files").Where(f => (string)f["claimID"] == claimID).Select(f => Pick(f, "id", "Name", "Description", "category", "createdDateTime")).ToList() }));
 
         files.MapGet("/getFile/{id}", (string id) =>
-        {
-            lock (oic)
-            {
-                var f = All("files").FirstOrDefault(r => (string)r["id"] == id);
-                return f == null ? Error(404, "NOT_FOUND", "File not found for the given parameter ID - ")
-                    : Results.Json(new { fileDetails = Pick(f, "id", "Name", "Description", "category", "createdDateTime", "fileStream") });
-            }
-        });
-
-        files.MapPost("/postFile", (JsonObject body) =>
-        {
-            string claimID = (string)body?["claimID"], name = (string)body?["Name"], stream = (string)body?["fileStream"];
-            if (string.IsNullOrWhiteSpace(name) || stream == null) return Error(400, "BAD_REQUEST", "claimID, Name and fileStream are required");
-            try { Convert.FromBase64String(stream); }
-            catch (FormatException) { return Error(400, "BAD_REQUEST", "fileStream must be Base64"); }
-            lock (oic)
-            {
-                if (!Known(claimID)) return Error(404, "NOT_FOUND", NotFound);
-                All("files").Add(new JsonObject
-                {
-                    ["id"] = "FILE-" + Guid.NewGuid().ToString("N")[..12].ToUpperInvariant(), ["claimID"] = claimID, ["Name"] = name,
-                    ["Description"] = (string)body["Description"] ?? "", ["category"] = (string)body["category"] ?? "",
-                    ["createdDateTime"] = DateTime.UtcNow.ToString("s") + "Z", ["fileStream"] = stream
-                });
-            }
-            return Results.Json(new { ActionStatus = "Success" }, AsNamed);
-        });
+            All("files").FirstOrDefault(r => (string)r["id"] == id) is not JsonNode f ? Error(404, "NOT_FOUND", "File not found for the given parameter ID - ")
+                : Results.Json(new { fileDetails = Pick(f, "id", "Name", "Description", "category", "createdDateTime", "fileStream") }));
     }
 }

@@ -23,15 +23,16 @@ builder.Logging.SetMinimumLevel(LogLevel.Warning);
 
 string dataFile = builder.Configuration["data"] ?? Path.Combine(AppContext.BaseDirectory, "data.json");
 var store = File.Exists(dataFile) ? JsonNode.Parse(File.ReadAllText(dataFile)).AsObject() : new JsonObject();
+string dataDir = Path.GetDirectoryName(Path.GetFullPath(dataFile));
 
 var app = builder.Build();
 BankHolidays.Map(app);
 Bundesbank.Map(app, store);
 Xero.Map(app, store);
 Tokens.Map(app, store);
-Oic.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
-Lists.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
-ClaimsPortalRest.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
-ClaimsPortalSoap.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
-Bea.Map(app, Path.GetDirectoryName(Path.GetFullPath(dataFile)));
+Oic.Map(app, dataDir);
+Lists.Map(app, dataDir);
+ClaimsPortalRest.Map(app, dataDir);
+ClaimsPortalSoap.Map(app, dataDir);
+Bea.Map(app, dataDir);
 app.Run();

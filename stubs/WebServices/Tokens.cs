@@ -3,10 +3,10 @@
 //   POST /claimsportal/oauth/token   form client_id, client_secret, grant_type=client_credentials,
 //                                    scope (default "api"), software_house_id
 //   POST /oic/oauth/token            the same without software_house_id
-//   -> {"access_token","token_type":"Bearer","expires_in","expires_on" (Unix seconds),"scope"}
-// Clients are held in data.json "claimsPortal"/"oic": {"clients":[{"client_id","client_secret","scopes":[..]}],
-// "softwareHouses":[..] (Claims Portal), "tokenLifetimeSeconds"}. Every token issued here (also Xero's)
-// is remembered with its service and expiry, so that the services can check the bearer token they are sent.
+//   -> {"access_token","expires_on" (Unix seconds)}, the fields oAuth.tokenResponse reads
+// Clients are held in data.json "claimsPortal"/"oic": {"clients":[{"client_id","client_secret"}],
+// "tokenLifetimeSeconds"}. Every token issued here (also Xero's and the Claims Portal SOAP login's)
+// is remembered with its service and expiry, so that the services can check the token they are sent.
 using System.Collections.Concurrent;
 using System.Security.Cryptography;
 using System.Text.Json.Nodes;
@@ -29,35 +29,17 @@ static class Tokens
     {
         string auth = request.Headers.Authorization;
         if (auth == null || !auth.StartsWith("Bearer ", StringComparison.OrdinalIgnoreCase)) return null;
-        return issued.TryGetValue(auth.Substring(7).Trim(), out var t) && t.Service == service && t.Expires > DateTime.UtcNow ? t.Client : null;
+        return Client(service, auth.Substring(7).Trim());
     }
+
+    /// <summary>The client a valid, unexpired token of this service was issued to; null otherwise.</summary>
+    public static string Client(string service, string token) =>
+        token != null && issued.TryGetValue(token, out var t) && t.Service == service && t.Expires > DateTime.UtcNow ? t.Client : null;
 
     /// <summary>The held client with this ID and secret; null when there is none.</summary>
     public static JsonObject FindClient(JsonObject section, string clientId, string secret) =>
         section["clients"]?.AsArray().Select(c => c.AsObject())
             .FirstOrDefault(c => (string)c["client_id"] == clientId && (string)c["client_secret"] == secret);
-
-    /// <summary>An OAuth error if a requested scope is not one the client holds (when it lists any).</summary>
-    public static string ScopeError(JsonObject client, string scope)
-    {
-        var allowed = client["scopes"]?.AsArray().Select(s => (string)s).ToList();
-        if (allowed == null || string.IsNullOrEmpty(scope)) return null;
-        return scope.Split(' ', StringSplitOptions.RemoveEmptyEntries).All(allowed.Contains) ? null : "invalid_scope";
-    }
-
-    public static IResult TokenReply(string service, JsonObject section, string clientId, string scope)
-    {
-        int seconds = (int?)section["tokenLifetimeSeconds"] ?? 3600;
-        string token = Issue(service, clientId, seconds);
-        return Results.Json(new
-        {
-            access_token = token,
-            token_type = "Bearer",
-            expires_in = seconds,
-            expires_on = DateTimeOffset.UtcNow.AddSeconds(seconds).ToUnixTimeSeconds().ToString(),
-            scope = scope ?? ""
-        });
-    }
 
     public static IResult OAuthError(int status, string error, string description) =>
         Results.Json(new { error, error_description = description }, statusCode: status);
@@ -69,17 +51,14 @@ static class Tokens
             var section = (store[service] ??= new JsonObject()).AsObject();
             app.MapPost(path, async (HttpRequest request) =>
             {
-                if (!request.HasFormContentType) return OAuthError(400, "invalid_request", "form content expected");
                 var form = await request.ReadFormAsync();
-                if ((string)form["grant_type"] != "client_credentials")
-                    return OAuthError(400, "unsupported_grant_type", "only client_credentials is supported");
-                var client = FindClient(section, form["client_id"], form["client_secret"]);
-                if (client == null) return OAuthError(401, "invalid_client", "unknown client or wrong secret");
-                var houses = section["softwareHouses"]?.AsArray().Select(h => (string)h).ToList();
-                if (houses != null && !houses.Contains((string)form["software_house_id"]))
-                    return OAuthError(400, "invalid_request", "unknown software_house_id");
-                if (ScopeError(client, form["scope"]) is string err) return OAuthError(400, err, "scope not granted to this client");
-                return TokenReply(service, section, form["client_id"], form["scope"]);
+                if (FindClient(section, form["client_id"], form["client_secret"]) == null) return OAuthError(401, "invalid_client", "unknown client or wrong secret");
+                int seconds = (int?)section["tokenLifetimeSeconds"] ?? 3600;
+                return Results.Json(new
+                {
+                    access_token = Issue(service, form["client_id"], seconds),
+                    expires_on = DateTimeOffset.UtcNow.AddSeconds(seconds).ToUnixTimeSeconds().ToString()
+                });
             });
         }
     }

@@ -1,19 +1,16 @@
 // Stand-in for Xero: the identity token endpoint and the accounting API, as called by the Xero SDK
-// stand-in (stubs/Xero.NetStandard.OAuth2; appSettings XeroIdentityURL and XeroApiBaseURL):
+// stand-in (stubs/Xero.NetStandard.OAuth2; appSettings XeroIdentityURL and XeroApiBaseURL) for
+// SOLMELIN.Xero.XeroAPI and the batch's Xero job:
 //   POST /xero/identity/connect/token   Basic client_id:client_secret, form grant_type=client_credentials
-//                                       [&scope=..] -> {"access_token","expires_in","token_type","scope"}
-//   GET  /xero/api.xro/2.0/{Invoices|Payments|BatchPayments|BankTransactions|CreditNotes}[/{id}]
-//        Bearer token from above (else 401), xero-tenant-id (if sent it must be the held tenant, else 403),
-//        If-Modified-Since (records with UpdatedDateUTC after it), where, order, Statuses, summaryOnly, page
-//        (100 a page). As Xero does, a list without page leaves out the line items of invoices, credit notes
-//        and bank transactions; a record read by its ID has them. More than callsPerMinute calls a minute on
-//        one token give 429 with Retry-After.
-//   POST/PUT /xero/api.xro/2.0/{collection}   {"Invoices":[..]} etc.: adds (new ID) or updates the records;
-//        invoice totals come from the lines when not given, and a new payment is applied to its invoice.
-// Held in data.json "xero": tenantId, clients [{client_id, client_secret, scopes}], tokenLifetimeSeconds,
-// callsPerMinute, and one array per collection in Xero's JSON (PascalCase) form.
+//                                       [&scope=..] -> {"access_token","expires_in"}
+//   GET  /xero/api.xro/2.0/{Invoices|Payments|BatchPayments|BankTransactions}[/{id}]
+//        Bearer token from above (else 401), If-Modified-Since (records with UpdatedDateUTC after it) and
+//        where (XeroWhere.cs). As Xero does, a list leaves out the line items of invoices and bank
+//        transactions; a record read by its ID has them. More than callsPerMinute calls a minute on one
+//        token give 429 with Retry-After.
+// Held in data.json "xero": clients [{client_id, client_secret}], tokenLifetimeSeconds, callsPerMinute,
+// and one array per collection in Xero's JSON (PascalCase) form.
 using System.Collections.Concurrent;
-using System.Globalization;
 using System.Text;
 using System.Text.Json.Nodes;
 
@@ -21,8 +18,8 @@ namespace WebServicesStandIn;
 
 static class Xero
 {
-    static readonly string[] Collections = { "Invoices", "Payments", "BatchPayments", "BankTransactions", "CreditNotes" };
-    static readonly string[] WithLines = { "Invoices", "CreditNotes", "BankTransactions" };
+    static readonly string[] Collections = { "Invoices", "Payments", "BatchPayments", "BankTransactions" };
+    static readonly string[] WithLines = { "Invoices", "BankTransactions" };
     static readonly ConcurrentDictionary<string, Queue<DateTime>> calls = new();
 
     static string IdField(string collection) => collection.Substring(0, collection.Length - 1) + "ID";
@@ -35,25 +32,13 @@ static class Xero
         var xero = (store["xero"] ??= new JsonObject()).AsObject();
         foreach (string c in Collections) xero[c] ??= new JsonArray();
 
-        app.MapPost("/xero/identity/connect/token", async (HttpRequest request) =>
+        app.MapPost("/xero/identity/connect/token", (HttpRequest request) =>
         {
-            var form = request.HasFormContentType ? await request.ReadFormAsync() : null;
-            string id = form?["client_id"], secret = form?["client_secret"];
-            string auth = request.Headers.Authorization;
-            if (auth != null && auth.StartsWith("Basic ", StringComparison.OrdinalIgnoreCase))
-            {
-                string pair = Encoding.UTF8.GetString(Convert.FromBase64String(auth.Substring(6).Trim()));
-                int colon = pair.IndexOf(':');
-                if (colon >= 0) { id = pair.Substring(0, colon); secret = pair.Substring(colon + 1); }
-            }
-            if ((string)form?["grant_type"] != "client_credentials")
-                return Tokens.OAuthError(400, "unsupported_grant_type", "only client_credentials is supported");
-            var client = Tokens.FindClient(xero, id, secret);
-            if (client == null) return Tokens.OAuthError(400, "invalid_client", "unknown client or wrong secret");
-            string scope = form["scope"];
-            if (Tokens.ScopeError(client, scope) is string err) return Tokens.OAuthError(400, err, "scope not granted to this client");
+            // Basic client_id:client_secret
+            string[] pair = Encoding.UTF8.GetString(Convert.FromBase64String(request.Headers.Authorization.ToString().Substring(6).Trim())).Split(':', 2);
+            if (Tokens.FindClient(xero, pair[0], pair.ElementAtOrDefault(1)) == null) return Tokens.OAuthError(400, "invalid_client", "unknown client or wrong secret");
             int seconds = (int?)xero["tokenLifetimeSeconds"] ?? 1800;
-            return Results.Json(new { access_token = Tokens.Issue("xero", id, seconds), expires_in = seconds, token_type = "Bearer", scope = scope ?? "" });
+            return Results.Json(new { access_token = Tokens.Issue("xero", pair[0], seconds), expires_in = seconds });
         });
 
         app.MapGet("/xero/api.xro/2.0/{collection}/{id?}", (HttpRequest request, string collection, string id) =>
@@ -66,7 +51,7 @@ static class Xero
                 var all = xero[name].AsArray();
                 if (id != null)
                 {
-                    var one = all.FirstOrDefault(r => string.Equals((string)r[IdField(name)], id, StringComparison.OrdinalIgnoreCase));
+                    var one = Find(xero, name, id);
                     return one == null ? Problem(404, "Not Found", "The resource you're looking for cannot be found")
                                        : Reply(name, new[] { Expand(xero, name, one, true) });
                 }
@@ -74,15 +59,7 @@ static class Xero
                 IEnumerable<JsonNode> items = all;
                 var since = request.GetTypedHeaders().IfModifiedSince;
                 if (since.HasValue) items = items.Where(r => XeroWhere.Date(r["UpdatedDateUTC"]) is DateTime u && u > since.Value.UtcDateTime);
-                string page = request.Query["page"], statuses = request.Query["Statuses"];
-                bool summary = string.Equals(request.Query["summaryOnly"], "true", StringComparison.OrdinalIgnoreCase);
-                bool lines = page != null && !summary;
-                items = items.Select(r => Expand(xero, name, r, lines)).ToList();
-                if (!string.IsNullOrEmpty(statuses))
-                {
-                    var wanted = statuses.Split(',', StringSplitOptions.TrimEntries);
-                    items = items.Where(r => wanted.Contains((string)r["Status"], StringComparer.OrdinalIgnoreCase));
-                }
+                items = items.Select(r => Expand(xero, name, r, false)).ToList();
                 if (!string.IsNullOrEmpty(request.Query["where"]))
                 {
                     Func<JsonNode, bool> where;
@@ -90,41 +67,15 @@ static class Xero
                     catch (FormatException ex) { return Problem(400, "Validation Exception", ex.Message); }
                     items = items.Where(where);
                 }
-                items = XeroWhere.Order(items, string.IsNullOrEmpty(request.Query["order"]) ? "UpdatedDateUTC" : (string)request.Query["order"]);
-                if (page != null && int.TryParse(page, out int n) && n > 0) items = items.Skip((n - 1) * 100).Take(100);
                 return Reply(name, items);
             }
         });
-
-        foreach (string verb in new[] { "POST", "PUT" })
-        {
-            app.MapMethods("/xero/api.xro/2.0/{collection}", new[] { verb }, async (HttpRequest request, string collection) =>
-            {
-                if (Refuse(request, xero) is IResult refused) return refused;
-                string name = Collections.FirstOrDefault(c => c.Equals(collection, StringComparison.OrdinalIgnoreCase));
-                if (name == null) return Problem(404, "Not Found", "The resource you're looking for cannot be found");
-                JsonNode body;
-                try { body = await JsonNode.ParseAsync(request.Body); }
-                catch (System.Text.Json.JsonException ex) { return Problem(400, "Validation Exception", ex.Message); }
-                var records = body is JsonObject o && o[name] is JsonArray a ? a : body is JsonArray arr ? arr : new JsonArray(body?.DeepClone());
-                var saved = new List<JsonNode>();
-                lock (xero)
-                {
-                    foreach (var record in records.Where(r => r is JsonObject).Select(r => r.DeepClone().AsObject()))
-                        saved.Add(Expand(xero, name, Save(xero, name, record), true));
-                }
-                return Reply(name, saved);
-            });
-        }
     }
 
-    /// <summary>401 for a missing, unknown or expired token, 403 for another tenant, 429 over the minute's limit.</summary>
+    /// <summary>401 for a missing, unknown or expired token, 429 over the minute's limit.</summary>
     static IResult Refuse(HttpRequest request, JsonObject xero)
     {
         if (Tokens.Check("xero", request) == null) return Problem(401, "Unauthorized", "AuthenticationUnsuccessful");
-        string tenant = request.Headers["xero-tenant-id"];
-        if (!string.IsNullOrEmpty(tenant) && !string.Equals(tenant, (string)xero["tenantId"], StringComparison.OrdinalIgnoreCase))
-            return Problem(403, "Forbidden", "AuthorizationUnsuccessful");
         var window = calls.GetOrAdd(request.Headers.Authorization.ToString(), _ => new Queue<DateTime>());
         lock (window)
         {
@@ -174,49 +125,4 @@ static class Xero
 
     static JsonObject Find(JsonObject xero, string name, string id) =>
         id == null ? null : xero[name].AsArray().FirstOrDefault(r => string.Equals((string)r[IdField(name)], id, StringComparison.OrdinalIgnoreCase)) as JsonObject;
-
-    /// <summary>Adds or updates one record (new ID when it has none) and returns the held record.</summary>
-    static JsonObject Save(JsonObject xero, string name, JsonObject record)
-    {
-        string idField = IdField(name);
-        string id = (string)record[idField] ?? Guid.NewGuid().ToString();
-        var held = Find(xero, name, id);
-        bool isNew = held == null;
-        if (isNew) { held = new JsonObject { [idField] = id }; xero[name].AsArray().Add(held); }
-        foreach (var kv in record.ToList()) { record.Remove(kv.Key); held[kv.Key] = kv.Value; }
-        held[idField] = id;
-        string now = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffZ");
-        held["UpdatedDateUTC"] = now;
-
-        if (held["LineItems"] is JsonArray lines)
-            foreach (var line in lines.OfType<JsonObject>()) line["LineItemID"] ??= Guid.NewGuid().ToString();
-        if (name == "Invoices" || name == "CreditNotes")
-        {
-            if (held["Total"] == null && held["LineItems"] is JsonArray items)
-            {
-                decimal sub = items.Sum(l => (decimal?)l["LineAmount"] ?? 0m), tax = items.Sum(l => (decimal?)l["TaxAmount"] ?? 0m);
-                held["SubTotal"] = sub; held["TotalTax"] = tax; held["Total"] = sub + tax;
-            }
-            held["AmountPaid"] ??= 0m;
-            held["AmountDue"] = ((decimal?)held["Total"] ?? 0m) - (decimal)held["AmountPaid"];
-            held["Status"] ??= "AUTHORISED";
-        }
-        if (name == "Payments" && isNew)
-        {
-            held["Status"] ??= "AUTHORISED";
-            held["IsReconciled"] ??= false;
-            held["Date"] ??= DateTime.UtcNow.Date.ToString("yyyy-MM-ddT00:00:00");
-            if (Find(xero, "Invoices", (string)held["Invoice"]?["InvoiceID"]) is JsonObject inv)
-            {
-                decimal paid = ((decimal?)inv["AmountPaid"] ?? 0m) + ((decimal?)held["Amount"] ?? 0m);
-                decimal due = ((decimal?)inv["Total"] ?? 0m) - paid;
-                inv["AmountPaid"] = paid;
-                inv["AmountDue"] = due;
-                if (due <= 0) { inv["Status"] = "PAID"; inv["FullyPaidOnDate"] = (string)held["Date"]; }
-                inv["UpdatedDateUTC"] = now;
-            }
-        }
-        if (name == "BankTransactions") { held["Status"] ??= "AUTHORISED"; held["IsReconciled"] ??= false; }
-        return held;
-    }
 }

@@ -31,18 +31,13 @@ namespace SOLMELIN.Tests
             new DateRange { ID = 2, Type = (int)SharedClass.SelectorType.RVGFee, StartDate = new DateTime(2025, 1, 1), EndDate = new DateTime(2099, 12, 31) },
         };
 
-        [Fact]
-        public void GetDateRange_PicksTheRangeHoldingTheUFNDate()
+        [Theory]
+        [InlineData(2024, 12, 31, 15, 1)]
+        [InlineData(2020, 6, 1, 0, 0)]   // no range holds it: ID 0
+        public void GetDateRange_PicksTheRangeHoldingTheUFNDate(int pYear, int pMonth, int pDay, int pHour, int pExpectedID)
         {
-            Case c = new Case { UFNDate = new DateTime(2024, 12, 31, 15, 0, 0) };
-            Assert.Equal(1, c.GetDateRange("", (int)SharedClass.SelectorType.RVGFee, Ranges).ID);
-        }
-
-        [Fact]
-        public void GetDateRange_NoMatchGivesIDZero()
-        {
-            Case c = new Case { UFNDate = new DateTime(2020, 6, 1) };
-            Assert.Equal(0, c.GetDateRange("", (int)SharedClass.SelectorType.RVGFee, Ranges).ID);
+            Case c = new Case { UFNDate = new DateTime(pYear, pMonth, pDay, pHour, 0, 0) };
+            Assert.Equal(pExpectedID, c.GetDateRange("", (int)SharedClass.SelectorType.RVGFee, Ranges).ID);
         }
 
         [Fact]

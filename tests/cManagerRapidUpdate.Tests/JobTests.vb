@@ -23,13 +23,7 @@ Friend Module Jobs
     Private mPointed As Boolean
 
     Friend Sub Exec(pSql As String, ParamArray pValues As Object())
-        Using lConn As New Data.SqlClient.SqlConnection(Conn), lCmd As New Data.SqlClient.SqlCommand(pSql, lConn)
-            For i As Integer = 0 To pValues.Length - 1
-                lCmd.Parameters.AddWithValue("@p" & i, pValues(i))
-            Next
-            lConn.Open()
-            lCmd.ExecuteNonQuery()
-        End Using
+        Scalar(pSql, pValues)
     End Sub
 
     Friend Function Scalar(pSql As String, ParamArray pValues As Object()) As Object

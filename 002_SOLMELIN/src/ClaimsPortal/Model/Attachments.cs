@@ -1,21 +1,11 @@
-using System;
 using System.Collections.Generic;
 using System.Runtime.Serialization;
 
 namespace SOLMELIN.ClaimsPortal.Model
 {
     [DataContract(Name = "addAttachmentRequest")]
-    public class AddAttachmentRequest
+    public class AddAttachmentRequest : PrintableDocument
     {
-        [DataMember(Name = "dataAttachmentTitle", EmitDefaultValue = false)]
-        public string DataAttachmentTitle { get; set; }
-
-        [DataMember(Name = "dataAttachmentDesc", EmitDefaultValue = false)]
-        public string DataAttachmentDesc { get; set; }
-
-        [DataMember(Name = "dataAttachmentFileName", EmitDefaultValue = false)]
-        public string DataAttachmentFileName { get; set; }
-
         [DataMember(Name = "dataAttachmentFileZip", EmitDefaultValue = false)]
         public byte[] DataAttachmentFileZip { get; set; }
     }
@@ -28,19 +18,8 @@ namespace SOLMELIN.ClaimsPortal.Model
     }
 
     [DataContract(Name = "attachment")]
-    public class Attachment
+    public class Attachment : PrintableDocument
     {
-        [DataMember(Name = "dataAttachmentGuid", EmitDefaultValue = false)]
-        public Guid DataAttachmentGuid { get; set; }
-
-        [DataMember(Name = "dataAttachmentTitle", EmitDefaultValue = false)]
-        public string DataAttachmentTitle { get; set; }
-
-        [DataMember(Name = "dataAttachmentDesc", EmitDefaultValue = false)]
-        public string DataAttachmentDesc { get; set; }
-
-        [DataMember(Name = "dataAttachmentFileName", EmitDefaultValue = false)]
-        public string DataAttachmentFileName { get; set; }
     }
 
     [DataContract(Name = "attachmentListResponse")]
@@ -51,23 +30,8 @@ namespace SOLMELIN.ClaimsPortal.Model
     }
 
     [DataContract(Name = "attachmentResponse")]
-    public class AttachmentResponse
+    public class AttachmentResponse : AddAttachmentRequest
     {
-        [DataMember(Name = "dataAttachmentGuid", EmitDefaultValue = false)]
-        public Guid DataAttachmentGuid { get; set; }
-
-        [DataMember(Name = "dataAttachmentTitle", EmitDefaultValue = false)]
-        public string DataAttachmentTitle { get; set; }
-
-        [DataMember(Name = "dataAttachmentDesc", EmitDefaultValue = false)]
-        public string DataAttachmentDesc { get; set; }
-
-        [DataMember(Name = "dataAttachmentFileName", EmitDefaultValue = false)]
-        public string DataAttachmentFileName { get; set; }
-
-        [DataMember(Name = "dataAttachmentFileZip", EmitDefaultValue = false)]
-        public byte[] DataAttachmentFileZip { get; set; }
-
         [DataMember(Name = "dataAttachmentOwner", EmitDefaultValue = false)]
         public string DataAttachmentOwner { get; set; }
 
@@ -76,18 +40,7 @@ namespace SOLMELIN.ClaimsPortal.Model
     }
 
     [DataContract(Name = "getPrintableDocumentResponse")]
-    public class GetPrintableDocumentResponse
+    public class GetPrintableDocumentResponse : AddAttachmentRequest
     {
-        [DataMember(Name = "dataAttachmentGuid", EmitDefaultValue = false)]
-        public Guid DataAttachmentGuid { get; set; }
-
-        [DataMember(Name = "dataAttachmentTitle", EmitDefaultValue = false)]
-        public string DataAttachmentTitle { get; set; }
-
-        [DataMember(Name = "dataAttachmentDesc", EmitDefaultValue = false)]
-        public string DataAttachmentDesc { get; set; }
-
-        [DataMember(Name = "dataAttachmentFileZip", EmitDefaultValue = false)]
-        public byte[] DataAttachmentFileZip { get; set; }
     }
 }

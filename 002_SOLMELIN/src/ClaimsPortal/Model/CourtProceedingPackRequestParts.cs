@@ -34,15 +34,12 @@ namespace SOLMELIN.ClaimsPortal.Model
     }
 
     [DataContract(Name = "courtProceedingPackRequest.claimAndClaimantDetails.claimantDetails")]
-    public class CourtProceedingPackRequestClaimAndClaimantDetailsClaimantDetails
+    public class CourtProceedingPackRequestClaimAndClaimantDetailsClaimantDetails : CourtProceedingsPackClaimAndClaimantDetailsClaimantDetails
     {
         public CourtProceedingPackRequestClaimAndClaimantDetailsClaimantDetails(string occupationCpp = default(string))
+            : base(occupationCpp: occupationCpp)
         {
-            this.OccupationCpp = occupationCpp;
         }
-
-        [DataMember(Name = "occupationCpp", EmitDefaultValue = false)]
-        public string OccupationCpp { get; set; }
     }
 
     [DataContract(Name = "courtProceedingPackRequest.claimantLosses")]
@@ -215,19 +212,12 @@ namespace SOLMELIN.ClaimsPortal.Model
     }
 
     [DataContract(Name = "courtProceedingPackRequest.courtProceedingsPackPartB.fixedCosts")]
-    public class CourtProceedingPackRequestCourtProceedingsPackPartBFixedCosts
+    public class CourtProceedingPackRequestCourtProceedingsPackPartBFixedCosts : CourtProceedingsPackCourtProceedingsPackPartBFixedCosts
     {
         public CourtProceedingPackRequestCourtProceedingsPackPartBFixedCosts(bool stage1FixedCostsPaid = default(bool), bool stage2FixedCostsPaid = default(bool))
+            : base(stage1FixedCostsPaid, stage2FixedCostsPaid)
         {
-            this.Stage1FixedCostsPaid = stage1FixedCostsPaid;
-            this.Stage2FixedCostsPaid = stage2FixedCostsPaid;
         }
-
-        [DataMember(Name = "stage1FixedCostsPaid", EmitDefaultValue = true)]
-        public bool Stage1FixedCostsPaid { get; set; }
-
-        [DataMember(Name = "stage2FixedCostsPaid", EmitDefaultValue = true)]
-        public bool Stage2FixedCostsPaid { get; set; }
     }
 
     [DataContract(Name = "courtProceedingPackRequest.defendantLegalRepresentative")]
@@ -259,42 +249,20 @@ namespace SOLMELIN.ClaimsPortal.Model
     }
 
     [DataContract(Name = "courtProceedingPackRequest.disbursmentDisputed.disbursementDisputedRequestResponse")]
-    public class CourtProceedingPackRequestDisbursmentDisputedDisbursementDisputedRequestResponse
+    public class CourtProceedingPackRequestDisbursmentDisputedDisbursementDisputedRequestResponse : CtDisbursementDisputedRequestResponse
     {
         public CourtProceedingPackRequestDisbursmentDisputedDisbursementDisputedRequestResponse(decimal amountClaimed = default(decimal), decimal amountPaid = default(decimal), string disbursementDisputed = default(string), int disbursementId = default(int))
+            : base(disbursementId, amountClaimed, amountPaid, null, disbursementDisputed)
         {
-            this.AmountClaimed = amountClaimed;
-            this.AmountPaid = amountPaid;
-            this.DisbursementDisputed = disbursementDisputed;
-            this.DisbursementId = disbursementId;
         }
-
-        [DataMember(Name = "amountClaimed", EmitDefaultValue = false)]
-        public decimal AmountClaimed { get; set; }
-
-        [DataMember(Name = "amountPaid", EmitDefaultValue = false)]
-        public decimal AmountPaid { get; set; }
-
-        [DataMember(Name = "disbursementDisputed", EmitDefaultValue = false)]
-        public string DisbursementDisputed { get; set; }
-
-        [DataMember(Name = "disbursementId", EmitDefaultValue = false)]
-        public int DisbursementId { get; set; }
     }
 
     [DataContract(Name = "courtProceedingPackRequest.statementOfTruth")]
-    public class CourtProceedingPackRequestStatementOfTruth
+    public class CourtProceedingPackRequestStatementOfTruth : CtStatementsOfTruth
     {
         public CourtProceedingPackRequestStatementOfTruth(bool retainedSignedCopy = default(bool), C16SignatoryType? signatoryType = default(C16SignatoryType?))
+            : base(signatoryType, retainedSignedCopy)
         {
-            this.RetainedSignedCopy = retainedSignedCopy;
-            this.SignatoryType = signatoryType;
         }
-
-        [DataMember(Name = "retainedSignedCopy", EmitDefaultValue = true)]
-        public bool RetainedSignedCopy { get; set; }
-
-        [DataMember(Name = "signatoryType", EmitDefaultValue = false)]
-        public C16SignatoryType? SignatoryType { get; set; }
     }
 }

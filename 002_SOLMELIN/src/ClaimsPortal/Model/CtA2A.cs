@@ -4,36 +4,16 @@ using Newtonsoft.Json.Converters;
 
 namespace SOLMELIN.ClaimsPortal.Model
 {
+    /// <summary>
+    /// The representative's contact block of the pack requests: the insurer contact fields without an address.
+    /// </summary>
     [DataContract(Name = "ctA2ACompanyDetails")]
-    public class CtA2ACompanyDetails
+    public class CtA2ACompanyDetails : CtInputDefendantInsurerDetails
     {
         public CtA2ACompanyDetails(string contactName = default(string), string contactMiddleName = default(string), string contactSurname = default(string), string emailAddress = default(string), string referenceNumber = default(string), string telephoneNumber = default(string))
+            : base(null, emailAddress, contactName, contactMiddleName, contactSurname, telephoneNumber, referenceNumber)
         {
-            this.ContactName = contactName;
-            this.ContactMiddleName = contactMiddleName;
-            this.ContactSurname = contactSurname;
-            this.EmailAddress = emailAddress;
-            this.ReferenceNumber = referenceNumber;
-            this.TelephoneNumber = telephoneNumber;
         }
-
-        [DataMember(Name = "contactName", EmitDefaultValue = false)]
-        public string ContactName { get; set; }
-
-        [DataMember(Name = "contactMiddleName", EmitDefaultValue = false)]
-        public string ContactMiddleName { get; set; }
-
-        [DataMember(Name = "contactSurname", EmitDefaultValue = false)]
-        public string ContactSurname { get; set; }
-
-        [DataMember(Name = "emailAddress", EmitDefaultValue = false)]
-        public string EmailAddress { get; set; }
-
-        [DataMember(Name = "referenceNumber", EmitDefaultValue = false)]
-        public string ReferenceNumber { get; set; }
-
-        [DataMember(Name = "telephoneNumber", EmitDefaultValue = false)]
-        public string TelephoneNumber { get; set; }
     }
 
     [DataContract(Name = "ctA2AMedCoCase")]
@@ -89,60 +69,15 @@ namespace SOLMELIN.ClaimsPortal.Model
     }
 
     /// <summary>
-    /// One loss line of the interim settlement pack request; loss type n on the wire is enum value n + 1.
+    /// One loss line of the interim settlement pack request; loss type n on the wire is enum value n + 1. Value after contribution and interest rate stay unset.
     /// </summary>
     [DataContract(Name = "ctA2AClaimantLossesInterim")]
-    public class CtA2AClaimantLossesInterim
+    public class CtA2AClaimantLossesInterim : CtClaimantLossesToDateInterim
     {
-        [JsonConverter(typeof(StringEnumConverter))]
-        public enum LossTypeEnum
-        {
-            [EnumMember(Value = "0")] _0 = 1,
-            [EnumMember(Value = "1")] _1 = 2,
-            [EnumMember(Value = "2")] _2 = 3,
-            [EnumMember(Value = "3")] _3 = 4,
-            [EnumMember(Value = "4")] _4 = 5,
-            [EnumMember(Value = "5")] _5 = 6,
-            [EnumMember(Value = "6")] _6 = 7,
-            [EnumMember(Value = "7")] _7 = 8,
-            [EnumMember(Value = "8")] _8 = 9,
-            [EnumMember(Value = "9")] _9 = 10,
-            [EnumMember(Value = "10")] _10 = 11,
-            [EnumMember(Value = "11")] _11 = 12,
-            [EnumMember(Value = "12")] _12 = 13,
-            [EnumMember(Value = "13")] _13 = 14,
-            [EnumMember(Value = "14")] _14 = 15,
-            [EnumMember(Value = "15")] _15 = 16,
-            [EnumMember(Value = "16")] _16 = 17
-        }
-
         public CtA2AClaimantLossesInterim(LossTypeEnum? lossType = default(LossTypeEnum?), bool evidenceAttached = default(bool), string comments = default(string), decimal grossValueClaimed = default(decimal), decimal percContribNegDeductions = default(decimal), bool itemBeingPursued = default(bool))
+            : base(lossType, evidenceAttached, comments, grossValueClaimed, percContribNegDeductions, itemBeingPursued: itemBeingPursued)
         {
-            this.LossType = lossType;
-            this.EvidenceAttached = evidenceAttached;
-            this.Comments = comments;
-            this.GrossValueClaimed = grossValueClaimed;
-            this.PercContribNegDeductions = percContribNegDeductions;
-            this.ItemBeingPursued = itemBeingPursued;
         }
-
-        [DataMember(Name = "lossType", EmitDefaultValue = false)]
-        public LossTypeEnum? LossType { get; set; }
-
-        [DataMember(Name = "evidenceAttached", EmitDefaultValue = true)]
-        public bool EvidenceAttached { get; set; }
-
-        [DataMember(Name = "comments", EmitDefaultValue = false)]
-        public string Comments { get; set; }
-
-        [DataMember(Name = "grossValueClaimed", EmitDefaultValue = false)]
-        public decimal GrossValueClaimed { get; set; }
-
-        [DataMember(Name = "percContribNegDeductions", EmitDefaultValue = false)]
-        public decimal PercContribNegDeductions { get; set; }
-
-        [DataMember(Name = "itemBeingPursued", EmitDefaultValue = true)]
-        public bool ItemBeingPursued { get; set; }
     }
 
     /// <summary>

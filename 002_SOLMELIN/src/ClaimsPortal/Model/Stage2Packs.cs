@@ -65,13 +65,8 @@ namespace SOLMELIN.ClaimsPortal.Model
     }
 
     [DataContract(Name = "stage2AdditionalDamagesPack.agreementData.finalAgreementDetails")]
-    public class Stage2AdditionalDamagesPackAgreementDataFinalAgreementDetails
+    public class Stage2AdditionalDamagesPackAgreementDataFinalAgreementDetails : Stage2SettlementPackAgreementDataFinalAgreementDetails
     {
-        [DataMember(Name = "agreementReached", EmitDefaultValue = false)]
-        public bool AgreementReached { get; set; }
-
-        [DataMember(Name = "agreementDetails", EmitDefaultValue = false)]
-        public Stage2SettlementPackAgreementDataFinalAgreementDetailsAgreementDetails AgreementDetails { get; set; }
     }
 
     [DataContract(Name = "stage2AdditionalDamagesPack.claimantRepresentative")]

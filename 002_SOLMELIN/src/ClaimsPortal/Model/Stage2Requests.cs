@@ -34,39 +34,16 @@ namespace SOLMELIN.ClaimsPortal.Model
     }
 
     [DataContract(Name = "stage2SettlementPackRequest.claimantRepresentative")]
-    public class Stage2SettlementPackRequestClaimantRepresentative
+    public class Stage2SettlementPackRequestClaimantRepresentative : CtA2ACompanyDetails
     {
         public Stage2SettlementPackRequestClaimantRepresentative(CtA2AMedCoCase medCoCase = default(CtA2AMedCoCase), string contactName = default(string), string contactMiddleName = default(string), string contactSurname = default(string), string emailAddress = default(string), string referenceNumber = default(string), string telephoneNumber = default(string))
+            : base(contactName, contactMiddleName, contactSurname, emailAddress, referenceNumber, telephoneNumber)
         {
             this.MedCoCase = medCoCase;
-            this.ContactName = contactName;
-            this.ContactMiddleName = contactMiddleName;
-            this.ContactSurname = contactSurname;
-            this.EmailAddress = emailAddress;
-            this.ReferenceNumber = referenceNumber;
-            this.TelephoneNumber = telephoneNumber;
         }
 
         [DataMember(Name = "medCoCase", EmitDefaultValue = false)]
         public CtA2AMedCoCase MedCoCase { get; set; }
-
-        [DataMember(Name = "contactName", EmitDefaultValue = false)]
-        public string ContactName { get; set; }
-
-        [DataMember(Name = "contactMiddleName", EmitDefaultValue = false)]
-        public string ContactMiddleName { get; set; }
-
-        [DataMember(Name = "contactSurname", EmitDefaultValue = false)]
-        public string ContactSurname { get; set; }
-
-        [DataMember(Name = "emailAddress", EmitDefaultValue = false)]
-        public string EmailAddress { get; set; }
-
-        [DataMember(Name = "referenceNumber", EmitDefaultValue = false)]
-        public string ReferenceNumber { get; set; }
-
-        [DataMember(Name = "telephoneNumber", EmitDefaultValue = false)]
-        public string TelephoneNumber { get; set; }
     }
 
     /// <summary>
