@@ -11,6 +11,9 @@
 //   /api/{rta|elpl}-static|-cr/v{n}/...  Claims Portal REST API (claimsportal.json) (ClaimsPortalRest.cs)
 //   /claimsportal/soap/{pip|elpl}    Claims Portal A2A SOAP services (claimsportal.json) (ClaimsPortalSoap.cs)
 //   /bea/{bex_|bea_ endpoint}        beA gateway (bea.json, bea-test-user.pem)        (Bea.cs)
+//   /clockwork/xml/..., /dynmark/messaging, /comapi/apispaces/..., /thesmsworks/v1/...  SMS providers (sms.json) (Sms.cs)
+//   /ukvd/..., /dvla/..., /dvsa/token, /mot/...  vehicle data, DVLA, DVSA token, MOT history (vehicles.json) (Vehicles.cs)
+//   /files/auth, /files/api/v1/Files  Files API sign-in and upload (files.json)      (FilesApi.cs)
 // Answers come from the request and from what the stand-in holds: an in-memory store seeded from
 // data.json (--data <file>, default data.json beside the program); changes are kept in memory only.
 // Start: dotnet WebServicesStandIn.dll [--urls http://127.0.0.1:18480] [--data data.json] (or run.sh).
@@ -35,4 +38,7 @@ Lists.Map(app, dataDir);
 ClaimsPortalRest.Map(app, dataDir);
 ClaimsPortalSoap.Map(app, dataDir);
 Bea.Map(app, dataDir);
+Sms.Map(app, dataDir);
+Vehicles.Map(app, dataDir);
+FilesApi.Map(app, dataDir);
 app.Run();
