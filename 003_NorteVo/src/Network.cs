@@ -43,12 +43,13 @@ namespace NorteVo
         }
 
         /// <summary>
-        /// The physical address of the first active interface other than loopback, e.g. 00155D012A0B, else "".
+        /// The physical address of the first active interface other than loopback, its bytes separated by '-'
+        /// (17 characters, e.g. 00-15-5D-01-2A-0B, as the licence code reads it), else "".
         /// </summary>
         public static string GetMacAddress()
         {
             NetworkInterface ni = ActiveInterfaces().FirstOrDefault(n => n.GetPhysicalAddress().GetAddressBytes().Length > 0);
-            return ni == null ? "" : ni.GetPhysicalAddress().ToString();
+            return ni == null ? "" : BitConverter.ToString(ni.GetPhysicalAddress().GetAddressBytes());
         }
 
         private static NetworkInterface[] ActiveInterfaces()
