@@ -83,6 +83,11 @@ path, ws = sys.argv[1], sys.argv[2]
 text = re.sub(r'\s*<appSettings>.*?</appSettings>', '', open(path, encoding='utf-8-sig').read(), flags=re.S)
 app = ('\n  <appSettings>\n    <add key="XeroApiBaseURL" value="%s/xero/api.xro/2.0" />\n'
        '    <add key="XeroIdentityURL" value="%s/xero/identity/connect/token" />\n  </appSettings>') % (ws, ws)
+# NorteVo's SMS providers and SOLMELIN's vehicle, MOT and Files API services, in stubs/WebServices.
+for key, url in (('ClockworkBaseURL', '/clockwork'), ('MessagingServicesURL', '/dynmark/messaging'), ('ComapiBaseURL', '/comapi/apispaces/'),
+                 ('UKVDBaseURL', '/ukvd'), ('DVLABaseURL', '/dvla'), ('MOTHistoryBaseURL', '/mot/'), ('DVSATokenURL', '/dvsa/token'),
+                 ('FilesAPIURL', '/files/api/v1/Files')):
+    app = app.replace('  </appSettings>', '    <add key="%s" value="%s%s" />\n  </appSettings>' % (key, ws, url))
 open(path, 'w', encoding='utf-8').write(text.replace('</configSections>', '</configSections>' + app, 1))
 PY
 }
