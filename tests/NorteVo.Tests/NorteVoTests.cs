@@ -1,8 +1,4 @@
 using System;
-using System.IO;
-using System.Net;
-using System.Text;
-using System.Threading.Tasks;
 using NorteVo;
 using Xunit;
 
@@ -29,10 +25,16 @@ namespace NorteVo.Tests
         }
 
         [Fact]
-        public void Activation_FailsWithoutTheLicenceServer()
+        public void Activate_IsRefusedByTheLicenceDatabase()
         {
-            var reg = new RegistrationInformation { ClientName = "Client", AppName = "cManager", Version = "5.4", SerialNumber = Serial, InstallDateTime = Installed, ComputerName = "PC1" };
+            StandIns.AppSettings("DBConnectionString", "Server=127.0.0.1," + StandIns.TdsPort + ";database="
+                + (Environment.GetEnvironmentVariable("LICENCE_DB") ?? "licence") + ";uid=cmanager;pwd=cmanager");
+            var reg = new RegistrationInformation { ClientName = "Client", AppName = "cManager", Version = "5.4", SerialNumber = Serial, InstallDateTime = Installed,
+                ComputerName = Environment.MachineName, MACAddress = RegistrationInformation.GetMACAddress() };
+
             Assert.False(reg.Activate().RegistrationSuccessful);
+            // No licence row: GetActivationCode's check of the remaining licences throws its ApplicationException.
+            Assert.Equal(new ApplicationException().Message, reg.RegistrationMessage);
             Assert.False(reg.CheckAllStillOK());
         }
     }
@@ -93,57 +95,59 @@ namespace NorteVo.Tests
         }
     }
 
+    /// <summary>Each provider as SMSUtils calls it, against the stand-in (stubs/WebServices/Sms.cs, sms.json).</summary>
     public class SMSTests
     {
-        // Answers one request on a loopback listener with the given status and body; returns the request body.
-        static Task<string> ServeOnce(string prefix, int status, string reply)
+        const string To = "447700900123";
+        static readonly string TheSMSWorks = StandIns.WS + "/thesmsworks/v1";
+
+        static SMSTests()
         {
-            var listener = new HttpListener();
-            listener.Prefixes.Add(prefix);
-            listener.Start();
-            return Task.Run(() =>
-            {
-                try
-                {
-                    HttpListenerContext ctx = listener.GetContext();
-                    string body = new StreamReader(ctx.Request.InputStream).ReadToEnd();
-                    byte[] data = Encoding.UTF8.GetBytes(reply);
-                    ctx.Response.StatusCode = status;
-                    ctx.Response.ContentLength64 = data.Length;
-                    ctx.Response.KeepAlive = false;
-                    ctx.Response.OutputStream.Write(data, 0, data.Length);
-                    ctx.Response.Close();
-                    return ctx.Request.Url.AbsolutePath + " " + body;
-                }
-                finally { listener.Stop(); }
-            });
+            StandIns.AppSettings("ClockworkBaseURL", StandIns.WS + "/clockwork", "MessagingServicesURL", StandIns.WS + "/dynmark/messaging",
+                "ComapiBaseURL", StandIns.WS + "/comapi/apispaces/");
         }
 
         [Fact]
-        public async Task SendSMS_Clockwork_ReturnsTheMessageIdOrThrowsTheError()
+        public void Clockwork_SendLowersTheBalanceAndAWrongKeyIsRefused()
         {
-            var request = ServeOnce("http://127.0.0.1:18095/clockwork/", 200, "<Message_Resp><SMS_Resp><To>447700900000</To><MessageID>MSG42</MessageID></SMS_Resp></Message_Resp>");
-            Assert.Equal("MSG42", new SMSUtils().SendSMS("KEY", "447700900000", "Hello", "cManager"));
-            Assert.Contains("<To>447700900000</To>", await request);
+            var sms = new SMSUtils();
+            decimal before = sms.CheckBalance("CLOCKWORK-TEST-KEY", false);
+            Assert.False(string.IsNullOrEmpty(sms.SendSMS("CLOCKWORK-TEST-KEY", To, "Your appointment is at 10:00", "cManager")));
+            Assert.Equal(before - 0.05m, sms.CheckBalance("CLOCKWORK-TEST-KEY", false));
 
-            var failed = ServeOnce("http://127.0.0.1:18095/clockwork/", 200, "<Message_Resp><SMS_Resp><ErrNo>10</ErrNo><ErrDesc>Invalid key</ErrDesc></SMS_Resp></Message_Resp>");
-            var ex = Assert.Throws<Exception>(() => new SMSUtils().SendSMS("BAD", "447700900000", "Hello", null));
-            Assert.Contains("Invalid key", ex.Message);
-            await failed;
+            Assert.Contains("ErrorCode: 2", Assert.Throws<Exception>(() => sms.SendSMS("WRONG-KEY", To, "Hello", null)).Message);
+            Assert.ThrowsAny<Exception>(() => sms.CheckBalance("WRONG-KEY", false));
+            Assert.Equal(0m, sms.CheckBalance("WRONG-KEY", true));
         }
 
         [Fact]
-        public async Task SendSMStheSMSWorks_ReturnsTheMessageId()
+        public void DynMark_SendLowersTheCreditsAndFaultsAreReported()
         {
-            var request = ServeOnce("http://127.0.0.1:18096/", 201, "{\"messageid\":\"W1\"}");
-            Assert.Equal("W1", new SMSUtils().SendSMStheSMSWorks("http://127.0.0.1:18096", "JWT", "447700900000", "Hello", "cManager"));
-            Assert.StartsWith("/message/send ", await request);
+            var sms = new SMSUtils();
+            decimal before = sms.CheckCreditDynMark("dynmark-test", "dynmark-test-secret", false);
+            Assert.False(string.IsNullOrEmpty(sms.SendSMSDynMark("dynmark-test", "dynmark-test-secret", To, "Hello", "cManager")));
+            Assert.Equal(before - 1, sms.CheckCreditSdotdigital("dynmark-test", "dynmark-test-secret", false));
+
+            Assert.Equal("Incorrect credentials.", Assert.Throws<Exception>(() => sms.SendSMSDynMark("dynmark-test", "wrong", To, "Hello", "cManager")).Message);
+            Assert.Equal("An invalid parameter was supplied.", Assert.Throws<Exception>(() => sms.SendSMSDynMark("dynmark-test", "dynmark-test-secret", "", "Hello", "cManager")).Message);
         }
 
         [Fact]
-        public void CheckBalance_IgnoresAnUnreachableProviderWhenAsked()
+        public void Dotdigital_SendsThroughComapi()
         {
-            Assert.Equal(0m, new SMSUtils().CheckBalance("KEY", true));
+            var sms = new SMSUtils();
+            Assert.False(string.IsNullOrEmpty(sms.SendSMSdotdigital("comapi-test-space", "comapi-test-token", To, "Hello", "cManager")));
+            Assert.Contains("Unauthorized", Assert.Throws<Exception>(() => sms.SendSMSdotdigital("comapi-test-space", "wrong", To, "Hello", "cManager")).Message);
+        }
+
+        [Fact]
+        public void TheSMSWorks_SendLowersTheCredits()
+        {
+            var sms = new SMSUtils();
+            decimal before = sms.CheckCredittheSMSWorks(TheSMSWorks, "JWT thesmsworks-test-token");
+            Assert.False(string.IsNullOrEmpty(sms.SendSMStheSMSWorks(TheSMSWorks, "JWT thesmsworks-test-token", To, "Hello", "cManager")));
+            Assert.Equal(before - 1, sms.CheckCredittheSMSWorks(TheSMSWorks, "JWT thesmsworks-test-token"));
+            Assert.Contains("Unauthorized", Assert.Throws<Exception>(() => sms.SendSMStheSMSWorks(TheSMSWorks, "JWT wrong", To, "Hello", "cManager")).Message);
         }
     }
 }
