@@ -6,6 +6,7 @@
 # RunMode: ClaimsPortal, OIC, ClosedCases, CaseDeletion, beAInbox, beAOutbox, Bundesbank,
 # BankHolidays or Xero (also the log's name: <system path>/cManagerRapidUpdate_<RunMode>.log).
 # "scripts/start.sh /settings" only opens the settings dialog.
+# "scripts/start.sh --stand-ins" only starts the stand-ins and points the parameter rows at them (examples/).
 # Environment:
 #   CMANAGER_COMPANY="Company Name|Server|Database|DB user|DB password" writes the user's settings
 #     file with this one company database entry (selected), the user and password encrypted by
@@ -88,6 +89,7 @@ PY
 }
 enc() { csharp -r:"$BIN/NorteVo.dll" -e "print(NorteVo.TDES.EncryptString(System.Environment.GetEnvironmentVariable(\"V\")));" ; }
 start_stand_ins
+[ "${1:-}" = --stand-ins ] && exit 0
 
 # --- company database entry ---------------------------------------------------------------------
 # Mono keeps My.Settings in ~/.local/share/<company>/<exe>_Url_<sha1 of the exe's file URL>/user.config.
