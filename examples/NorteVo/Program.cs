@@ -1,6 +1,6 @@
 // Example: NorteVo's TDES and SMS calls as a caller makes them. The SMS goes through the Clockwork
 // client to the appSetting ClockworkBaseURL (App.config: the web-services stand-in, stubs/WebServices).
-// Argument: the Clockwork API key (default: the stand-in's test key).
+// Argument: the Clockwork API key (default: the stand-in's test account, stubs/WebServices/sms.json).
 using System;
 using NorteVo;
 
@@ -14,7 +14,7 @@ namespace NorteVo.Example
             Console.WriteLine("TDES.EncryptString: " + cipher);
             Console.WriteLine("TDES.DecryptString: " + TDES.DecryptString(cipher));
 
-            string key = args.Length > 0 ? args[0] : "CMANAGER-SMS-TEST";
+            string key = args.Length > 0 ? args[0] : "CLOCKWORK-TEST-KEY";
             SMSUtils sms = new SMSUtils();
             Console.WriteLine("SMSUtils.SendSMS message ID: " + sms.SendSMS(key, "447700900123", "Your case has been updated", "cManager"));
             Console.WriteLine("SMSUtils.CheckBalance: " + sms.CheckBalance(key, false));
