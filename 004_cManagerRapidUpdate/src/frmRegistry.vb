@@ -437,8 +437,6 @@ Public Class frmRegistry
                 Parm.UpdateParmRecord(cManagerSettings.gConn, cManagerSettings.gParameters, cManagerSettings.gUser.ID, False)
             End If
             With New SOLMELIN.Parm
-                'and we have to update the variables in memory ad not rely on the application retstarting
-                cManagerSettings.gParameters = .GetParameters(cManagerSettings.gConn, cManagerSettings.gParameters, True)
                 ' This applies the MDI choice in memory without a restart.
                 If chkCaseDetailsasMDI.Checked Then
                     cManagerSettings.gCaseDetailsAsMDI = True
@@ -487,6 +485,8 @@ Public Class frmRegistry
                 ' This is assigned after My.Settings.Save at 1061, so it reaches disk only if
                 ' settings are saved again later.
                 My.Settings.RuntimeSqlConnectionString = cManagerSettings.gConn
+                'and we have to update the variables in memory ad not rely on the application retstarting
+                cManagerSettings.gParameters = .GetParameters(cManagerSettings.gConn, cManagerSettings.gParameters, True)
                 cManagerSettings.gDebug = chkDebug.Checked
                 cManagerSettings.gTestSystem = chkTestSystem.Checked
                 ' With a debugger attached, debug and test mode are forced on in memory only.
