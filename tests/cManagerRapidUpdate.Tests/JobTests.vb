@@ -311,4 +311,65 @@ Public Class JobTests
         Assert.Contains(lSecond, Global.cManagerRapidUpdate.My.MySettings.Default.CompanyDatabaseList.Cast(Of String))
     End Sub
 
+    ''' <summary>On a fresh machine (no company entry) the dialog opens, and the run goes on with the entry saved in it.</summary>
+    <Fact>
+    Public Sub SettingsDialogOnAFreshMachineGoesOnWithTheSavedEntry()
+        SetUserSettings()
+        Dim lEntry As String = Global.cManagerRapidUpdate.My.MySettings.Default.CompanyDatabaseList(0)
+        Global.cManagerRapidUpdate.My.MySettings.Default.CompanyDatabaseList = New StringCollection
+        cManagerSettings.gSQLServerName = ""
+        Dim lTicks As Integer = 0
+        Using lTimer As New Timer With {.Interval = 200}
+            AddHandler lTimer.Tick, Sub()
+                                        If Not Application.OpenForms.OfType(Of frmRegistry).Any Then Return
+                                        lTicks += 1
+                                        Dim lDialog As Form = Application.OpenForms.OfType(Of frmRegistry).First
+                                        If lTicks = 1 Then
+                                            lDialog.Controls.Find("rchCompanyDatabase", True)(0).Text = lEntry
+                                            lDialog.BeginInvoke(New Action(AddressOf CType(lDialog.Controls.Find("btnUserSave", True)(0), Button).PerformClick))
+                                        ElseIf lTicks > 10 Then
+                                            ' A message box over the dialog (the fault) is closed with it.
+                                            Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f IsNot cManagerBatch).ToList.ForEach(Sub(f) f.Close())
+                                        End If
+                                    End Sub
+            lTimer.Start()
+            Dim lBatch As New cManagerBatch({"ClosedCases"})
+            Application.Run(lBatch)
+            Assert.Equal(0, lBatch.ExitCode)
+        End Using
+        Assert.Equal("127.0.0.1," & TdsPort, cManagerSettings.gSQLServerName)
+    End Sub
+
+    ''' <summary>
+    ''' What the settings dialog sets is saved and read back by the program's own settings (its exe.config, in an
+    ''' application domain of its own), and a URL setting left at its default keeps it.
+    ''' </summary>
+    <Fact>
+    Public Sub SettingsSaveKeepsTheDialogsAndTheURLSettings()
+        Dim lExe As String = GetType(cManagerBatch).Assembly.Location
+        ' The program's settings file, as scripts/start.sh names it: removed, so that the URL settings hold their defaults.
+        Dim lHash As Byte() = Security.Cryptography.SHA1.Create().ComputeHash(Text.Encoding.UTF8.GetBytes("file://" & lExe))
+        Dim lFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "cManagerRapidUpdate", "cManagerRapidUpdate.exe_Url_" & BitConverter.ToString(lHash).Replace("-", "").ToLower)
+        If Directory.Exists(lFolder) Then Directory.Delete(lFolder, True)
+        Dim lDomain As AppDomain = AppDomain.CreateDomain("cManagerRapidUpdate.exe", Nothing, New AppDomainSetup With {.ApplicationBase = Path.GetDirectoryName(lExe), .ConfigurationFile = lExe & ".config"})
+        Try
+            ' Wrong arguments end the program at once: the domain keeps it as the entry assembly, whose settings file is used.
+            Assert.Equal(2, lDomain.ExecuteAssembly(lExe, {"Payroll"}))
+            lDomain.DoCallBack(AddressOf SaveAndReloadSettings)
+            Assert.Equal("True 15 https://www.gov.uk/bank-holidays.json", lDomain.GetData("Read"))
+        Finally
+            AppDomain.Unload(lDomain)
+        End Try
+    End Sub
+
+    Private Shared Sub SaveAndReloadSettings()
+        With Global.cManagerRapidUpdate.My.MySettings.Default
+            .Debug = True
+            .AlertsFrequencyMinutes = 15
+            .Save()
+            .Reload()
+            AppDomain.CurrentDomain.SetData("Read", .Debug & " " & .AlertsFrequencyMinutes & " " & .BankHolidaysURL)
+        End With
+    End Sub
+
 End Class
