@@ -668,6 +668,22 @@ BEGIN
     DELETE FROM CaseVehicles WHERE CaseID = ID;
     DELETE FROM CaseChargingRates WHERE CaseID = ID;
     DELETE FROM LinkedCases WHERE CaseID = ID;
+    DELETE FROM Insurance WHERE CaseID = ID;
+    DELETE jd FROM ClaimPackJudgmentDetails jd JOIN ClaimPackJudgments j ON j.ID = jd.ClaimPackJudgmentID JOIN ClaimPacks p ON p.ID = j.ClaimPackID WHERE p.CaseID = ID;
+    DELETE j FROM ClaimPackJudgments j JOIN ClaimPacks p ON p.ID = j.ClaimPackID WHERE p.CaseID = ID;
+    DELETE d FROM ClaimPackDetails d JOIN ClaimPacks p ON p.ID = d.ClaimPackID WHERE p.CaseID = ID;
+    DELETE FROM ClaimPacks WHERE CaseID = ID;
+    DELETE FROM SettlementPacks WHERE CaseID = ID;
+    DELETE FROM InterimSettlementPacks WHERE CaseID = ID;
+    DELETE FROM PackLosses WHERE CaseID = ID;
+    DELETE FROM PackDisbursements WHERE CaseID = ID;
+    DELETE t FROM ClaimValuesTransactions t JOIN ClaimValuesHeader h ON h.ID = t.HeaderID WHERE h.CaseID = ID;
+    DELETE FROM ClaimValuesHeader WHERE CaseID = ID;
+    DELETE FROM CorrespondancePendingReview WHERE CaseID = ID;
+    DELETE FROM DynamicFieldValues WHERE CaseID = ID;
+    DELETE a FROM beaMessageAttachments a JOIN beaMessages m ON m.ID = a.MessageID WHERE m.CaseID = ID;
+    DELETE r FROM beaMessageRecipients r JOIN beaMessages m ON m.ID = r.MessageID WHERE m.CaseID = ID;
+    DELETE FROM beaMessages WHERE CaseID = ID;
     DELETE FROM Cases WHERE Cases.ID = ID;
   END IF;
 END//

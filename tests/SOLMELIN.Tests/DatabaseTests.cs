@@ -39,14 +39,16 @@ namespace SOLMELIN.Tests
         }
 
         /// <summary>Test set-up rows the library has no call for (users are kept elsewhere).</summary>
-        public void Exec(string pSql, params object[] pValues)
+        public void Exec(string pSql, params object[] pValues) => Scalar(pSql, pValues);
+
+        public object Scalar(string pSql, params object[] pValues)
         {
             using (SqlConnection conn = new SqlConnection(Conn))
             using (SqlCommand cmd = new SqlCommand(pSql, conn))
             {
                 for (int i = 0; i < pValues.Length; i++) cmd.Parameters.AddWithValue("@p" + i, pValues[i]);
                 conn.Open();
-                cmd.ExecuteNonQuery();
+                return cmd.ExecuteScalar();
             }
         }
 
@@ -92,6 +94,36 @@ namespace SOLMELIN.Tests
 
             r.Delete(db.Conn, "test", "BATCH", false, default(DateTime), true, default(DateTime), null);
             Assert.False(r.CaseExists(db.Conn));
+        }
+
+        [Fact]
+        public void Case_DeleteRemovesItsRowsFromEveryTable()
+        {
+            Case c = db.NewCase();
+            foreach (string insert in new[] {
+                "INSERT INTO Insurance (CaseID) VALUES (@p0)", "INSERT INTO ClaimPacks (CaseID) VALUES (@p0)",
+                "INSERT INTO ClaimPackDetails (ClaimPackID, ClaimType) SELECT ID, @p0 FROM ClaimPacks WHERE CaseID = @p0",
+                "INSERT INTO ClaimPackJudgments (ClaimPackID, JudgmentIndex) SELECT ID, @p0 FROM ClaimPacks WHERE CaseID = @p0",
+                "INSERT INTO ClaimPackJudgmentDetails (ClaimPackJudgmentID, Comments) SELECT ID, @p0 FROM ClaimPackJudgments WHERE JudgmentIndex = @p0",
+                "INSERT INTO SettlementPacks (CaseID) VALUES (@p0)", "INSERT INTO InterimSettlementPacks (CaseID, PackID) VALUES (@p0, 1)",
+                "INSERT INTO PackLosses (CaseID, PackType, Section) VALUES (@p0, 'S', 'S2')", "INSERT INTO PackDisbursements (CaseID) VALUES (@p0)",
+                "INSERT INTO ClaimValuesHeader (CaseID) VALUES (@p0)",
+                "INSERT INTO ClaimValuesTransactions (HeaderID, Section) SELECT ID, @p0 FROM ClaimValuesHeader WHERE CaseID = @p0",
+                "INSERT INTO CorrespondancePendingReview (CaseID) VALUES (@p0)", "INSERT INTO DynamicFieldValues (CaseID) VALUES (@p0)",
+                "INSERT INTO beaMessages (CaseID) VALUES (@p0)",
+                "INSERT INTO beaMessageAttachments (MessageID, AttachmentFileName) SELECT ID, @p0 FROM beaMessages WHERE CaseID = @p0",
+                "INSERT INTO beaMessageRecipients (MessageID, RecipientID) SELECT ID, @p0 FROM beaMessages WHERE CaseID = @p0" })
+                db.Exec(insert, c.ID);
+            // Each table with the column that holds the case's ID (the child rows of packs and messages carry it as a mark).
+            string[] rows = { "Insurance.CaseID", "ClaimPacks.CaseID", "ClaimPackDetails.ClaimType", "ClaimPackJudgments.JudgmentIndex",
+                "ClaimPackJudgmentDetails.Comments", "SettlementPacks.CaseID", "InterimSettlementPacks.CaseID", "PackLosses.CaseID",
+                "PackDisbursements.CaseID", "ClaimValuesHeader.CaseID", "ClaimValuesTransactions.Section", "CorrespondancePendingReview.CaseID",
+                "DynamicFieldValues.CaseID", "beaMessages.CaseID", "beaMessageAttachments.AttachmentFileName", "beaMessageRecipients.RecipientID" };
+            Func<string, int> count = r => Convert.ToInt32(db.Scalar("SELECT COUNT(*) FROM " + r.Replace(".", " WHERE ") + " = @p0", c.ID));
+            Assert.Empty(rows.Where(r => count(r) != 1));
+
+            c.Delete(db.Conn, "test", "BATCH", false, default(DateTime), true, default(DateTime), null);
+            Assert.Empty(rows.Where(r => count(r) != 0));
         }
 
         [Fact]
