@@ -281,8 +281,8 @@ Public Class bEA
                 ' CaseID stays 0 and the document is saved unlinked.
                 If Not String.IsNullOrWhiteSpace(messageResponse.metaData.referenceNumber) Then
                     ' The first search uses the court reference (referenceJustice) as its
-                    ' search value.
-                    CaseList = GetCasesList(gConn, "",     ' Inventory Ref
+                    ' search value; an empty one finds no case.
+                    If Not String.IsNullOrWhiteSpace(messageResponse.metaData.referenceJustice) Then CaseList = GetCasesList(gConn, "",     ' Inventory Ref
                                                 "",     ' MatterType
                                                 "",     ' BrannchID
                                                 "",     ' FeeEarnerID
@@ -374,8 +374,6 @@ Public Class bEA
 
             'Urgent mail
             If messageResponse.metaData.urgent = "True" Then
-                ' Urgent is set only for the exact text "True"; any other value counts as not
-                ' urgent.
                 cd.Urgent = True
                 cManagerSecureMessage.Importance = MimeKit.MessageImportance.High
                 cManagerSecureMessage.Priority = MimeKit.MessagePriority.Urgent
@@ -434,8 +432,7 @@ Public Class bEA
             cd.Timestamp = ResolveMessageReceived(messageResponse, ptxtStatus)
             cd.Status = "Downloaded"
 
-            ' A receipt requirement is matched only on the exact lower-case text "true",
-            ' unlike the urgent flag above.
+            ' A receipt requirement is matched only on the exact lower-case text "true".
             If messageResponse.metaData.eebAngefordert = "true" Then
                 cd.ReceiptRequired = True
             Else
@@ -822,7 +819,7 @@ Public Class bEA
                             a.sizeKB = f.Length / 1024
                             ' An empty file is not attached and blocks the send, just like a
                             ' missing file.
-                            If a.sizeKB = 0 Then
+                            If f.Length = 0 Then
                                 oMessage.StatusMessage = "Attachment File Empty:" & att.AttachmentFileName
                                 strErrorMessage = oMessage.StatusMessage
                             Else

@@ -130,6 +130,16 @@ Friend Module Jobs
         Return lCase
     End Function
 
+    ''' <summary>The beA test user BEATEST, with the parameters that bEA reads (SaveMessageToOutbox) loaded.</summary>
+    Friend Function BeATestUser() As User
+        SetUserSettings()
+        cManagerSettings.gConn = Conn
+        FormSubs.readDBSettings(False, Nothing, False)
+        Dim lUser As New User With {.ID = "BEATEST"}
+        lUser.GetDetails(Conn, False, False, 0, 0)
+        Return lUser
+    End Function
+
     Friend Function Stamp(pTime As Date) As String
         Return pTime.ToString("yyyyMMdd'T'HHmmss") & ".000 GMT"
     End Function
@@ -250,16 +260,30 @@ Public Class JobTests
         Assert.Contains("Ladung zum Termin 12 C 345/24", File.ReadAllText(lEml))
     End Sub
 
+    ''' <summary>
+    ''' An urgent message to our own postbox, with our reference (the case number) and no court reference: saved
+    ''' urgent, to the case that our reference names.
+    ''' </summary>
+    <Fact>
+    Public Sub BeAInboxSavesAnUrgentMessageToTheCaseOfOurReference()
+        Dim lUser As User = BeATestUser()
+        Dim lCase As SOLMELIN.Case = NewCase()
+        ' The receiver's reference is the sender's "your reference"; the court reference is the sender's own, left empty.
+        Assert.True(New bEA().SaveMessageToOutbox(0, False, lUser, New List(Of String) From {"P - Test Anwalt || DE.BRAK.TEST.1001 ## Lawyer"},
+                                                  "Eilantrag", "", lCase.ID & "/24", True, False, "Eilt.", New List(Of SOLMELIN.beA.Classes.Attachment)))
+
+        RunJob("beAOutbox")
+        RunJob("beAInbox")
+
+        Assert.True(CBool(Scalar("SELECT Urgent FROM CaseDocuments WHERE CaseID = @p0 AND Type = 'SECUREMAIL'", lCase.ID)))
+    End Sub
+
     <Fact>
     Public Sub BeAOutboxSendsTheMessage()
-        SetUserSettings()
-        cManagerSettings.gConn = Conn
-        FormSubs.readDBSettings(False, Nothing, False)
-        Dim lUser As New User With {.ID = "BEATEST"}
-        lUser.GetDetails(Conn, False, False, 0, 0)
-        ' The sender counts whole KB: a file under half a KB counts as empty.
+        Dim lUser As User = BeATestUser()
+        ' A file under half a KB is sent: only an empty one is refused.
         Dim lFile As String = Path.Combine(SystemFolder("SecureMailPath"), "Schriftsatz.txt")
-        File.WriteAllText(lFile, String.Concat(Enumerable.Repeat("Klageerwiderung. ", 100)))
+        File.WriteAllText(lFile, "Klageerwiderung.")
         Dim lID As Integer
         Assert.True(New bEA().SaveMessageToOutbox(0, False, lUser, New List(Of String) From {"G - Amtsgericht Teststadt || DE.Justiz.TEST.2001 ## Court"},
                                                   "Klageerwiderung 12 C 345/24", "1/24", "12 C 345/24", False, False, "Anbei.",

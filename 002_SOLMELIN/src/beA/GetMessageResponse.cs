@@ -36,10 +36,7 @@ namespace SOLMELIN.beA
             public string referenceNumber { get; set; }
             public string referenceJustice { get; set; }
             public string messageStructureType { get; set; }
-            /// <summary>
-            /// Read as text: a JSON true arrives as "True".
-            /// </summary>
-            public string urgent { get; set; }
+            public bool urgent { get; set; }
             public string eebAngefordert { get; set; }
             public string receptionTime { get; set; }
             // A missing or null date stays DateTime.MinValue.
