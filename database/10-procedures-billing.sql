@@ -124,7 +124,8 @@ BEGIN
   ORDER BY b.TimeStamp, b.ID;
 END//
 
--- Adds (ID 0) or updates a transaction; Identity is its ID.
+-- Adds (ID 0) or updates a transaction; Identity is its ID. ID 0 with the SourceTable and SourceID of a held
+-- transaction (a Xero line read again) updates that transaction.
 DROP PROCEDURE IF EXISTS uspUpdateTransaction//
 CREATE PROCEDURE uspUpdateTransaction(
   `ID` INT,
@@ -190,8 +191,11 @@ CREATE PROCEDURE uspUpdateTransaction(
   OUT `Identity` INT)
 BEGIN
   IF IFNULL(ID, 0) = 0 THEN
-    INSERT INTO Transactions (DateAdded) VALUES (NOW(3));
-    SET `Identity` = LAST_INSERT_ID();
+    SET `Identity` = (SELECT MIN(t.ID) FROM Transactions t WHERE t.SourceTable = SourceTable AND t.SourceID = SourceID);
+    IF `Identity` IS NULL THEN
+      INSERT INTO Transactions (DateAdded) VALUES (NOW(3));
+      SET `Identity` = LAST_INSERT_ID();
+    END IF;
   ELSE
     SET `Identity` = ID;
   END IF;

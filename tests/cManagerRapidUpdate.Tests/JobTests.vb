@@ -207,6 +207,8 @@ Public Class JobTests
         Dim lLog As String = RunJob("Xero")
 
         Assert.Equal(-500D, CDec(Scalar("SELECT ValueNet FROM Transactions WHERE CaseID = 10001 AND SourceID = @p0", "0b6f7a3e-1c2d-4e5f-8a9b-000000000001::1a000000-0000-4000-8000-000000000011")))
+        ' The paid invoice's line, which the invoices and the payments passes both post, is one transaction.
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Transactions WHERE SourceTable = 'X' AND SourceID = @p0", "0b6f7a3e-1c2d-4e5f-8a9b-000000000001::1a000000-0000-4000-8000-000000000011")))
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Transactions WHERE CaseID = 10002 AND SourceID LIKE @p0", "4b000000-0000-4000-8000-000000000002::%")))
         ' The office invoice is no case's.
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM Transactions WHERE SourceID LIKE @p0", "0b6f7a3e-1c2d-4e5f-8a9b-000000000003%")))
