@@ -130,6 +130,16 @@ Friend Module Jobs
         Return lCase
     End Function
 
+    ''' <summary>The beA test user BEATEST, with the parameters that bEA reads (SaveMessageToOutbox) loaded.</summary>
+    Friend Function BeATestUser() As User
+        SetUserSettings()
+        cManagerSettings.gConn = Conn
+        FormSubs.readDBSettings(False, Nothing, False)
+        Dim lUser As New User With {.ID = "BEATEST"}
+        lUser.GetDetails(Conn, False, False, 0, 0)
+        Return lUser
+    End Function
+
     Friend Function Stamp(pTime As Date) As String
         Return pTime.ToString("yyyyMMdd'T'HHmmss") & ".000 GMT"
     End Function
@@ -197,6 +207,8 @@ Public Class JobTests
         Dim lLog As String = RunJob("Xero")
 
         Assert.Equal(-500D, CDec(Scalar("SELECT ValueNet FROM Transactions WHERE CaseID = 10001 AND SourceID = @p0", "0b6f7a3e-1c2d-4e5f-8a9b-000000000001::1a000000-0000-4000-8000-000000000011")))
+        ' The paid invoice's line, which the invoices and the payments passes both post, is one transaction.
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Transactions WHERE SourceTable = 'X' AND SourceID = @p0", "0b6f7a3e-1c2d-4e5f-8a9b-000000000001::1a000000-0000-4000-8000-000000000011")))
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Transactions WHERE CaseID = 10002 AND SourceID LIKE @p0", "4b000000-0000-4000-8000-000000000002::%")))
         ' The office invoice is no case's.
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM Transactions WHERE SourceID LIKE @p0", "0b6f7a3e-1c2d-4e5f-8a9b-000000000003%")))
@@ -250,16 +262,30 @@ Public Class JobTests
         Assert.Contains("Ladung zum Termin 12 C 345/24", File.ReadAllText(lEml))
     End Sub
 
+    ''' <summary>
+    ''' An urgent message to our own postbox, with our reference (the case number) and no court reference: saved
+    ''' urgent, to the case that our reference names.
+    ''' </summary>
+    <Fact>
+    Public Sub BeAInboxSavesAnUrgentMessageToTheCaseOfOurReference()
+        Dim lUser As User = BeATestUser()
+        Dim lCase As SOLMELIN.Case = NewCase()
+        ' The receiver's reference is the sender's "your reference"; the court reference is the sender's own, left empty.
+        Assert.True(New bEA().SaveMessageToOutbox(0, False, lUser, New List(Of String) From {"P - Test Anwalt || DE.BRAK.TEST.1001 ## Lawyer"},
+                                                  "Eilantrag", "", lCase.ID & "/24", True, False, "Eilt.", New List(Of SOLMELIN.beA.Classes.Attachment)))
+
+        RunJob("beAOutbox")
+        RunJob("beAInbox")
+
+        Assert.True(CBool(Scalar("SELECT Urgent FROM CaseDocuments WHERE CaseID = @p0 AND Type = 'SECUREMAIL'", lCase.ID)))
+    End Sub
+
     <Fact>
     Public Sub BeAOutboxSendsTheMessage()
-        SetUserSettings()
-        cManagerSettings.gConn = Conn
-        FormSubs.readDBSettings(False, Nothing, False)
-        Dim lUser As New User With {.ID = "BEATEST"}
-        lUser.GetDetails(Conn, False, False, 0, 0)
-        ' The sender counts whole KB: a file under half a KB counts as empty.
+        Dim lUser As User = BeATestUser()
+        ' A file under half a KB is sent: only an empty one is refused.
         Dim lFile As String = Path.Combine(SystemFolder("SecureMailPath"), "Schriftsatz.txt")
-        File.WriteAllText(lFile, String.Concat(Enumerable.Repeat("Klageerwiderung. ", 100)))
+        File.WriteAllText(lFile, "Klageerwiderung.")
         Dim lID As Integer
         Assert.True(New bEA().SaveMessageToOutbox(0, False, lUser, New List(Of String) From {"G - Amtsgericht Teststadt || DE.Justiz.TEST.2001 ## Court"},
                                                   "Klageerwiderung 12 C 345/24", "1/24", "12 C 345/24", False, False, "Anbei.",
@@ -309,6 +335,67 @@ Public Class JobTests
         Assert.Equal({"tabUserSettings"}, lTabs)
         Global.cManagerRapidUpdate.My.MySettings.Default.Reload()
         Assert.Contains(lSecond, Global.cManagerRapidUpdate.My.MySettings.Default.CompanyDatabaseList.Cast(Of String))
+    End Sub
+
+    ''' <summary>On a fresh machine (no company entry) the dialog opens, and the run goes on with the entry saved in it.</summary>
+    <Fact>
+    Public Sub SettingsDialogOnAFreshMachineGoesOnWithTheSavedEntry()
+        SetUserSettings()
+        Dim lEntry As String = Global.cManagerRapidUpdate.My.MySettings.Default.CompanyDatabaseList(0)
+        Global.cManagerRapidUpdate.My.MySettings.Default.CompanyDatabaseList = New StringCollection
+        cManagerSettings.gSQLServerName = ""
+        Dim lTicks As Integer = 0
+        Using lTimer As New Timer With {.Interval = 200}
+            AddHandler lTimer.Tick, Sub()
+                                        If Not Application.OpenForms.OfType(Of frmRegistry).Any Then Return
+                                        lTicks += 1
+                                        Dim lDialog As Form = Application.OpenForms.OfType(Of frmRegistry).First
+                                        If lTicks = 1 Then
+                                            lDialog.Controls.Find("rchCompanyDatabase", True)(0).Text = lEntry
+                                            lDialog.BeginInvoke(New Action(AddressOf CType(lDialog.Controls.Find("btnUserSave", True)(0), Button).PerformClick))
+                                        ElseIf lTicks > 10 Then
+                                            ' A message box over the dialog (the fault) is closed with it.
+                                            Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f IsNot cManagerBatch).ToList.ForEach(Sub(f) f.Close())
+                                        End If
+                                    End Sub
+            lTimer.Start()
+            Dim lBatch As New cManagerBatch({"ClosedCases"})
+            Application.Run(lBatch)
+            Assert.Equal(0, lBatch.ExitCode)
+        End Using
+        Assert.Equal("127.0.0.1," & TdsPort, cManagerSettings.gSQLServerName)
+    End Sub
+
+    ''' <summary>
+    ''' What the settings dialog sets is saved and read back by the program's own settings (its exe.config, in an
+    ''' application domain of its own), and a URL setting left at its default keeps it.
+    ''' </summary>
+    <Fact>
+    Public Sub SettingsSaveKeepsTheDialogsAndTheURLSettings()
+        Dim lExe As String = GetType(cManagerBatch).Assembly.Location
+        ' The program's settings file, as scripts/start.sh names it: removed, so that the URL settings hold their defaults.
+        Dim lHash As Byte() = Security.Cryptography.SHA1.Create().ComputeHash(Text.Encoding.UTF8.GetBytes("file://" & lExe))
+        Dim lFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "cManagerRapidUpdate", "cManagerRapidUpdate.exe_Url_" & BitConverter.ToString(lHash).Replace("-", "").ToLower)
+        If Directory.Exists(lFolder) Then Directory.Delete(lFolder, True)
+        Dim lDomain As AppDomain = AppDomain.CreateDomain("cManagerRapidUpdate.exe", Nothing, New AppDomainSetup With {.ApplicationBase = Path.GetDirectoryName(lExe), .ConfigurationFile = lExe & ".config"})
+        Try
+            ' Wrong arguments end the program at once: the domain keeps it as the entry assembly, whose settings file is used.
+            Assert.Equal(2, lDomain.ExecuteAssembly(lExe, {"Payroll"}))
+            lDomain.DoCallBack(AddressOf SaveAndReloadSettings)
+            Assert.Equal("True 15 https://www.gov.uk/bank-holidays.json", lDomain.GetData("Read"))
+        Finally
+            AppDomain.Unload(lDomain)
+        End Try
+    End Sub
+
+    Private Shared Sub SaveAndReloadSettings()
+        With Global.cManagerRapidUpdate.My.MySettings.Default
+            .Debug = True
+            .AlertsFrequencyMinutes = 15
+            .Save()
+            .Reload()
+            AppDomain.CurrentDomain.SetData("Read", .Debug & " " & .AlertsFrequencyMinutes & " " & .BankHolidaysURL)
+        End With
     End Sub
 
 End Class
