@@ -833,13 +833,15 @@ BEGIN
   SET FeeEarnerID = IF(OUTCaseID IS NULL, 'NOTFOUND', FeeEarnerID), OUTCaseID = IFNULL(OUTCaseID, 0);
 END//
 
+-- The case whose AlternativeID is the application ID given, bare or followed by "::" and the activity GUID.
 DROP PROCEDURE IF EXISTS uspGetCaseIDFromAlternativeID//
 CREATE PROCEDURE uspGetCaseIDFromAlternativeID(
   `AlternativeID` VARCHAR(100),
   OUT `CaseID` INT)
 BEGIN
   SET CaseID = NULL;
-  SELECT c.ID INTO CaseID FROM Cases c WHERE c.AlternativeID = AlternativeID ORDER BY c.ID DESC LIMIT 1;
+  SELECT c.ID INTO CaseID FROM Cases c WHERE c.AlternativeID = AlternativeID OR c.AlternativeID LIKE CONCAT(AlternativeID, '::%')
+  ORDER BY c.ID DESC LIMIT 1;
   SET CaseID = IFNULL(CaseID, 0);
 END//
 

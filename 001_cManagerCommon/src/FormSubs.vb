@@ -262,7 +262,7 @@ Public Module FormSubs
     ''' <summary>
     ''' E-mails the fee earner the portal notification received for the case.
     ''' </summary>
-    Public Sub TellFEAboutNotification(pCaseID As Integer, pClientID As Integer, pFeeEarnerID As String, pNotificationDateTime As Object, pMessage As String,
+    Public Sub TellFEAboutNotification(pCaseID As Integer, pClientID As String, pFeeEarnerID As String, pNotificationDateTime As Object, pMessage As String,
                                        pCaseStatus As String, pFixedFeeCase As Boolean, pBranchID As Integer)
         SendEmailToFeeEarner(pFeeEarnerID, "Portal Notification for Case " & pCaseID.ToString,
                              "Case: " & pCaseID.ToString & "   Client: " & pClientID.ToString & "   Branch: " & pBranchID.ToString & Environment.NewLine &

@@ -1,58 +1,46 @@
 // Stand-in for the Claims Portal REST API, as called by SOLMELIN.ClaimsPortal.API (Claims, Notifications,
 // Organisation, Processes, Documents) through SOLMELIN.baseAPI.baseApiCaller: base URL = parameter row 6 URL,
-// bearer token from /claimsportal/oauth/token (Tokens.cs; anything else gives 401).
-// {t} is rta or elpl, {v} one of the held apiVersions of that type (else 404).
+// bearer token from /claimsportal/oauth/token (Tokens.cs; anything else gives 401), the user in header loginAs.
+// {t} is rta or elpl, {v} one of the held apiVersions of that type (else 404). The claims are those the A2A
+// SOAP stand-in serves too (ClaimsPortalStore.cs, claimsportal.json).
 //   GET    /api/{t}-static/v{v}/processes/system-process-version  -> {processName, versionMajor, versionMinor}
 //   GET    /api/{t}-static/v{v}/hospital/list                      -> {hospitalsList:[{name, addressLine1..4, postCode}]}
 //   GET    /api/{t}-static/v{v}/organisation/{path}                -> organisation by organisationPath
 //   GET    /api/{t}-static/v{v}/claims/notifications?A2Anotification=True|False  -> {notificationsList:[..]}
 //   DELETE /api/{t}-static/v{v}/claims/{id}/notifications/{guid}   removes the claim's notification
 //   POST   /api/{t}-static/v{v}/claims/search   searchClaimRequest (applicationId, or none for all) -> {claimsList:[claim]}
-//   GET    /api/{t}-static/v{v}/claims/{id}     -> {data: claim data as held}
+//   GET    /api/{t}-static/v{v}/claims/{id}     -> {data: the claim's data}
 //   POST   /api/{t}-static/v{v}/claims/{id}/claim-status  -> {applicationId, activityEngineGuid, phaseCacheId, phaseCacheName}
-//   POST   /api/{t}-static/v{v}/claims/{id}/force-unlock-claim
+//   POST   /api/{t}-static/v{v}/claims/{id}/lock-claim | unlock-claim   the user's lock (another user's gives 423)
+//   POST   /api/{t}-static/v{v}/claims/{id}/force-unlock-claim          clears any lock
 //   GET    /api/{t}-static/v{v}/claims/{id}/printable-documents | /claims/{id}/attachments/  document lists
+//   POST   /api/{t}-static/v{v}/claims/{id}/attachments  {dataAttachmentTitle, ..Desc, ..FileName, ..FileZip} -> {value: guid}
 //   POST   /api/{t}-static/v{v}/claims/printable-documents/{guid};  GET .../claims/attachments/{guid}  one document
-//   POST   /api/{t}-cr/v{v}/claims/{id}/{action}  {activityEngineGuid}: an action held in "transitions" moves the
-//          claim to that phase with a new activityEngineGuid (a stale guid gives 409) -> successfullResponse
-// Errors come as {"error":[{code, type, severity, message}]}. Held in claimsportal.json (beside data.json): per type
-// "apiVersions", "processVersion", "hospitals", "organisations", "claims" (summary fields,
-// "data", "printableDocuments", "attachments"), "notifications" ({.., a2aNotification}); and "transitions"
-// {action: {phaseCacheId, phaseCacheName}}. Changes are kept in memory only.
+//   POST   /api/{t}-cr/v{v}/claims   {documentInput} -> a new claim (its data the documentInput sent), successfullResponse
+//   POST   /api/{t}-cr/v{v}/claims/{id}/{action}  {activityEngineGuid, ..}: the step whose "rest" is action, if the
+//          claim's phase allows it -> successfullResponse {applicationId, activityEngineGuid, phaseCacheId, phaseCacheName}
+// Errors come as {"code","description"} (baseApiCaller reads "(status)description"): 401 token, 404 unknown type,
+// version, claim or document, 409 stale activityEngineGuid, 423 claim locked by another user, 400 step not allowed.
 using System.Text.Json.Nodes;
+using static WebServicesStandIn.ClaimsPortalStore;
 
 namespace WebServicesStandIn;
 
 static class ClaimsPortalRest
 {
-    static IResult Error(int status, string code, string message) =>
-        Results.Json(new { error = new[] { new { code, type = "BUSINESS", severity = "ERROR", message } } }, statusCode: status);
+    static IResult Error(int status, string code, string description) => Results.Json(new { code, description }, statusCode: status);
 
-    static JsonObject Copy(JsonNode n, params string[] fields)
-    {
-        var o = new JsonObject();
-        foreach (string f in fields) if (n[f] != null) o[f] = n[f].DeepClone();
-        return o;
-    }
+    static IResult Refused((string Code, string Message) e) =>
+        Error(e.Code switch { "CLAIM_LOCKED" => 423, "STALE_ACTIVITY" => 409, _ => 400 }, e.Code, e.Message);
 
-    static bool Same(JsonNode n, string value) => string.Equals((string)n, value, StringComparison.OrdinalIgnoreCase);
+    static string User(HttpContext ctx) => ctx.Request.Headers["loginAs"];
 
-    static JsonObject held;
-
-    /// <summary>The held portal (claimsportal.json in dataDir), shared with the SOAP services; lock it to use it.</summary>
-    public static JsonObject Store(string dataDir)
-    {
-        string dataFile = Path.Combine(dataDir, "claimsportal.json");
-        return held ??= File.Exists(dataFile) ? JsonNode.Parse(File.ReadAllText(dataFile)).AsObject() : new JsonObject();
-    }
+    static IResult Status(JsonNode c) => Results.Json(Copy(c, "applicationId", "activityEngineGuid", "phaseCacheId", "phaseCacheName"));
 
     public static void Map(WebApplication app, string dataDir)
     {
-        var store = Store(dataDir);
-
+        var store = Held(dataDir);
         JsonObject Section(string type) => store[type] as JsonObject;
-        JsonArray List(JsonObject section, string name) => (section[name] ??= new JsonArray()).AsArray();
-        JsonNode FindClaim(JsonObject section, string id) => List(section, "claims").FirstOrDefault(c => Same(c["applicationId"], id));
 
         // Every call: a valid Claims Portal token, a held type and version.
         IResult Refuse(HttpContext ctx)
@@ -66,6 +54,12 @@ static class ClaimsPortalRest
 
         var s = app.MapGroup("/api/{t}-static/v{v}").AddEndpointFilter(async (ctx, next) => Refuse(ctx.HttpContext) ?? await next(ctx));
         var cr = app.MapGroup("/api/{t}-cr/v{v}").AddEndpointFilter(async (ctx, next) => Refuse(ctx.HttpContext) ?? await next(ctx));
+
+        // The claim of the route, or 404.
+        IResult WithClaim(string t, string id, Func<JsonNode, IResult> answer)
+        {
+            lock (store) return Find(Section(t), id) is JsonNode c ? answer(c) : Error(404, "CLAIM_NOT_FOUND", "no claim " + id);
+        }
 
         s.MapGet("/processes/system-process-version", (string t) => Results.Json(Section(t)["processVersion"]));
 
@@ -106,85 +100,68 @@ static class ClaimsPortalRest
 
         s.MapPost("/claims/search", (string t, JsonObject request) =>
         {
-            IEnumerable<JsonNode> claims;
-            lock (store) claims = List(Section(t), "claims").Select(c => c.DeepClone()).ToList();
-            if (request?["applicationId"] is JsonNode want) claims = claims.Where(c => Same(c["applicationId"], (string)want));
-            var list = new JsonArray();
-            foreach (var c in claims)
-            {
-                var item = Copy(c, "applicationId", "activityEngineGuid", "phaseCacheId", "phaseCacheName", "versionMajor", "versionMinor", "creationTime", "gdprClaimDeleted");
-                item["attachmentsCount"] = (c["attachments"] as JsonArray)?.Count ?? 0;
-                item["printableDocumentsCount"] = (c["printableDocuments"] as JsonArray)?.Count ?? 0;
-                list.Add(item);
-            }
-            return Results.Json(new JsonObject { ["claimsList"] = list });
-        });
-
-        s.MapGet("/claims/{id}", (string t, string id) =>
-        {
             lock (store)
             {
-                var c = FindClaim(Section(t), id);
-                return c == null ? Error(404, "CLAIM_NOT_FOUND", "no claim " + id) : Results.Json(new JsonObject { ["data"] = (c["data"] ?? new JsonObject()).DeepClone() });
-            }
-        });
-
-        s.MapPost("/claims/{id}/{action}", (string t, string id, string action) =>
-        {
-            lock (store)
-            {
-                var c = FindClaim(Section(t), id);
-                if (c == null) return Error(404, "CLAIM_NOT_FOUND", "no claim " + id);
-                return action switch
+                var list = new JsonArray();
+                foreach (var c in List(Section(t), "claims").Where(c => request?["applicationId"] is not JsonNode want || Same(c["applicationId"], (string)want)))
                 {
-                    "claim-status" => Results.Json(Copy(c, "applicationId", "activityEngineGuid", "phaseCacheId", "phaseCacheName")),
-                    "force-unlock-claim" => Results.Ok(),
-                    _ => Error(404, "NOT_FOUND", "no operation " + action)
-                };
+                    var item = Copy(c, "applicationId", "activityEngineGuid", "phaseCacheId", "phaseCacheName", "versionMajor", "versionMinor", "creationTime", "gdprClaimDeleted");
+                    item["attachmentsCount"] = List(c, "attachments").Count;
+                    item["printableDocumentsCount"] = List(c, "printableDocuments").Count;
+                    list.Add(item);
+                }
+                return Results.Json(new JsonObject { ["claimsList"] = list });
             }
         });
 
-        // Documents: lists per claim, one document by its guid (any claim of the type).
-        JsonNode FindDocument(string t, string list, string guid) =>
-            List(Section(t), "claims").SelectMany(c => (c[list] as JsonArray) ?? new JsonArray()).FirstOrDefault(d => Same(d["dataAttachmentGuid"], guid));
+        s.MapGet("/claims/{id}", (string t, string id) => WithClaim(t, id, c => Results.Json(new JsonObject { ["data"] = (c["data"] ?? new JsonObject()).DeepClone() })));
+
+        s.MapPost("/claims/{id}/{action}", (string t, string id, string action, HttpContext ctx) => WithClaim(t, id, c =>
+        {
+            if (action == "claim-status") return Status(c);
+            if (action == "force-unlock-claim") c.AsObject().Remove("lockedBy");
+            else if (action != "lock-claim" && action != "unlock-claim") return Error(404, "NOT_FOUND", "no operation " + action);
+            else if (Lock(c, User(ctx), action == "lock-claim") is string holder) return Error(423, "CLAIM_LOCKED", "claim " + id + " is locked by " + holder);
+            return Results.Ok();
+        }));
+
+        // Documents: lists per claim, one document by its guid (any claim of the type); attachments as sent.
         foreach (var (list, path) in new[] { ("printableDocuments", "printable-documents"), ("attachments", "attachments") })
         {
-            s.MapGet("/claims/{id}/" + path + "/", (string t, string id) =>
+            s.MapGet("/claims/{id}/" + path, (string t, string id) => WithClaim(t, id, c =>
             {
-                lock (store)
-                {
-                    var c = FindClaim(Section(t), id);
-                    if (c == null) return Error(404, "CLAIM_NOT_FOUND", "no claim " + id);
-                    var items = new JsonArray();
-                    foreach (var d in (c[list] as JsonArray) ?? new JsonArray())
-                        items.Add(Copy(d, "dataAttachmentGuid", "dataAttachmentTitle", "dataAttachmentDesc", "dataAttachmentFileName"));
-                    return Results.Json(new JsonObject { [list == "attachments" ? "attachmentsList" : "printableDocumentsList"] = items });
-                }
-            });
+                var items = new JsonArray();
+                foreach (var d in List(c, list)) items.Add(Copy(d, "dataAttachmentGuid", "dataAttachmentTitle", "dataAttachmentDesc", "dataAttachmentFileName"));
+                return Results.Json(new JsonObject { [list == "attachments" ? "attachmentsList" : "printableDocumentsList"] = items });
+            }));
         }
+        s.MapPost("/claims/{id}/attachments", (string t, string id, JsonObject body, HttpContext ctx) =>
+            WithClaim(t, id, c => Results.Json(new { value = Attach(c, body ?? new JsonObject(), User(ctx)) })));
         s.MapPost("/claims/printable-documents/{guid}", (string t, string guid) =>
         {
-            lock (store) return FindDocument(t, "printableDocuments", guid) is JsonNode d ? Results.Json(d) : Error(404, "DOCUMENT_NOT_FOUND", "no printable document " + guid);
+            lock (store) return Document(Section(t), "printableDocuments", guid) is JsonNode d ? Results.Json(d) : Error(404, "DOCUMENT_NOT_FOUND", "no printable document " + guid);
         });
         s.MapGet("/claims/attachments/{guid}", (string t, string guid) =>
         {
-            lock (store) return FindDocument(t, "attachments", guid) is JsonNode d ? Results.Json(d) : Error(404, "ATTACHMENT_NOT_FOUND", "no attachment " + guid);
+            lock (store) return Document(Section(t), "attachments", guid) is JsonNode d ? Results.Json(d) : Error(404, "ATTACHMENT_NOT_FOUND", "no attachment " + guid);
         });
 
-        cr.MapPost("/claims/{id}/{action}", (string t, string id, string action, JsonObject body) =>
+        cr.MapPost("/claims", async (string t, HttpContext ctx) =>
         {
-            lock (store)
-            {
-                var c = FindClaim(Section(t), id);
-                if (c == null) return Error(404, "CLAIM_NOT_FOUND", "no claim " + id);
-                if (store["transitions"]?[action] is not JsonObject next) return Error(400, "ACTION_NOT_ALLOWED", action + " is not allowed for claim " + id);
-                if (!Same(body?["activityEngineGuid"], (string)c["activityEngineGuid"]))
-                    return Error(409, "STALE_ACTIVITY", "activityEngineGuid is not the claim's current one");
-                c["activityEngineGuid"] = Guid.NewGuid().ToString();
-                c["phaseCacheId"] = next["phaseCacheId"]?.DeepClone();
-                c["phaseCacheName"] = next["phaseCacheName"]?.DeepClone();
-                return Results.Json(Copy(c, "applicationId", "activityEngineGuid", "phaseCacheId", "phaseCacheName"));
-            }
+            byte[] sent;
+            using (var m = new MemoryStream()) { await ctx.Request.Body.CopyToAsync(m); sent = m.ToArray(); }
+            if (JsonNode.Parse(sent)?["documentInput"] is not JsonObject input) return Error(400, "BAD_REQUEST", "no documentInput");
+            lock (store) return Status(Add(store, t, input.DeepClone(), User(ctx), "CNF.json", sent));
         });
+
+        cr.MapPost("/claims/{id}/{action}", (string t, string id, string action, JsonObject body, HttpContext ctx) => WithClaim(t, id, c =>
+        {
+            string op = store["transitions"]?.AsObject().FirstOrDefault(p => Same(p.Value["rest"], action)).Key;
+            body ??= new JsonObject();
+            string guid = (string)body["activityEngineGuid"];
+            body.Remove("activityEngineGuid");
+            return op == null ? Error(404, "NOT_FOUND", "no operation " + action)
+                 : Step(store, t, c, op, guid, User(ctx), body) is { } refused ? Refused(refused) : Status(c);
+        }));
     }
 }

@@ -46,7 +46,7 @@ static class ClaimsPortalSoap
 
     public static void Map(WebApplication app, string dataDir)
     {
-        var store = ClaimsPortalRest.Store(dataDir);
+        var store = ClaimsPortalStore.Held(dataDir);
         foreach (var (path, ns, type) in new[] { ("pip", "http://wstk.pip.crif.com/", "rta"), ("elpl", "http://wstk.elpl.crif.com/", "elpl") })
         {
             app.MapPost("/claimsportal/soap/" + path, async (HttpRequest request) =>

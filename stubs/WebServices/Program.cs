@@ -8,8 +8,9 @@
 //   /oic/oauth/token                 OIC portal token endpoint                      (Tokens.cs)
 //   /oic/claims/api/..., /oic-files/claims/api/file/...  OIC portal API (oic.json) (Oic.cs)
 //   /lists/{name}.txt                insurer and organisation lists (lists.json)   (Lists.cs)
-//   /api/{rta|elpl}-static|-cr/v{n}/...  Claims Portal REST API (claimsportal.json) (ClaimsPortalRest.cs)
-//   /claimsportal/soap/{pip|elpl}    Claims Portal A2A SOAP services (claimsportal.json) (ClaimsPortalSoap.cs)
+//   /api/{rta|elpl}-static|-cr/v{n}/...  Claims Portal REST API (ClaimsPortalRest.cs)
+//   /claimsportal/soap/{pip|elpl}    Claims Portal A2A SOAP services (ClaimsPortalSoap.cs); both serve the claims,
+//                                    locks, steps and notifications of claimsportal.json (ClaimsPortalStore.cs)
 //   /bea/{bex_|bea_ endpoint}        beA gateway (bea.json, bea-test-user.pem)        (Bea.cs)
 // Answers come from the request and from what the stand-in holds: an in-memory store seeded from
 // data.json (--data <file>, default data.json beside the program); changes are kept in memory only.

@@ -10,8 +10,8 @@ Imports SOLMELIN
 <Collection("cManagerSettings")>
 Public Class PortalXmlTests
 
-    <Fact>
-    Public Sub AddClaim_SendsTheCaseAsClaimNotificationXmlAndTakesTheNewClaimKeys()
+    ''' <summary>A public liability case (folder under pFolders) and its parties; fee earner, firm and insurer in the database.</summary>
+    Friend Shared Function NewClaimCase(pFolders As String) As (FeeEarner As String, [Case] As [Case], Client As Client, Defendant As ThirdParty, DefInsurance As Insurance, Accident As Accident)
         Dim lConn As String = RapidClassTests.Conn
         Dim lFeeEarner As String = RapidClassTests.NewUser()
         Dim lFirm As New SOLMELIN.Org With {.Name = "Our Firm LLP", .HouseID = "1", .Street1 = "Deansgate", .Town = "Manchester", .Country = "England", .Postcode = "M3 2BW", .AlternativeID = "TEST-FIRM"}
@@ -21,10 +21,9 @@ Public Class PortalXmlTests
         cManagerSettings.gConn = lConn
         cManagerSettings.gYourCompanyOrgID = lFirm.ID
 
-        Dim lFolders As String = IO.Path.Combine(IO.Path.GetTempPath(), "cmclib-" & Guid.NewGuid().ToString("N"))
         Dim lCase As New [Case] With {.CaseType = "T", .CaseSubType = "C", .Incident = New Date(2024, 5, 1), .FeeEarnerID = lFeeEarner, .SupervisorID = lFeeEarner,
                                       .ProcessInd = "N"c, .CaseSource = "Test", .BranchID = 1, .Notes = "Opened by test", .Description = "Slip in shop"}
-        lCase.Add(lConn, lFeeEarner, lFolders, lFolders, False, New List(Of String))
+        lCase.Add(lConn, lFeeEarner, pFolders, pFolders, False, New List(Of String))
         lCase.InjuryDetails = "Sprained left wrist"
         lCase.RehabRecommended = "N"c
         lCase.RehabNeeds = "N"c
@@ -37,14 +36,23 @@ Public Class PortalXmlTests
         Dim lDefInsurance As New Insurance With {.InsuranceCompanyID = lInsurer.ID, .PolicyNumber = "PL-778899"}
         Dim lAccident As New Accident With {.TimeOfAccident = "14:30", .Location = "Aisle 3, Acme Stores", .NearestTown = "Leeds", .AccidentDetails = "Slipped on spilt oil",
                                             .AccidentReported = "Y", .ReportedDateAndWhom = "1 May 2024 to the store manager"}
+        Return (lFeeEarner, lCase, lClient, lDefendant, lDefInsurance, lAccident)
+    End Function
+
+    <Fact>
+    Public Sub AddClaim_SendsTheCaseAsClaimNotificationXmlAndTakesTheNewClaimKeys()
+        Dim lFolders As String = IO.Path.Combine(IO.Path.GetTempPath(), "cmclib-" & Guid.NewGuid().ToString("N"))
+        Dim lClaim = NewClaimCase(lFolders)
+        Dim lCase As [Case] = lClaim.Case
+        Dim lFeeEarner As String = lClaim.FeeEarner
 
         Dim lPortal As New A2APortal
         Using lServer As New LoopbackServer(AddressOf lPortal.Reply)
             cManagerSettings.gRapidURL_a2a = lServer.Url
             Dim lNewID As String = Nothing, lNewPhase As String = Nothing, lNewGuid As String = Nothing
 
-            Dim lResult = New RapidClass().AddClaim(RapidClassTests.PortalUser(lFeeEarner), lCase, lClient, lDefendant, lDefInsurance, New CaseVehicle, Nothing, Nothing, Nothing,
-                                                    New Insurance, New CaseVehicle, New AltVeh, lAccident, New PoliceDetails, New CaseBus, New CaseFunding With {.FundingUndertaken = "N"},
+            Dim lResult = New RapidClass().AddClaim(RapidClassTests.PortalUser(lFeeEarner), lCase, lClaim.Client, lClaim.Defendant, lClaim.DefInsurance, New CaseVehicle, Nothing, Nothing, Nothing,
+                                                    New Insurance, New CaseVehicle, New AltVeh, lClaim.Accident, New PoliceDetails, New CaseBus, New CaseFunding With {.FundingUndertaken = "N"},
                                                     New Insurance, New Insurance, lNewID, lNewPhase, lNewGuid)
 
             Assert.Equal(PIPWSWebReference.responseCode.Ok, lResult.ResponseCode)

@@ -60,6 +60,7 @@ End Class
 Public Class RapidClassTests
 
     Friend Shared ReadOnly Conn As String = If(Environment.GetEnvironmentVariable("CMANAGER_TEST_CONN"), "Server=127.0.0.1,14330;database=cmanager;uid=cmanager;pwd=cmanager")
+    Friend Shared ReadOnly WS As String = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("WS_PORT"), "18480")
 
     ''' <summary>Test set-up rows the library has no call for (users are kept elsewhere).</summary>
     Friend Shared Sub Exec(pSql As String, ParamArray pValues As Object())

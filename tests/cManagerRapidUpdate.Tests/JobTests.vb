@@ -224,6 +224,7 @@ Public Class JobTests
         SetUserSettings()
         SetParm(6, "InsurerListVersion_RTA", "")
         Exec("UPDATE Orgs SET Status = 'Inactive' WHERE AlternativeID = @p0", "I000101")
+        Dim lCase As SOLMELIN.Case = PortalCase()
 
         Dim lLog As String = RunJob("ClaimsPortal")
 
@@ -231,7 +232,17 @@ Public Class JobTests
         Assert.Equal("Active", Scalar("SELECT Status FROM Orgs WHERE AlternativeID = @p0 AND TypeOfOrganisation = 'Insurance'", "I000101"))
         Assert.Equal("Birch Insurance Plc (Birch Direct)", Scalar("SELECT Name FROM Orgs WHERE AlternativeID = @p0", "I000102"))
         Assert.Contains("Claim Not Found on cManager Database. Application ID ELPL000000002001", lLog)
+        ' The case is found by the application ID before its "::" and activity GUID, and takes the claim's phase and GUID.
+        Assert.Equal("LiabilityAdmitted", Scalar("SELECT Status FROM Cases WHERE ID = @p0", lCase.ID))
+        Assert.Equal("RTA0000000001002::7D0F5A52-0C3E-4B1A-9D7E-1F6B2A3C4D02", Scalar("SELECT AlternativeID FROM Cases WHERE ID = @p0", lCase.ID))
     End Sub
+
+    ''' <summary>A case in the portal process whose AlternativeID holds the held claim RTA0000000001002 (liability admitted) with another activity GUID.</summary>
+    Private Function PortalCase() As SOLMELIN.Case
+        Dim lCase As SOLMELIN.Case = NewCase()
+        Exec("UPDATE Cases SET AlternativeID = @p1, Status = 'ClaimSubmitted', ProcessInd = 'I' WHERE ID = @p0", lCase.ID, "RTA0000000001002::" & Guid.NewGuid().ToString.ToUpper)
+        Return lCase
+    End Function
 
     <Fact>
     Public Sub BeAInboxSavesTheMessage()
