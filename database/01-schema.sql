@@ -9,7 +9,7 @@ CREATE TABLE IF NOT EXISTS Cases (
   ID INT NOT NULL AUTO_INCREMENT,
   `CaseType` VARCHAR(10),
   `CaseSubType` VARCHAR(100),
-  `Status` VARCHAR(20),
+  `Status` VARCHAR(50),
   `IMA` TEXT,
   `LOEDetails` TEXT,
   `ClaimValue` FLOAT,
