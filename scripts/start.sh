@@ -49,6 +49,11 @@ start_stand_ins() {
   set_parm 6 APIVERSION_ELPL 1
   set_parm 6 URL_A2A "$ws/claimsportal/soap/pip"
   set_parm 6 URL_ELPL "$ws/claimsportal/soap/elpl"
+  # The A2A SOAP login (the SOAP path), user|||||password then five backslashes and the default as-user, in plain text as
+  # FormSubs.readDBSettings and RapidClass read it (RapidClass writes a changed password back there; the backslashes are
+  # doubled for the SQL string): the stand-in's SOAP user (claimsportal.json soapUsers), as whom BATCH logs in too.
+  set_parm 6 RAPIDUSER 'CMPORTAL01|||||portal-test-pass\\\\\\\\\\CMPORTAL01'
+  $sql -e "SET @a = 'CMPORTAL01'; PREPARE s FROM 'UPDATE Users SET AlternateID = ? WHERE ID = ''BATCH'''; EXECUTE s USING @a"
   $sql -e "INSERT IGNORE INTO Parms (Code, ID, SubID, CharValue) VALUES (9000, 'UseClaimsPortalAPIs', '', 'TRUE')"
   set_parm 200019 AUTHURL "$ws/oic/oauth/token"
   set_parm 200019 CLIENTID "$(V=CMANAGER-OIC-TEST enc)"

@@ -64,6 +64,8 @@ Friend Module Jobs
         SetParm(6, "APIVERSION_ELPL", "1")
         SetParm(6, "URL_A2A", WS & "/claimsportal/soap/pip")
         SetParm(6, "URL_ELPL", WS & "/claimsportal/soap/elpl")
+        SetParm(6, "RAPIDUSER", "CMPORTAL01|||||portal-test-pass\\\\\CMPORTAL01")
+        Exec("UPDATE Users SET AlternateID = @p0 WHERE ID = 'BATCH'", "CMPORTAL01")
         SetParm(9000, "UseClaimsPortalAPIs", "TRUE")
         SetParm(200019, "AUTHURL", WS & "/oic/oauth/token")
         SetParm(200019, "CLIENTID", NorteVo.TDES.EncryptString("CMANAGER-OIC-TEST"))
@@ -235,6 +237,22 @@ Public Class JobTests
         ' The case is found by the application ID before its "::" and activity GUID, and takes the claim's phase and GUID.
         Assert.Equal("LiabilityAdmitted", Scalar("SELECT Status FROM Cases WHERE ID = @p0", lCase.ID))
         Assert.Equal("RTA0000000001002::7D0F5A52-0C3E-4B1A-9D7E-1F6B2A3C4D02", Scalar("SELECT AlternativeID FROM Cases WHERE ID = @p0", lCase.ID))
+    End Sub
+
+    <Fact>
+    Public Sub ClaimsPortalSoapPathUpdatesACaseFromTheClaimsList()
+        SetUserSettings()
+        Dim lCase As SOLMELIN.Case = PortalCase()
+        SetParm(9000, "UseClaimsPortalAPIs", "FALSE")
+        Try
+            RunJob("ClaimsPortal", "/claimslist")
+        Finally
+            SetParm(9000, "UseClaimsPortalAPIs", "TRUE")
+        End Try
+
+        Assert.Equal("LiabilityAdmitted", Scalar("SELECT Status FROM Cases WHERE ID = @p0", lCase.ID))
+        Assert.Equal("RTA0000000001002::7D0F5A52-0C3E-4B1A-9D7E-1F6B2A3C4D02", Scalar("SELECT AlternativeID FROM Cases WHERE ID = @p0", lCase.ID))
+        Assert.Equal(New Date(2027, 1, 29), CDate(Scalar("SELECT raPIDTimeLimit FROM Cases WHERE ID = @p0", lCase.ID)))
     End Sub
 
     ''' <summary>A case in the portal process whose AlternativeID holds the held claim RTA0000000001002 (liability admitted) with another activity GUID.</summary>
