@@ -10,7 +10,8 @@
 # Environment:
 #   CMANAGER_COMPANY="Company Name|Server|Database|DB user|DB password" writes the user's settings
 #     file with this one company database entry (selected), the user and password encrypted by
-#     NorteVo.TDES, before the start; without it the settings saved by the dialog are used.
+#     NorteVo.TDES, before the start; without it the settings saved by the dialog are used. Either way the
+#     URL settings BankHolidaysURL, InsurerListBaseURL and OrgListBaseURL are pointed at the stand-in.
 #   BUILD_SLOT (default: start) picks the build folder /tmp/build/<slot>.
 set -euo pipefail
 ROOT=$(cd "$(dirname "$0")/.." && pwd)
@@ -103,19 +104,16 @@ start_stand_ins
 
 # --- company database entry ---------------------------------------------------------------------
 # Mono keeps My.Settings in ~/.local/share/<company>/<exe>_Url_<sha1 of the exe's file URL>/user.config.
+dir=${XDG_DATA_HOME:-$HOME/.local/share}/cManagerRapidUpdate/cManagerRapidUpdate.exe_Url_$(printf %s "file://$EXE" | sha1sum | cut -c1-40)
+mkdir -p "$dir"
 if [ -n "${CMANAGER_COMPANY:-}" ]; then
   IFS='|' read -r c_name c_server c_db c_user c_pwd <<<"$CMANAGER_COMPANY"
   c_user=$(V=$c_user enc); c_pwd=$(V=$c_pwd enc)
-  dir=${XDG_DATA_HOME:-$HOME/.local/share}/cManagerRapidUpdate/cManagerRapidUpdate.exe_Url_$(printf %s "file://$EXE" | sha1sum | cut -c1-40)
-  mkdir -p "$dir"
   cat >"$dir/user.config" <<XML
 <?xml version="1.0" encoding="utf-8"?>
 <configuration>
   <userSettings><cManagerRapidUpdate.My.MySettings>
   <setting name="UpgradeSettings" serializeAs="String"><value>False</value></setting>
-  <setting name="BankHolidaysURL" serializeAs="String"><value>http://127.0.0.1:${WS_PORT:-18480}/bank-holidays.json</value></setting>
-  <setting name="InsurerListBaseURL" serializeAs="String"><value>http://127.0.0.1:${WS_PORT:-18480}/lists/</value></setting>
-  <setting name="OrgListBaseURL" serializeAs="String"><value>http://127.0.0.1:${WS_PORT:-18480}/lists/</value></setting>
   <setting name="CompanyDatabaseList" serializeAs="Xml">
     <value>
 <ArrayOfString xmlns:xsd="http://www.w3.org/2001/XMLSchema" xmlns:xsi="http://www.w3.org/2001/XMLSchema-instance">
@@ -126,6 +124,18 @@ if [ -n "${CMANAGER_COMPANY:-}" ]; then
 </configuration>
 XML
 fi
+# The URL settings name the stand-in; the rest of the saved settings stay (an empty company entry opens the
+# dialog).
+python3 - "$dir/user.config" "http://127.0.0.1:${WS_PORT:-18480}" <<'PY'
+import os, re, sys
+path, ws = sys.argv[1], sys.argv[2]
+text = open(path, encoding='utf-8-sig').read() if os.path.exists(path) else ('<?xml version="1.0" encoding="utf-8"?>\n<configuration>\n'
+       '  <userSettings><cManagerRapidUpdate.My.MySettings>\n</cManagerRapidUpdate.My.MySettings></userSettings>\n</configuration>\n')
+for name, url in (('BankHolidaysURL', '/bank-holidays.json'), ('InsurerListBaseURL', '/lists/'), ('OrgListBaseURL', '/lists/')):
+    text = re.sub(r'\s*<setting name="%s".*?</setting>' % name, '', text, flags=re.S).replace('</cManagerRapidUpdate.My.MySettings>',
+        '  <setting name="%s" serializeAs="String"><value>%s%s</value></setting>\n</cManagerRapidUpdate.My.MySettings>' % (name, ws, url), 1)
+open(path, 'w', encoding='utf-8').write(text)
+PY
 
 cd "$BIN"
 if [ -n "${DISPLAY:-}" ]; then

@@ -1281,7 +1281,7 @@ Public Class bEA
                                                     If att.AttachmentFullFileName.StartsWith(gSecureMailPath & "\Outbox\" & oMessage.CaseID.ToString()) Then
                                                         strOutboxFolder = oMessage.CaseID.ToString() & "_" & att.AttachmentFullFileName
                                                         Dim outboxFile As New System.IO.FileInfo(att.AttachmentFullFileName)
-                                                        System.IO.Directory.Delete(outboxFile.DirectoryName)
+                                                        System.IO.Directory.Delete(outboxFile.DirectoryName, True)
                                                         Exit For
                                                     End If
                                                 End If

@@ -28,6 +28,7 @@ Public Class frmRegistry
             chkEnableSpellCheckingForPC.Checked = My.Settings.EnableSpellingCheckingForPC
             chkDebug.Checked = My.Settings.Debug
             chkTestSystem.Checked = My.Settings.TestSystem
+            txtAlerts.Text = My.Settings.AlertsFrequencyMinutes.ToString
             ' With no database name, company-wide settings cannot be read, so only the user tab is
             ' offered.
             If My.Settings.SQLDatabaseName = "" Then
@@ -40,9 +41,6 @@ Public Class frmRegistry
                 txtCompanyName.Text = cManagerSettings.gCompanyName
                 txtSerialNumber.Text = cManagerSettings.gSerialNumber
                 txtMinutesPerUnit.Text = cManagerSettings.gMinutesPerUnit.ToString
-                ' On the user-only path this line is skipped, and txtAlerts keeps its designer
-                ' default of 10.
-                txtAlerts.Text = My.Settings.AlertsFrequencyMinutes.ToString
                 txtAutoLoadLetterCode.Text = cManagerSettings.gAutoLoadLetterCode
                 txtBCCEmailAddress.Text = cManagerSettings.gBCCEmailAddress
                 txtSystemSMTPServer.Text = cManagerSettings.gSystemSMTPServer

@@ -312,8 +312,10 @@ Public Class JobTests
     <Fact>
     Public Sub BeAOutboxSendsTheMessage()
         Dim lUser As User = BeATestUser()
-        ' A file under half a KB is sent: only an empty one is refused.
-        Dim lFile As String = Path.Combine(SystemFolder("SecureMailPath"), "Schriftsatz.txt")
+        ' A file under half a KB is sent: only an empty one is refused. It lies in the message's outbox folder (<CaseID>_<stamp>).
+        Dim lFolder As String = SystemFolder("SecureMailPath") & "\Outbox\0_" & Now.ToString("yyMMddHHmmss")
+        Dim lFile As String = lFolder & "\Schriftsatz.txt"
+        Directory.CreateDirectory(lFolder)
         File.WriteAllText(lFile, "Klageerwiderung.")
         Dim lID As Integer
         Assert.True(New bEA().SaveMessageToOutbox(0, False, lUser, New List(Of String) From {"G - Amtsgericht Teststadt || DE.Justiz.TEST.2001 ## Court"},
@@ -327,18 +329,23 @@ Public Class JobTests
         Assert.True(lMessage.Status = "Sending", lMessage.Status & " " & lMessage.StatusMessage & Environment.NewLine & lLog)
         Assert.False(String.IsNullOrEmpty(lMessage.beAMessageID))
 
-        RunJob("beAOutbox")
+        Dim lConfirmLog As String = RunJob("beAOutbox")
         lMessage.Read(Conn)
         Assert.Equal("Sent", lMessage.Status)
+        Assert.False(Directory.Exists(lFolder), lConfirmLog)
     End Sub
 
     ''' <summary>
     ''' The settings dialog (/settings alone): without the application setting SQLDatabaseName (the test host's
-    ''' own) it offers the user tab only, and "Save Changes &amp; Exit" saves the company database list.
+    ''' own) it offers the user tab only, showing the saved Alerts Frequency, and "Save Changes &amp; Exit" saves the company
+    ''' database list.
     ''' </summary>
     <Fact>
     Public Sub SettingsDialogSavesTheCompanyDatabaseList()
         SetUserSettings()
+        Global.cManagerRapidUpdate.My.MySettings.Default.AlertsFrequencyMinutes = 15
+        Global.cManagerRapidUpdate.My.MySettings.Default.Save()
+        Dim lAlerts As String = ""
         Dim lSecond As String = "[Second Company].[127.0.0.1," & TdsPort & "].[second].[" & NorteVo.TDES.EncryptString("sa") & "].[" & NorteVo.TDES.EncryptString("sa") & "].[None]"
         Dim lTabs As New List(Of String)
         Dim lTicks As Integer = 0
@@ -349,6 +356,7 @@ Public Class JobTests
                                         lTicks += 1
                                         If lTicks = 1 Then
                                             lTabs.AddRange(CType(lDialog.Controls.Find("TabControl1", True)(0), TabControl).TabPages.Cast(Of TabPage).Select(Function(t) t.Name))
+                                            lAlerts = lDialog.Controls.Find("txtAlerts", True)(0).Text
                                             lDialog.Controls.Find("rchCompanyDatabase", True)(0).Text &= lSecond & Environment.NewLine
                                             CType(lDialog.Controls.Find("btnUserSave", True)(0), Button).PerformClick()
                                         ElseIf lTicks > 10 Then
@@ -362,6 +370,7 @@ Public Class JobTests
         End Using
 
         Assert.Equal({"tabUserSettings"}, lTabs)
+        Assert.Equal("15", lAlerts)
         Global.cManagerRapidUpdate.My.MySettings.Default.Reload()
         Assert.Contains(lSecond, Global.cManagerRapidUpdate.My.MySettings.Default.CompanyDatabaseList.Cast(Of String))
     End Sub
