@@ -9,7 +9,7 @@
 //   GET    /api/{t}-static/v{v}/claims/notifications?A2Anotification=True|False  -> {notificationsList:[..]}
 //   DELETE /api/{t}-static/v{v}/claims/{id}/notifications/{guid}   removes the claim's notification
 //   POST   /api/{t}-static/v{v}/claims/search   searchClaimRequest (applicationId, or none for all) -> {claimsList:[claim]}
-//   GET    /api/{t}-static/v{v}/claims/{id}     -> {data: the claim's data}
+//   GET    /api/{t}-static/v{v}/claims/{id}     -> {data: the claim's data, as read back (ClaimsPortalStore.Data)}
 //   POST   /api/{t}-static/v{v}/claims/{id}/claim-status  -> {applicationId, activityEngineGuid, phaseCacheId, phaseCacheName}
 //   POST   /api/{t}-static/v{v}/claims/{id}/lock-claim | unlock-claim   the user's lock (another user's gives 423)
 //   POST   /api/{t}-static/v{v}/claims/{id}/force-unlock-claim          clears any lock
@@ -114,7 +114,7 @@ static class ClaimsPortalRest
             }
         });
 
-        s.MapGet("/claims/{id}", (string t, string id) => WithClaim(t, id, c => Results.Json(new JsonObject { ["data"] = (c["data"] ?? new JsonObject()).DeepClone() })));
+        s.MapGet("/claims/{id}", (string t, string id) => WithClaim(t, id, c => Results.Json(new JsonObject { ["data"] = Data(c) })));
 
         s.MapPost("/claims/{id}/{action}", (string t, string id, string action, HttpContext ctx) => WithClaim(t, id, c =>
         {

@@ -3,7 +3,9 @@
 // fields; "data", the claim in the REST API's JSON form; "printableDocuments", "attachments"; "lockedBy", the
 // user holding the lock; "currentUserID", the allocated user) and "notifications". One "transitions" table
 // for both types and both APIs: {SOAP operation: {"rest": the REST -cr action, "from": [phases] (none: any
-// phase not ending in "End"), "to": the next phase (none: the phase stays)}}. Callers lock Held to use it.
+// phase not ending in "End"), "to": the next phase (none: the phase stays), "timeout": {"days", "timeOutType"}, the
+// current time-out the claim gets in the next phase, that many days ahead}}. Callers lock Held to use it.
+using System.Text.Json;
 using System.Text.Json.Nodes;
 using System.Text.RegularExpressions;
 
@@ -33,6 +35,17 @@ static class ClaimsPortalStore
     }
 
     static string Now() => DateTime.Now.ToString("yyyy-MM-ddTHH:mm:ss");
+
+    /// <summary>The claim's data as the service reads it back (getClaim): as held, but the insurer's "selected",
+    /// sent as true/false, read as 1/0.</summary>
+    public static JsonNode Data(JsonNode claim)
+    {
+        var data = (claim["data"] ?? new JsonObject()).DeepClone();
+        if (data["claimAndClaimantDetails"]?["defendantDetails"]?["insurerInformation"] is JsonObject insurer
+            && insurer["selected"]?.GetValueKind() is JsonValueKind.True or JsonValueKind.False)
+            insurer["selected"] = (bool)insurer["selected"] ? 1 : 0;
+        return data;
+    }
 
     /// <summary>A new claim from the data sent (JSON form) under the next application ID of its type, in the phase
     /// "addClaim" moves it to; the form as sent is its printable document.</summary>
@@ -82,6 +95,11 @@ static class ClaimsPortalStore
             claim["phaseCacheId"] = (string)to;
             claim["phaseCacheName"] = Regex.Replace((string)to, "(?<=[a-z0-9])[A-Z]", m => " " + m.Value.ToLowerInvariant());
         }
+        if (store["transitions"][op]["timeout"] is JsonNode timeout)
+            ((claim["data"] ??= new JsonObject())["timeouts"] ??= new JsonObject())["currentTimeout"] = new JsonObject
+            {
+                ["selectedTimeOut"] = DateTime.Today.AddDays((int)timeout["days"]).ToString("yyyy-MM-dd"), ["timeOutType"] = timeout["timeOutType"].DeepClone()
+            };
         claim["activityEngineGuid"] = Guid.NewGuid().ToString();
         List(store[type], "notifications").Add(new JsonObject
         {

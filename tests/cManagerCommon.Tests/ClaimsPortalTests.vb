@@ -27,6 +27,8 @@ Public Class ClaimsPortalTests
                          New AltVeh, lClaim.Accident, New PoliceDetails, New CaseBus, New CaseFunding With {.FundingUndertaken = "N"}, New Insurance, New Insurance,
                          lNewID, lNewPhase, lNewGuid, "elpl", "1")
         Assert.Equal("ClaimSubmitted", lNewPhase)
+        ' GetRapidTimeOut reads the claim back with getClaim: the time-out of its new phase.
+        Assert.Equal(Today.AddDays(15), lPortal.GetRapidTimeOut("", lUser, lNewID, lCase, Nothing, "elpl", "1"))
         lCase.AlternativeID = lNewID & "::" & lNewGuid
         Dim lFile As String = lCase.Dir & "\Witness statement.txt"
         IO.File.WriteAllText(lFile, "I saw the oil on the floor.")
