@@ -184,11 +184,11 @@ namespace SOLMELIN
                             // pCaseID is used rather than each injury's own CaseID, so all rows
                             // are saved against the given case.
                             _SqlCommand.Parameters.Add("@CaseID", System.Data.SqlDbType.Int).Value = pCaseID;
-                            _SqlCommand.Parameters.Add("@InjuryType", System.Data.SqlDbType.Char, 2).Value = _injury.InjuryType;
+                            _SqlCommand.Parameters.Add("@InjuryType", System.Data.SqlDbType.Char, 2).Value = (object)_injury.InjuryType ?? DBNull.Value;
                             _SqlCommand.Parameters.Add("@Whiplash", System.Data.SqlDbType.Bit).Value = _injury.WhipLash;
                             _SqlCommand.Parameters.Add("@Fracture", System.Data.SqlDbType.Bit).Value = _injury.Fracture;
-                            _SqlCommand.Parameters.Add("@InjurySubType", System.Data.SqlDbType.Char, 2).Value = _injury.InjurySubType;
-                            _SqlCommand.Parameters.Add("@InjuryDescription", System.Data.SqlDbType.NVarChar, 500).Value = _injury.InjuryDescription;
+                            _SqlCommand.Parameters.Add("@InjurySubType", System.Data.SqlDbType.Char, 2).Value = (object)_injury.InjurySubType ?? DBNull.Value;
+                            _SqlCommand.Parameters.Add("@InjuryDescription", System.Data.SqlDbType.NVarChar, 500).Value = (object)_injury.InjuryDescription ?? DBNull.Value;
                             _SqlCommand.Parameters.Add("@UserID", System.Data.SqlDbType.NVarChar, 50).Value = pUserID;
                             _SqlCommand.Transaction = _SqlTransaction;
                             _SqlCommand.ExecuteNonQuery();
