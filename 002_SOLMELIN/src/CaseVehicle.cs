@@ -107,9 +107,9 @@ namespace SOLMELIN
                 cmd = null;
                 // This runs in finally, so the keeper and driver steps also run when the vehicle
                 // update throws. An exception from them then replaces the original one.
-                if(RegKeeperID != null) AddUpdateKeeper(pConn, pCaseID);
+                if(!string.IsNullOrEmpty(RegKeeperID)) AddUpdateKeeper(pConn, pCaseID);
                 else DeleteKeeper(pConn, pCaseID);
-                if(DriverID != null) AddUpdateDriver(pConn, pCaseID);
+                if(!string.IsNullOrEmpty(DriverID)) AddUpdateDriver(pConn, pCaseID);
                 else DeleteDriver(pConn, pCaseID);
             }
         }
