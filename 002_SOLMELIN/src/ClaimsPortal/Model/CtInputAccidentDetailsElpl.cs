@@ -96,7 +96,7 @@ namespace SOLMELIN.ClaimsPortal.Model
         /// <param name="reportedDateAndToWhom">reportedDateAndToWhom (required).</param>
         /// <param name="claimantLocation">claimantLocation (required) (default to ClaimantLocationEnum._0).</param>
         /// <param name="claimantLocationOther">claimantLocationOther (required).</param>
-        public CtInputAccidentDetailsElpl(DateTime accidentDate = default(DateTime), string accidentTime = default(string), string accidentLocation = default(string), string accidentDescription = default(string), IncidentReportedEnum incidentReported = (IncidentReportedEnum)0, string reportedDateAndToWhom = default(string), ClaimantLocationEnum? claimantLocation = default(ClaimantLocationEnum?), string claimantLocationOther = default(string))
+        public CtInputAccidentDetailsElpl(DateTime accidentDate = default(DateTime), string accidentTime = default(string), string accidentLocation = default(string), string accidentDescription = default(string), IncidentReportedEnum incidentReported = IncidentReportedEnum._0, string reportedDateAndToWhom = default(string), ClaimantLocationEnum? claimantLocation = default(ClaimantLocationEnum?), string claimantLocationOther = default(string))
         {
             // to ensure "accidentLocation" is required (not null)
             if (accidentLocation == null)
