@@ -52,8 +52,7 @@ namespace SOLMELIN
             myCommand.Parameters.Add("@LetterCode", System.Data.SqlDbType.NVarChar, 150).Value = this.LetterCode;
             myCommand.Parameters.Add("@Email", System.Data.SqlDbType.Bit).Value = this.Email;
             myCommand.Parameters.Add("@EmailFrom", System.Data.SqlDbType.NVarChar, 250).Value = this.EmailFrom;
-            // The display-name parameter is sent EmailFrom, not EmailFromDisplayName.
-            myCommand.Parameters.Add("@EmailFromDisplayname", System.Data.SqlDbType.NVarChar, 250).Value = this.EmailFrom;
+            myCommand.Parameters.Add("@EmailFromDisplayname", System.Data.SqlDbType.NVarChar, 250).Value = this.EmailFromDisplayName;
             myCommand.Parameters.Add("@EmailTo", System.Data.SqlDbType.NVarChar, 250).Value = this.EmailTo;
             myCommand.Parameters.Add("@EmailBCC", System.Data.SqlDbType.NVarChar, 250).Value = this.EmailBCC;
             myCommand.Parameters.Add("@EmailSubject", System.Data.SqlDbType.NVarChar, 100).Value = this.EmailSubject;
