@@ -236,6 +236,8 @@ namespace SOLMELIN.EmailDragger
                 // through unchanged.
                 if (string.IsNullOrWhiteSpace(safeName)) safeName = $"email_{i}.msg";
                 string destPath = Path.Combine(tempDir, safeName);
+                for (int n = 1; File.Exists(destPath); n++)
+                    destPath = Path.Combine(tempDir, $"{Path.GetFileNameWithoutExtension(safeName)} ({n}){Path.GetExtension(safeName)}");
 
                 // FileContents may come as TYMED_ISTORAGE, TYMED_ISTREAM or TYMED_HGLOBAL;
                 // try them in that order.
@@ -298,6 +300,10 @@ namespace SOLMELIN.EmailDragger
 
                     Notify($"VF[{i}]: saved={saved} → '{destPath}'");
                     if (saved) extracted.Add(destPath);
+                }
+                catch (Exception ex)
+                {
+                    Notify($"VF[{i}]: save error for '{rawName}' ({ex.Message})");
                 }
                 finally
                 {
@@ -475,13 +481,13 @@ namespace SOLMELIN.EmailDragger
             List<string> result = new List<string>();
             try
             {
-                uint count = NativeMethods.DragQueryFile(p, 0xFFFFFFFF, null, 0);
+                uint count = NativeMethods.DragQueryFile(medium.unionMember, 0xFFFFFFFF, null, 0);
                 for (uint i = 0; i < count; i++)
                 {
-                    uint length = NativeMethods.DragQueryFile(p, i, null, 0);
+                    uint length = NativeMethods.DragQueryFile(medium.unionMember, i, null, 0);
                     if (length == 0) continue;
                     char[] buffer = new char[(int)length + 1];
-                    NativeMethods.DragQueryFile(p, i, buffer, (uint)buffer.Length);
+                    NativeMethods.DragQueryFile(medium.unionMember, i, buffer, (uint)buffer.Length);
                     result.Add(new string(buffer, 0, (int)length));
                 }
             }
