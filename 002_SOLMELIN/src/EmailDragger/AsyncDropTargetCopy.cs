@@ -354,9 +354,8 @@ namespace SOLMELIN.EmailDragger
                                             byte[] buf = new byte[len];
                                             Marshal.Copy(pData, buf, 0, len);
 
-                                            // All files go directly into the temp folder, so a
-                                            // name dropped earlier is overwritten by a later item
-                                            // with the same name.
+                                            // All files go directly into the temp folder; a name
+                                            // already present there gets a numbered suffix.
                                             string tempPath = GetTempFilePath(names[i], i);
                                             File.WriteAllBytes(tempPath, buf);
                                             extracted.Add(tempPath);
@@ -405,7 +404,12 @@ namespace SOLMELIN.EmailDragger
             // name, so a per-index .msg name replaces it.
             if (string.IsNullOrWhiteSpace(fileName) || fileName.Trim().Trim('.').Length == 0)
                 fileName = $"email_{index}.msg";
-            return Path.Combine(Path.GetTempPath(), fileName);
+            string baseName = Path.GetFileNameWithoutExtension(fileName);
+            string ext = Path.GetExtension(fileName);
+            string path = Path.Combine(Path.GetTempPath(), fileName);
+            for (int n = 1; File.Exists(path); n++)
+                path = Path.Combine(Path.GetTempPath(), $"{baseName} ({n}){ext}");
+            return path;
         }
 
         private static void CopyIStreamToFile(System.Runtime.InteropServices.ComTypes.IStream istream, string path)
