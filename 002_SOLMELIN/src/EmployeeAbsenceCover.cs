@@ -44,18 +44,16 @@ namespace SOLMELIN
             oCommand.Parameters.Add("@ID", SqlDbType.Int).Value = this.ID;
 
             // CoverDate is nullable, so both null and DateTime.MinValue are sent as DBNull.
-            if (this.CoverDate == default(DateTime))
+            if (this.CoverDate == null || this.CoverDate == default(DateTime))
                 oCommand.Parameters.Add("@CoverDate", SqlDbType.DateTime).Value = System.DBNull.Value;
             else
                 oCommand.Parameters.Add("@CoverDate", SqlDbType.DateTime).Value = this.CoverDate;
 
-            // CoverHours is nullable. Passing null here, rather than DBNull, leaves the parameter
-            // without a value.
-            oCommand.Parameters.Add("@CoverHours", SqlDbType.Time).Value = this.CoverHours;
+            // CoverHours is nullable; null is sent as DBNull.
+            oCommand.Parameters.Add("@CoverHours", SqlDbType.Time).Value = (object)this.CoverHours ?? System.DBNull.Value;
             oCommand.Parameters.Add("@EmployeeID", SqlDbType.NVarChar, 10).Value = this.EmployeeID;
             oCommand.Parameters.Add("@OrgID", SqlDbType.NVarChar, 10).Value = this.OrgID;
-            // A null ClientSectionID is passed as is, not as DBNull.
-            oCommand.Parameters.Add("@ClientSectionID", SqlDbType.Int).Value = this.ClientSectionID;
+            oCommand.Parameters.Add("@ClientSectionID", SqlDbType.Int).Value = (object)this.ClientSectionID ?? System.DBNull.Value;
             oCommand.Parameters.Add("@Narrative", SqlDbType.NVarChar, 255).Value = this.Narrative;
             oCommand.Parameters.Add("@Notes", SqlDbType.NVarChar).Value = this.Notes;
 
