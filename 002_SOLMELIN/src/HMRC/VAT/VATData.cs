@@ -78,7 +78,7 @@ namespace SOLMELIN.HMRC.VAT
                 }
                 else return new DateTime();
             }
-            set { dueDate = value; }
+            set { due = value == DateTime.MinValue ? null : value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture); }
         }
     }
 
@@ -111,7 +111,7 @@ namespace SOLMELIN.HMRC.VAT
                 }
                 else return new DateTime();
             }
-            set { startDate = value; }
+            set { start = value == DateTime.MinValue ? null : value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture); }
         }
         public DateTime endDate
         {
@@ -124,7 +124,7 @@ namespace SOLMELIN.HMRC.VAT
                 }
                 else return new DateTime();
             }
-            set { endDate = value; }
+            set { end = value == DateTime.MinValue ? null : value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture); }
         }
         public DateTime dueDate
         {
@@ -137,7 +137,7 @@ namespace SOLMELIN.HMRC.VAT
                 }
                 else return new DateTime();
             }
-            set { dueDate = value; }
+            set { due = value == DateTime.MinValue ? null : value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture); }
         }
         public DateTime receivedDate
         {
@@ -150,7 +150,7 @@ namespace SOLMELIN.HMRC.VAT
                 }
                 else return new DateTime();
             }
-            set { receivedDate = value; }
+            set { received = value == DateTime.MinValue ? null : value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture); }
         }
     }
 
@@ -178,7 +178,7 @@ namespace SOLMELIN.HMRC.VAT
                 }
                 else return new DateTime();
             }
-            set { receivedDate = value; }
+            set { received = value == DateTime.MinValue ? null : value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture); }
         }
     }
 }
