@@ -128,7 +128,7 @@ namespace SOLMELIN.MOTHistory
                 }
                 else return new DateTime();
             }
-            set { dateCompletedDate = value; }
+            set { completedDate = value.ToString("yyyy-MM-dd'T'HH:mm:ss.fff'Z'", CultureInfo.InvariantCulture); }
         }
 
         public DateTime dateExpiryDate
@@ -144,7 +144,7 @@ namespace SOLMELIN.MOTHistory
                 }
                 else return new DateTime();
             }
-            set { dateExpiryDate = value; }
+            set { expiryDate = value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture); }
         }
     }
 
@@ -176,7 +176,7 @@ namespace SOLMELIN.MOTHistory
                 }
                 else return new DateTime();
             }
-            set { dateFirstUsedDate = value; }
+            set { firstUsedDate = value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture); }
         }
 
         public DateTime dateofRegistration
@@ -190,7 +190,7 @@ namespace SOLMELIN.MOTHistory
                 }
                 else return new DateTime();
             }
-            set { dateofRegistration = value; }
+            set { registrationDate = value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture); }
         }
     }
 }
