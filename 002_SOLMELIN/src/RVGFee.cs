@@ -83,7 +83,7 @@ namespace SOLMELIN
                         {
                             _m.Fee = sqlReader.GetDecimal(4);
                             // Keeps the Fee of the last row read. It is the result only if no band
-                            // at 898 matches, and only when the database was queried on this call.
+                            // at 898 matches; cached calls fall back to the last cached row instead.
                             _fee = _m.Fee;
                         }
 
@@ -119,6 +119,15 @@ namespace SOLMELIN
             if (rvgFee != null && rvgFee.ID > 0)
             {
                 _fee = rvgFee.Fee;
+            }
+            else
+            {
+                var lastRvgFee = pRVGFeeCachedList.LastOrDefault(r => r.FeeType == pFeeType && r.DateRange == _dateRange && r.Rate == pRate);
+
+                if (lastRvgFee != null)
+                {
+                    _fee = lastRvgFee.Fee;
+                }
             }
 
             return (pRVGFeeCachedList, _fee);

@@ -50,6 +50,8 @@ namespace SOLMELIN.Tests
             };
             var (_, fee) = new RVGFee().GetRVGFee(Ranges, cache, "", "RVG", 700, 1.3m, new DateTime(2025, 3, 1));
             Assert.Equal(114.40m, fee);
+            // Above every band, the last band's fee, as when the bands were just read.
+            Assert.Equal(114.40m, new RVGFee().GetRVGFee(Ranges, cache, "", "RVG", 2000, 1.3m, new DateTime(2025, 3, 1)).Item2);
         }
     }
 
