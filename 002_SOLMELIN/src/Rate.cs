@@ -152,16 +152,16 @@ namespace SOLMELIN
         // or DateTime.MaxValue when pDate is on/after the newest rate. List must be sorted newest-first.
         public DateTime FindNextRateChangeDate(DateTime pDate, List<Rate> bankInterestRates)
         {
-            // In a newest-first list this returns the first date later than pDate, which is the
-            // newest change rather than the next one. With rates from 1 Jan, 1 Jul and 1 Oct, 15
-            // Mar returns 1 Oct.
+            // Keeps the earliest date later than pDate, which is the next change. With rates from
+            // 1 Jan, 1 Jul and 1 Oct, 15 Mar returns 1 Jul.
+            DateTime nextChange = DateTime.MaxValue;
             foreach (Rate bankInterestRate in bankInterestRates)
             {
-                if (pDate < bankInterestRate.EffectiveFrom)
-                    return bankInterestRate.EffectiveFrom;
+                if (pDate < bankInterestRate.EffectiveFrom && bankInterestRate.EffectiveFrom < nextChange)
+                    nextChange = bankInterestRate.EffectiveFrom;
             }
 
-            return DateTime.MaxValue;
+            return nextChange;
         }
     }
 }

@@ -294,6 +294,10 @@ namespace SOLMELIN.Tests
             Assert.Equal(2, rates.Count);
             Assert.Equal(3.62m, new Rate().FindApplicableRate(new DateTime(2024, 3, 1), rates));
             Assert.Equal(3.37m, new Rate().FindApplicableRate(new DateTime(2025, 3, 1), rates));
+
+            new Rate(type, new DateTime(2024, 10, 1), 3.12m).AddUpdate(db.Conn, "BATCH");
+            rates = new Rate().GetAllRatesForType(db.Conn, type);
+            Assert.Equal(new DateTime(2024, 7, 1), new Rate().FindNextRateChangeDate(new DateTime(2024, 3, 15), rates));
         }
 
         [Fact]
