@@ -250,10 +250,9 @@ namespace SOLMELIN
                 try
                 {
                     DateTime date;
-                    // The TryParseExact result is ignored. A missing or malformed date leaves date
-                    // as MinValue, which formats as "1 January 0001" rather than empty.
-                    DateTime.TryParseExact(resDVLA.motExpiryDate, "yyyy-MM-dd", CultureInfo.InvariantCulture, DateTimeStyles.None, out date);
-                    vd.MOTExpiryDate = date.ToString("d MMMM yyyy"); 
+                    // A missing or malformed date leaves MOTExpiryDate unset.
+                    if (DateTime.TryParseExact(resDVLA.motExpiryDate, "yyyy-MM-dd", CultureInfo.InvariantCulture, DateTimeStyles.None, out date))
+                        vd.MOTExpiryDate = date.ToString("d MMMM yyyy"); 
                 }
                 catch (Exception e2)
                 {
