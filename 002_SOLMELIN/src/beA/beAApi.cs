@@ -1155,9 +1155,8 @@ namespace SOLMELIN.beA
                                         if (nameNode != null && !string.IsNullOrWhiteSpace(nameNode.InnerText) &&
                                             safeIdNode != null && !string.IsNullOrWhiteSpace(safeIdNode.InnerText))
                                         {
-                                            // This requires exactly "". A null safeId passes the
-                                            // outer check but is not replaced here.
-                                            if (resp.metaData.sender.safeId == "")
+                                            // A null, empty or whitespace safeId is replaced here.
+                                            if (string.IsNullOrWhiteSpace(resp.metaData.sender.safeId))
                                             {
                                                 resp.metaData.sender.safeId = safeIdNode.InnerText;
                                             }
