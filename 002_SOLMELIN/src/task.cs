@@ -508,9 +508,8 @@ namespace SOLMELIN
             myCommand.CommandText = "uspCompleteTask";
             myCommand.CommandType = System.Data.CommandType.StoredProcedure;
             myCommand.Parameters.Add("@ID", SqlDbType.Int).Value = ID;
-            // The task's own UserID is sent as the completing user, not a separate acting user as
-            // in DeleteTask.
-            myCommand.Parameters.Add("@UserID", SqlDbType.NVarChar, 50).Value = UserID;
+            // The acting user is sent as the completing user, as in DeleteTask.
+            myCommand.Parameters.Add("@UserID", SqlDbType.NVarChar, 50).Value = pUserID;
 
             try
             {

@@ -185,7 +185,10 @@ namespace SOLMELIN.Tests
             r.UpdateTask(db.Conn, "BATCH");
             Assert.Equal("Call client again", Utilities.GetTasks(db.Conn, c.ID, null, '\0', true).Single().TaskDetails);
 
-            r.CompleteTask(db.Conn, "BATCH");
+            r.CompleteTask(db.Conn, "JSMITH");
+            Task done = new Task { ID = t.ID };
+            done.Read(db.Conn);
+            Assert.Equal("JSMITH", done.CompletedUserID);
             Assert.Empty(Utilities.GetTasks(db.Conn, c.ID, null, '\0', true));
             Assert.Single(Utilities.GetTasks(db.Conn, c.ID, null, '\0', false));
 
