@@ -279,7 +279,7 @@ namespace NorteVo
                 request.AddHeader("authorization", pToken);
 
                 string lMessageJSON = JsonConvert.SerializeObject(lPayload, Formatting.None, new JsonSerializerSettings { NullValueHandling = NullValueHandling.Ignore });
-                request.AddHeader("content-length", lMessageJSON.Length);
+                request.AddHeader("content-length", System.Text.Encoding.UTF8.GetByteCount(lMessageJSON));
                 request.AddParameter("application/json", lMessageJSON, ParameterType.RequestBody);
                 var response = client.Execute(request);
                 if (response.StatusCode != System.Net.HttpStatusCode.Created)

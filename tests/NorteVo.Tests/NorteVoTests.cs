@@ -147,6 +147,8 @@ namespace NorteVo.Tests
             decimal before = sms.CheckCredittheSMSWorks(TheSMSWorks, "JWT thesmsworks-test-token");
             Assert.False(string.IsNullOrEmpty(sms.SendSMStheSMSWorks(TheSMSWorks, "JWT thesmsworks-test-token", To, "Hello", "cManager")));
             Assert.Equal(before - 1, sms.CheckCredittheSMSWorks(TheSMSWorks, "JWT thesmsworks-test-token"));
+            // Accented letters take two bytes each in the UTF-8 body.
+            Assert.False(string.IsNullOrEmpty(sms.SendSMStheSMSWorks(TheSMSWorks, "JWT thesmsworks-test-token", To, "Grüße, Ihr Termin ist um 10:00", "cManager")));
             Assert.Contains("Unauthorized", Assert.Throws<Exception>(() => sms.SendSMStheSMSWorks(TheSMSWorks, "JWT wrong", To, "Hello", "cManager")).Message);
         }
     }
