@@ -76,7 +76,7 @@ namespace SOLMELIN.ClaimsPortal.Model
         /// <param name="dateOfBirth">dateOfBirth (required).</param>
         /// <param name="titleType">titleType (required) (default to TitleTypeEnum._1).</param>
         /// <param name="otherTitle">otherTitle (required).</param>
-        public CtInputClaimantPersonalDetailsElpl(CtInputAddress address = default(CtInputAddress), string name = default(string), string middleName = default(string), string surname = default(string), DateTime dateOfBirth = default(DateTime), TitleTypeEnum titleType = (TitleTypeEnum)0, string otherTitle = default(string))
+        public CtInputClaimantPersonalDetailsElpl(CtInputAddress address = default(CtInputAddress), string name = default(string), string middleName = default(string), string surname = default(string), DateTime dateOfBirth = default(DateTime), TitleTypeEnum titleType = TitleTypeEnum._1, string otherTitle = default(string))
         {
             // to ensure "address" is required (not null)
             if (address == null)
