@@ -186,27 +186,27 @@ Partial Public Class ClaimsPortal
     Public Function DownloadDocument(pUser As SOLMELIN.User, pCase As SOLMELIN.Case, pDocumentID As String, pSaveFileName As String, pAPIType As String, pAPIVersion As String) As String
         Dim response As SOLMELIN.ClaimsPortal.Model.GetPrintableDocumentResponse
         Dim CPAPIDocuments As New Documents
-        Dim DataNotes1 As String
+        Dim FileName As String
         Dim fileCounter As Integer
-        Dim Data1 As String
+        Dim FullFilePath As String
         Dim f As FileStream
 
         pSaveFileName = FileUtils.MakeValidFileName(pSaveFileName, 0)
         ' "/" and ":" cannot appear in Windows file names, so the short date and time are
         ' rewritten. For example, 09:30 becomes "0930". Separators from other cultures are left as
         ' they are.
-        DataNotes1 = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & " " & pSaveFileName
-        Data1 = pCase.Dir & "\" & DataNotes1
+        FileName = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & " " & pSaveFileName
+        FullFilePath = pCase.Dir & "\" & FileName
 
         fileCounter = 0
 
         ' Counts up until a free name is found, inserting "(n) " before the file name so no
         ' existing case file is overwritten.
-        While System.IO.File.Exists(Data1)
+        While System.IO.File.Exists(FullFilePath)
             'File Exists need to uniq name
             fileCounter += 1
-            DataNotes1 = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
-            Data1 = pCase.Dir & "\" & DataNotes1
+            FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
+            FullFilePath = pCase.Dir & "\" & FileName
         End While
 
         response = CPAPIDocuments.getPrintableDocument(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID, pDocumentID)
@@ -214,7 +214,7 @@ Partial Public Class ClaimsPortal
         ' With no content, no file, billing entry or case document is created, but the reserved
         ' name is still returned.
         If response IsNot Nothing AndAlso response.DataAttachmentFileZip IsNot Nothing Then
-            f = New FileStream(Data1, FileMode.Create)
+            f = New FileStream(FullFilePath, FileMode.Create)
             f.Write(response.DataAttachmentFileZip, 0, response.DataAttachmentFileZip.Length)
             f.Close()
 
@@ -227,7 +227,7 @@ Partial Public Class ClaimsPortal
             b.Narrative = "File " & pSaveFileName & " Downloaded "
             ' This leaves the name relative to the case folder. With Dir "C:\Cases\42", the first
             ' 12 characters ("C:\Cases\42\") are dropped.
-            b.FileName = Data1.Remove(0, pCase.Dir.Length + 1)
+            b.FileName = FullFilePath.Remove(0, pCase.Dir.Length + 1)
             b.NoOfUnits = 0
             ' Units, quantity and cost are all zero, so the entry records the event on the ledger
             ' without charging.
@@ -251,14 +251,14 @@ Partial Public Class ClaimsPortal
             CaseDocument.Status = "Downloaded"
             CaseDocument.Type = "Document"
             CaseDocument.SubType = ""
-            CaseDocument.Filename = Data1.Remove(0, pCase.Dir.Length + 1)
+            CaseDocument.Filename = FullFilePath.Remove(0, pCase.Dir.Length + 1)
             CaseDocument.Selected = False
             CaseDocument.AddUpdateByDocumentID(gConn)
 
         End If
 
 
-        Return DataNotes1
+        Return FileName
     End Function
 
     ''' <summary>
@@ -269,25 +269,25 @@ Partial Public Class ClaimsPortal
     Public Function GetFile(pUser As SOLMELIN.User, pCase As SOLMELIN.Case, pDocumentID As String, pSaveFileName As String, pAPIType As String, pAPIVersion As String) As String
         Dim response As SOLMELIN.ClaimsPortal.Model.AttachmentResponse
         Dim CPAPIDocuments As New Documents
-        Dim DataNotes1 As String = ""
+        Dim FileName As String = ""
         Dim fileCounter As Integer
-        Dim Data1 As String = ""
+        Dim FullFilePath As String = ""
         Dim f As FileStream
 
         pSaveFileName = FileUtils.MakeValidFileName(pSaveFileName, 0)
         ' A name that is blank after cleaning falls back to a fixed one so the path still ends in
         ' a file name.
         If pSaveFileName.Trim = "" Then pSaveFileName = "Claims Portal Note"
-        DataNotes1 = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & " " & pSaveFileName
-        Data1 = pCase.Dir & "\" & DataNotes1
+        FileName = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & " " & pSaveFileName
+        FullFilePath = pCase.Dir & "\" & FileName
 
         fileCounter = 0
 
-        While System.IO.File.Exists(Data1)
+        While System.IO.File.Exists(FullFilePath)
             'File Exists need to uniq name
             fileCounter += 1
-            DataNotes1 = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
-            Data1 = pCase.Dir & "\" & DataNotes1
+            FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
+            FullFilePath = pCase.Dir & "\" & FileName
         End While
 
         response = CPAPIDocuments.getAttachment(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID, pDocumentID)
@@ -336,7 +336,7 @@ Partial Public Class ClaimsPortal
             Else
 
                 ' The path reserved above is written only here, for attachments that carry a file.
-                f = New FileStream(Data1, FileMode.Create)
+                f = New FileStream(FullFilePath, FileMode.Create)
                 f.Write(response.DataAttachmentFileZip, 0, response.DataAttachmentFileZip.Length)
                 f.Close()
 
@@ -347,10 +347,10 @@ Partial Public Class ClaimsPortal
                 b.CaseID = pCase.ID
                 b.FeeEarnerID = pUser.ID
                 b.Narrative = "File " & pSaveFileName & response.DataAttachmentTitle & " Downloaded " & Environment.NewLine & "Attachedment Owner: " & response.DataAttachmentOwner & " Attachment Date: " & response.DataAttachmentDate
-                If DataNotes1 = vbNullString Then
-                    b.FileName = Data1.Remove(0, pCase.Dir.Length + 1)
+                If FileName = vbNullString Then
+                    b.FileName = FullFilePath.Remove(0, pCase.Dir.Length + 1)
                 Else
-                    b.FileName = DataNotes1
+                    b.FileName = FileName
                 End If
 
                 b.NoOfUnits = 0
@@ -374,10 +374,10 @@ Partial Public Class ClaimsPortal
                 CaseDocument.Status = "Downloaded"
                 CaseDocument.Type = "Attachment"
                 CaseDocument.SubType = ""
-                If DataNotes1 = vbNullString Then
-                    CaseDocument.Filename = Data1.Remove(0, pCase.Dir.Length + 1)
+                If FileName = vbNullString Then
+                    CaseDocument.Filename = FullFilePath.Remove(0, pCase.Dir.Length + 1)
                 Else
-                    CaseDocument.Filename = DataNotes1
+                    CaseDocument.Filename = FileName
                 End If
 
                 CaseDocument.Selected = False
@@ -385,7 +385,7 @@ Partial Public Class ClaimsPortal
             End If
         End If
 
-        Return DataNotes1
+        Return FileName
     End Function
 
     ''' <summary>
