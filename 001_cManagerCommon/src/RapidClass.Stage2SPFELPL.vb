@@ -65,7 +65,7 @@ Partial Public Class RapidClass
                         ' Only the ByRef copy of the GUID is upper-cased. If the portal returns no
                         ' GUID, ToUpper throws a NullReferenceException.
                         pnewActivityEngineGUID = response.claimInfoResponse.claimInfo.activityEngineGuid.ToUpper
-                        Dim try2 As New PIPWSWebReference.claimInfo
+                        Dim lPIPClaimInfo As New PIPWSWebReference.claimInfo
                         Dim srcprops() As System.Reflection.PropertyInfo = Nothing
                         Dim destprops() As System.Reflection.PropertyInfo = Nothing
                         ' ReturnData always carries a PIPWSWebReference.claimInfo, never the ELPL
@@ -73,8 +73,8 @@ Partial Public Class RapidClass
                         ' matching the two property lists.
                         srcprops = GetType(ELPLWSWebReference.claimInfo).GetProperties
                         destprops = GetType(PIPWSWebReference.claimInfo).GetProperties
-                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, try2)
-                        lReply.ReturnData = try2
+                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, lPIPClaimInfo)
+                        lReply.ReturnData = lPIPClaimInfo
 
                     Case ELPLWSWebReference.responseCode.Error
                         lReply.Message = response.claimInfoResponse.message
@@ -140,13 +140,13 @@ Partial Public Class RapidClass
                         pnewApplicationID = response.claimInfoResponse.claimInfo.applicationId
                         pnewClaimStatusID = response.claimInfoResponse.claimInfo.phaseCacheId
                         pnewActivityEngineGUID = response.claimInfoResponse.claimInfo.activityEngineGuid.ToUpper
-                        Dim try2 As New PIPWSWebReference.claimInfo
+                        Dim lPIPClaimInfo As New PIPWSWebReference.claimInfo
                         Dim srcprops() As System.Reflection.PropertyInfo = Nothing
                         Dim destprops() As System.Reflection.PropertyInfo = Nothing
                         srcprops = GetType(ELPLWSWebReference.claimInfo).GetProperties
                         destprops = GetType(PIPWSWebReference.claimInfo).GetProperties
-                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, try2)
-                        lReply.ReturnData = try2
+                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, lPIPClaimInfo)
+                        lReply.ReturnData = lPIPClaimInfo
 
                     Case ELPLWSWebReference.responseCode.Error
                         lReply.Message = response.claimInfoResponse.message
@@ -212,13 +212,13 @@ Partial Public Class RapidClass
                         pnewApplicationID = response.claimInfoResponse.claimInfo.applicationId
                         pnewClaimStatusID = response.claimInfoResponse.claimInfo.phaseCacheId
                         pnewActivityEngineGUID = response.claimInfoResponse.claimInfo.activityEngineGuid.ToUpper
-                        Dim try2 As New PIPWSWebReference.claimInfo
+                        Dim lPIPClaimInfo As New PIPWSWebReference.claimInfo
                         Dim srcprops() As System.Reflection.PropertyInfo = Nothing
                         Dim destprops() As System.Reflection.PropertyInfo = Nothing
                         srcprops = GetType(ELPLWSWebReference.claimInfo).GetProperties
                         destprops = GetType(PIPWSWebReference.claimInfo).GetProperties
-                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, try2)
-                        lReply.ReturnData = try2
+                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, lPIPClaimInfo)
+                        lReply.ReturnData = lPIPClaimInfo
 
                     Case ELPLWSWebReference.responseCode.Error
                         lReply.Message = response.claimInfoResponse.message
@@ -303,13 +303,13 @@ Partial Public Class RapidClass
                         pnewApplicationId = response.claimInfoResponse.claimInfo.applicationId
                         pnewClaimStatusID = response.claimInfoResponse.claimInfo.phaseCacheId
                         pnewActivityEngineGuid = response.claimInfoResponse.claimInfo.activityEngineGuid.ToUpper
-                        Dim try2 As New PIPWSWebReference.claimInfo
+                        Dim lPIPClaimInfo As New PIPWSWebReference.claimInfo
                         Dim srcprops() As System.Reflection.PropertyInfo = Nothing
                         Dim destprops() As System.Reflection.PropertyInfo = Nothing
                         srcprops = GetType(ELPLWSWebReference.claimInfo).GetProperties
                         destprops = GetType(PIPWSWebReference.claimInfo).GetProperties
-                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, try2)
-                        lReply.ReturnData = try2
+                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, lPIPClaimInfo)
+                        lReply.ReturnData = lPIPClaimInfo
 
                         ' Document syncing runs only after the portal has accepted the request.
                         ' Any exception here is swallowed, so a failed download never changes the
@@ -415,13 +415,13 @@ Partial Public Class RapidClass
                         pnewApplicationID = response.claimInfoResponse.claimInfo.applicationId
                         pnewClaimStatusID = response.claimInfoResponse.claimInfo.phaseCacheId
                         pnewActivityEngineGUID = response.claimInfoResponse.claimInfo.activityEngineGuid.ToUpper
-                        Dim try2 As New PIPWSWebReference.claimInfo
+                        Dim lPIPClaimInfo As New PIPWSWebReference.claimInfo
                         Dim srcprops() As System.Reflection.PropertyInfo = Nothing
                         Dim destprops() As System.Reflection.PropertyInfo = Nothing
                         srcprops = GetType(ELPLWSWebReference.claimInfo).GetProperties
                         destprops = GetType(PIPWSWebReference.claimInfo).GetProperties
-                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, try2)
-                        lReply.ReturnData = try2
+                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, lPIPClaimInfo)
+                        lReply.ReturnData = lPIPClaimInfo
 
                     Case ELPLWSWebReference.responseCode.Error
                         lReply.Message = response.claimInfoResponse.message
@@ -489,13 +489,13 @@ Partial Public Class RapidClass
                         pnewApplicationID = response.claimInfoResponse.claimInfo.applicationId
                         pnewClaimStatusID = response.claimInfoResponse.claimInfo.phaseCacheId
                         pnewActivityEngineGUID = response.claimInfoResponse.claimInfo.activityEngineGuid.ToUpper
-                        Dim try2 As New PIPWSWebReference.claimInfo
+                        Dim lPIPClaimInfo As New PIPWSWebReference.claimInfo
                         Dim srcprops() As System.Reflection.PropertyInfo = Nothing
                         Dim destprops() As System.Reflection.PropertyInfo = Nothing
                         srcprops = GetType(ELPLWSWebReference.claimInfo).GetProperties
                         destprops = GetType(PIPWSWebReference.claimInfo).GetProperties
-                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, try2)
-                        lReply.ReturnData = try2
+                        PropertyHandler.SetProperties(srcprops, destprops, response.claimInfoResponse.claimInfo, lPIPClaimInfo)
+                        lReply.ReturnData = lPIPClaimInfo
 
                     Case ELPLWSWebReference.responseCode.Error
                         lReply.Message = response.claimInfoResponse.message
