@@ -240,9 +240,7 @@ Partial Public Class ClaimsPortalJSON
             Next
         End If
 
-        Dim lDisbursementDisputed As CourtProceedingPackRequestDisbursmentDisputed = New CourtProceedingPackRequestDisbursmentDisputed(lDisbursementDisputedList)
-
-        Return lDisbursementDisputed
+        Return New CourtProceedingPackRequestDisbursmentDisputed(lDisbursementDisputedList)
     End Function
 
 #End Region
