@@ -191,7 +191,7 @@ Partial Public Class RapidClass
             ' The upper bound is length minus one, so a 1,000-byte file gives indexes 0 to 999 and
             ' an empty file gives an empty array.
             ReDim lBytBLOB(lFileLen - 1)
-            lFileStream.Read(lBytBLOB, 0, CInt(lFileLen))
+            lFileStream.Read(lBytBLOB, 0, lFileLen)
 
         End Using
 

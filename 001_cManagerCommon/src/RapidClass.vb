@@ -522,7 +522,7 @@ Partial Public Class RapidClass
                         lBillingItem.FixedFeeEntry = pCase.FixedFeeCase
                         lBillingItem.NonChargeable = False
                         lBillingItem.UnitType = "U"
-                        lBillingItem.AddUpdate(gConn, pUser.ID, pCase.ClientID, 0, 0, CInt(gMinutesPerUnit), Nothing, Nothing, gVATRates, gCreateLinkedFinancialTransaction)
+                        lBillingItem.AddUpdate(gConn, pUser.ID, pCase.ClientID, 0, 0, gMinutesPerUnit, Nothing, Nothing, gVATRates, gCreateLinkedFinancialTransaction)
                         lBillingItem = Nothing
 
                         Dim lCaseDoc As New CaseDocument
@@ -622,7 +622,7 @@ Partial Public Class RapidClass
                         ' As in SendFile, the billing entry, case-notes line and case document are
                         ' written only after an Ok reply. Any of them failing throws after the
                         ' note already exists on the portal.
-                        lBillingItem.AddUpdate(gConn, pUser.ID, pCase.ClientID, 0, 0, CInt(gMinutesPerUnit), Nothing, Nothing, gVATRates, gCreateLinkedFinancialTransaction)
+                        lBillingItem.AddUpdate(gConn, pUser.ID, pCase.ClientID, 0, 0, gMinutesPerUnit, Nothing, Nothing, gVATRates, gCreateLinkedFinancialTransaction)
                         ' The case-notes line is stamped "ddMMMyy HH:mm" and then gives the user
                         ' ID, followed by the note text.
                         pCase.AppendCaseNotes(gConn, (DateTime.Now.ToString("ddMMMyy") & DateTime.Now.ToString(" HH:mm")) & " (" & pUser.ID & ") " & "Note Added to Claims Portal :" & pNote & Environment.NewLine)
