@@ -368,7 +368,7 @@ Partial Public Class ClaimsPortal
 
     ''' <summary>
     ''' Same flow for the interim settlement pack. It takes an InterimSettlementPack instead of
-    ''' a SettlementPack, builds the body with CreateISPFRequestXML, and fetches
+    ''' a SettlementPack, builds the body with CreateISPFRequest, and fetches
     ''' "InterimSettlementPack.pdf" every time.
     ''' </summary>
     Public Function AddInterimSPFRequest(pUser As User, pCase As [Case], pClient As Client, pDefendant As ThirdParty, pDefInsurance As Insurance,
@@ -400,7 +400,7 @@ Partial Public Class ClaimsPortal
 
         ' The same AlternativeID layout applies: from index 18 on must be a GUID, and the
         ' first 16 characters go with the request.
-        Dim interimSPFRequestSPFRequestmodel As New SOLMELIN.ClaimsPortal.Model.AddInterimSPFRequestInterimSettlementPackRequest(New Guid(pCase.AlternativeID.Substring(18)), claimportaljson.CreateISPFRequestXML)
+        Dim interimSPFRequestSPFRequestmodel As New SOLMELIN.ClaimsPortal.Model.AddInterimSPFRequestInterimSettlementPackRequest(New Guid(pCase.AlternativeID.Substring(18)), claimportaljson.CreateISPFRequest)
 
         Dim addInterimSPFRequestSPFRequestresponse As SOLMELIN.ClaimsPortal.Model.SuccessfullResponse = cpClaims.addInterimSPFRequest(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID, pCase.AlternativeID.Substring(0, 16), interimSPFRequestSPFRequestmodel)
 

@@ -158,7 +158,7 @@ Partial Public Class ClaimsPortalJSON
 
     End Function
 
-    Public Function CreateISPFRequestXML() As InterimSettlementPackRequest
+    Public Function CreateISPFRequest() As InterimSettlementPackRequest
 
         ' The flag passed here is true only when the interim request value is exactly 1000.
         Dim [cstr] As InterimSettlementPackRequestClaimantRepresentative = SetClaimantRepresentativeISPF(pInterimSettlementPack.ValueOfInterimRequest = 1000)
