@@ -112,18 +112,18 @@ Partial Public Class ClaimsPortalJSON
             Next
         End If
 
-        Dim adad = New Stage2SettlementPackCounterOfferByCrAgreementData(
+        Dim agreementData = New Stage2SettlementPackCounterOfferByCrAgreementData(
                                 New Stage2SettlementPackCounterOfferByCrAgreementDataFinalAgreementDetails(
                                         New CtA2AAgreementDetails(totalLoss,
                                                                   pSettlementPack.S2InterimPaymentAmount,
                                                                   pSettlementPack.S2LossComments)))
 
         Return New Stage2SettlementPackCounterOfferByCr(
-                        s2scProposedsettlement, adad)
+                        s2scProposedsettlement, agreementData)
     End Function
     Public Function CreateS2SPFRequest() As Stage2SettlementPackRequest
 
-        Dim [cstr] As Stage2SettlementPackRequestClaimantRepresentative = SetClaimantRepresentativeS2PF()
+        Dim claimantRepresentative As Stage2SettlementPackRequestClaimantRepresentative = SetClaimantRepresentativeS2PF()
 
         Dim MedicalReportCount As Integer = 0
 
@@ -154,14 +154,14 @@ Partial Public Class ClaimsPortalJSON
 
         Dim S2mrad As New Stage2SettlementPackRequestAgreementData(pSettlementPack.S2LossComments)
 
-        Return New Stage2SettlementPackRequest([cstr], s2mr, s2cl, s2st, S2mrad)
+        Return New Stage2SettlementPackRequest(claimantRepresentative, s2mr, s2cl, s2st, S2mrad)
 
     End Function
 
     Public Function CreateISPFRequest() As InterimSettlementPackRequest
 
         ' The flag passed here is true only when the interim request value is exactly 1000.
-        Dim [cstr] As InterimSettlementPackRequestClaimantRepresentative = SetClaimantRepresentativeISPF(pInterimSettlementPack.ValueOfInterimRequest = 1000)
+        Dim claimantRepresentative As InterimSettlementPackRequestClaimantRepresentative = SetClaimantRepresentativeISPF(pInterimSettlementPack.ValueOfInterimRequest = 1000)
 
         Dim MedicalReportCount As Integer = 0
 
@@ -184,7 +184,7 @@ Partial Public Class ClaimsPortalJSON
 
         Dim s2st As New InterimSettlementPackRequestStatementOfTruth(True, InterimSettlementPackRequestStatementOfTruth.SignatoryTypeEnum.C)
 
-        Return New InterimSettlementPackRequest([cstr], s2mr, s2ip, s2cl, s2st)
+        Return New InterimSettlementPackRequest(claimantRepresentative, s2mr, s2ip, s2cl, s2st)
 
     End Function
     ''' <summary>
