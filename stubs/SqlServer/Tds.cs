@@ -177,7 +177,7 @@ sealed class TdsWriter
     public void ColMetadata(IList<(string Name, TdsType Type)> cols)
     {
         U8(0x81); U16(cols.Count);
-        foreach (var (name, t) in cols) { I32(0); U16(0x0001); TypeInfo(t); BVarChar(name); } // always fNullable (notes/tds.md pitfall 1)
+        foreach (var (name, t) in cols) { I32(0); U16(0x0001); TypeInfo(t); BVarChar(name); } // always fNullable: for a NOT NULL column the client reads the fixed-length type with no length byte
     }
 
     public void ReturnValue(int ordinal, string name, TdsType t, object v)
