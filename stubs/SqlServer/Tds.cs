@@ -218,7 +218,7 @@ sealed class TdsWriter
                 if (t.Len == 1) U8(Convert.ToByte(v, ci)); else if (t.Len == 2) U16(Convert.ToInt16(v, ci));
                 else if (t.Len == 4) I32(Convert.ToInt32(v, ci)); else I64(Convert.ToInt64(v, ci));
                 break;
-            case 0x68: U8(1); U8(v is string s0 ? (s0 == "1" || s0.Equals("true", StringComparison.OrdinalIgnoreCase) ? 1 : 0) : Convert.ToBoolean(v, ci) ? 1 : 0); break;
+            case 0x68: U8(1); U8(v is string text ? (text == "1" || text.Equals("true", StringComparison.OrdinalIgnoreCase) ? 1 : 0) : Convert.ToBoolean(v, ci) ? 1 : 0); break;
             case 0x6D:
                 U8(t.Len);
                 if (t.Len == 4) { Span<byte> f = stackalloc byte[4]; BinaryPrimitives.WriteSingleLittleEndian(f, Convert.ToSingle(v, ci)); Bytes(f); }
@@ -257,8 +257,8 @@ sealed class TdsWriter
                 var str = v switch
                 {
                     byte[] bytes => Encoding.UTF8.GetString(bytes),
-                    DateTime when2 => when2.ToString("yyyy-MM-dd HH:mm:ss.FFFFFFF", ci).TrimEnd('.'),
-                    bool bo => bo ? "1" : "0",
+                    DateTime date => date.ToString("yyyy-MM-dd HH:mm:ss.FFFFFFF", ci).TrimEnd('.'),
+                    bool flag => flag ? "1" : "0",
                     _ => Convert.ToString(v, ci),
                 };
                 var u = Encoding.Unicode.GetBytes(str);
