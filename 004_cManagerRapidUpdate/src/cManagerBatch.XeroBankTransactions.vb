@@ -114,16 +114,16 @@ Partial Public Class cManagerBatch
 
                 End If
 
-                Dim cat As SOLMELIN.Transaction = New SOLMELIN.Transaction
+                Dim lTransaction As SOLMELIN.Transaction = New SOLMELIN.Transaction
 
-                cat.CaseID = pCase.ID
-                cat.FeeEarner = pCase.FeeEarnerID
-                cat.BranchID = pCase.BranchID
+                lTransaction.CaseID = pCase.ID
+                lTransaction.FeeEarner = pCase.FeeEarnerID
+                lTransaction.BranchID = pCase.BranchID
                 ' AccountNumber stays 0 when the account code is not numeric.
-                Integer.TryParse(pLineItem.AccountCode, cat.AccountNumber)
+                Integer.TryParse(pLineItem.AccountCode, lTransaction.AccountNumber)
                 ' This default type is kept unless the chart of accounts has exactly one row for
                 ' the account number.
-                cat.TransactionTypeID = 2 'Disbursement
+                lTransaction.TransactionTypeID = 2 'Disbursement
 
                 If Not String.IsNullOrWhiteSpace(pLineItem.AccountCode) Then
 
@@ -132,44 +132,44 @@ Partial Public Class cManagerBatch
                     ' With zero or duplicate matching rows, the default transaction type above is
                     ' kept.
                     If rows IsNot Nothing And rows.Count = 1 Then
-                        cat.TransactionTypeID = rows(0)("TransactionTypeID").ToString
+                        lTransaction.TransactionTypeID = rows(0)("TransactionTypeID").ToString
                     End If
                 End If
 
-                cat.Billed = True
-                cat.BilledDate = pInvoice.Date.Value
-                cat.InvoiceDate = pInvoice.Date.Value
+                lTransaction.Billed = True
+                lTransaction.BilledDate = pInvoice.Date.Value
+                lTransaction.InvoiceDate = pInvoice.Date.Value
                 ' The status is "P" with a payment date only when the invoice is fully paid.
                 ' Otherwise it is "O" and PaymentDate is left unset.
                 If pInvoice.FullyPaidOnDate.HasValue Then
-                    cat.PaymentDate = pInvoice.FullyPaidOnDate.Value
-                    cat.PaymentStatus = "P"
+                    lTransaction.PaymentDate = pInvoice.FullyPaidOnDate.Value
+                    lTransaction.PaymentStatus = "P"
                 Else
-                    cat.PaymentStatus = "O"
+                    lTransaction.PaymentStatus = "O"
                 End If
-                cat.Ref = pLineItem.Description
-                cat.Ref2 = pInvoice.InvoiceNumber.ToString
-                If pInvoice.Contact IsNot Nothing Then cat.Ref2 &= " (" & pInvoice.Contact.Name & ")"
-                cat.Quantity = pLineItem.Quantity.Value
+                lTransaction.Ref = pLineItem.Description
+                lTransaction.Ref2 = pInvoice.InvoiceNumber.ToString
+                If pInvoice.Contact IsNot Nothing Then lTransaction.Ref2 &= " (" & pInvoice.Contact.Name & ")"
+                lTransaction.Quantity = pLineItem.Quantity.Value
                 ' Amounts are stored negated. For example, LineAmount 100.00 and TaxAmount 20.00
                 ' give ValueNET -100.00, ValueVAT -20.00 and ValueGross -120.00.
-                cat.ValueNET = pLineItem.LineAmount.Value * -1
-                cat.ValueVAT = pLineItem.TaxAmount.Value * -1
-                cat.ValueGross = cat.ValueNET + cat.ValueVAT
-                cat.Reconciled = False
-                cat.NonChargeable = False
-                cat.NonVAT = False
-                cat.ECSupply = False
-                cat.Flag = Nothing
-                cat.AdjustmentType = " "
-                cat.SourceTable = "X"
-                cat.CodeUnitType = "U"
+                lTransaction.ValueNET = pLineItem.LineAmount.Value * -1
+                lTransaction.ValueVAT = pLineItem.TaxAmount.Value * -1
+                lTransaction.ValueGross = lTransaction.ValueNET + lTransaction.ValueVAT
+                lTransaction.Reconciled = False
+                lTransaction.NonChargeable = False
+                lTransaction.NonVAT = False
+                lTransaction.ECSupply = False
+                lTransaction.Flag = Nothing
+                lTransaction.AdjustmentType = " "
+                lTransaction.SourceTable = "X"
+                lTransaction.CodeUnitType = "U"
                 ' The key joins the invoice ID and the line item ID, so each invoice line gets its
                 ' own SourceID. Both IDs must be present.
-                cat.SourceID = pInvoice.InvoiceID.Value.ToString & "::" & pLineItem.LineItemID.Value.ToString
-                cat.Notes = strNotes ' Memo
+                lTransaction.SourceID = pInvoice.InvoiceID.Value.ToString & "::" & pLineItem.LineItemID.Value.ToString
+                lTransaction.Notes = strNotes ' Memo
 
-                cat.AddUpdate(gConn, gUser.ID, strDesc, pCase.Status, 0, pCase.FixedFeeCase)
+                lTransaction.AddUpdate(gConn, gUser.ID, strDesc, pCase.Status, 0, pCase.FixedFeeCase)
 
             End If
 
