@@ -12,12 +12,12 @@ Partial Public Class cManagerBatch
     Private Function AddBankTransaction(COAdt As DataTable, pUser As SOLMELIN.User, pCase As SOLMELIN.Case, pBankTransaction As BankTransaction, pLineItem As LineItem, pMatchingInvoiceRef As String, pSource As String) As Boolean
 
         Try
-            Dim LeakingContactNames As String = ""
+            Dim ContactNames As String = ""
 
             Dim NoteRef As String = "Xero:" & pLineItem.Description & " " & pBankTransaction.Type.ToString
 
             If pBankTransaction.Contact IsNot Nothing Then
-                LeakingContactNames &= " " & pBankTransaction.Contact.Name
+                ContactNames &= " " & pBankTransaction.Contact.Name
                 NoteRef &= " (" & pBankTransaction.Contact.Name & ")"
             End If
 
