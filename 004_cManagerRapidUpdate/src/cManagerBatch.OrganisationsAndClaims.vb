@@ -32,19 +32,19 @@ Partial Public Class cManagerBatch
         'Court Name|Region Code | Court Code
 
         Dim intLineLength As Integer = 0
-        Dim gfileFormat As String = ""
+        Dim fileFormat As String = ""
         Select Case pOrgType
             Case "LAACourt"
                 intLineLength = 3
-                gfileFormat = "Court Name|Region Code | Court Code"
+                fileFormat = "Court Name|Region Code | Court Code"
 
             Case "LAAPolice"
                 intLineLength = 3
-                gfileFormat = "Police Station Name|Region Code | Police Station Code"
+                fileFormat = "Police Station Name|Region Code | Police Station Code"
 
             Case "CPS"
                 intLineLength = 12
-                gfileFormat = "Name|HouseID|Street1|Street2|District|Town|County|Country|PostCode|Phone|Fax|EmailAddress"
+                fileFormat = "Name|HouseID|Street1|Street2|District|Town|County|Country|PostCode|Phone|Fax|EmailAddress"
 
         End Select
 
@@ -61,7 +61,7 @@ Partial Public Class cManagerBatch
             If buff.Length <> intLineLength And buff(0) <> "HEADER" Then
 
                 txtStatus.Text &= "File Format of http://www.orglists.example/cManager/" & pOrgType & "List.txt" &
-                                "Incorrect. File Format is " & gfileFormat & " And starts With HEADER|version|Date|HEADER" &
+                                "Incorrect. File Format is " & fileFormat & " And starts With HEADER|version|Date|HEADER" &
                                 Environment.NewLine & lineRead & Environment.NewLine
                 NorteVo.ErrorHandler.UnhandledExceptionHandler(New Exception("File Format Of http://www.orglists.example/cManager/" & pOrgType & "List.txt Incorrect"), lineRead, gDebug, False, pUser.ID, gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, smtpServer:=gSystemSMTPServer, smtpServerPort:=gSystemSMTPServerPort, smtpUseSSL:=gSystemSMTPServerUseSSL, smtpUserName:=gSystemEmailUserName, smtpPassword:=gSystemEmailPassword)
 
@@ -76,7 +76,7 @@ Partial Public Class cManagerBatch
                 End If
             Else
                 txtStatus.Text &= "File Format of http://www.orglists.example/cManager/" & pOrgType & "List.txt" &
-                                "Incorrect. File Format is " & gfileFormat & " And starts With HEADER|version|Date|HEADER" &
+                                "Incorrect. File Format is " & fileFormat & " And starts With HEADER|version|Date|HEADER" &
                                 Environment.NewLine & lineRead & Environment.NewLine
                 NorteVo.ErrorHandler.UnhandledExceptionHandler(New Exception("File Format Of http://www.orglists.example/cManager/" & pOrgType & "List.txt Incorrect"), lineRead, gDebug, False, pUser.ID, gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, smtpServer:=gSystemSMTPServer, smtpServerPort:=gSystemSMTPServerPort, smtpUseSSL:=gSystemSMTPServerUseSSL, smtpUserName:=gSystemEmailUserName, smtpPassword:=gSystemEmailPassword)
             End If
@@ -127,7 +127,7 @@ Partial Public Class cManagerBatch
                 fileRecordType = buff(0).Trim
 
                 If buff.Length <> intLineLength And fileRecordType <> "HEADER" Then
-                    txtStatus.Text &= "File Format Incorrect. File Format Is " & gfileFormat & " And starts with HEADER|version|data|HEADER" & Environment.NewLine & lineRec.Trim & Environment.NewLine
+                    txtStatus.Text &= "File Format Incorrect. File Format Is " & fileFormat & " And starts with HEADER|version|data|HEADER" & Environment.NewLine & lineRec.Trim & Environment.NewLine
                 Else
 
                     If fileRecordType = "HEADER" Then
