@@ -81,7 +81,7 @@ Partial Public Class cManagerBatch
                     cManagerSettings.gSQLDatabaseName = ""
                 Else
                     Dim Selecteditem As String
-                    Dim SQL_Server As String
+                    Dim lField As String
 
                     ' Only a non-null branch name is matched. An empty name matches the first
                     ' entry, and a null name skips the loop and falls through to the first-entry
@@ -95,34 +95,34 @@ Partial Public Class cManagerBatch
                             If (Selecteditem.StartsWith(pCompanyToProcess) OrElse (pCompanyToProcess = Nothing AndAlso Selecteditem.Contains("***Selected***"))) Then
 
                                 'Select value from between first set of []s
-                                SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                                lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
                                 ' Substring(1, IndexOf("]") - 1) takes the text between the
                                 ' leading "[" and the first "]". Skipping its length + 3 then
                                 ' drops "[", "]" and the "." separator, so "[A].[srv]..." yields
                                 ' "A" and leaves "[srv]...". A field that contains "]" would shift
                                 ' every later field.
-                                Selecteditem = Selecteditem.Substring(SQL_Server.Length + 3)
+                                Selecteditem = Selecteditem.Substring(lField.Length + 3)
 
-                                SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
-                                cManagerSettings.gSQLServerName = SQL_Server
-                                Selecteditem = Selecteditem.Substring(SQL_Server.Length + 3)
+                                lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                                cManagerSettings.gSQLServerName = lField
+                                Selecteditem = Selecteditem.Substring(lField.Length + 3)
 
-                                SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
-                                cManagerSettings.gSQLDatabaseName = SQL_Server
-                                Selecteditem = Selecteditem.Substring(SQL_Server.Length + 3)
+                                lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                                cManagerSettings.gSQLDatabaseName = lField
+                                Selecteditem = Selecteditem.Substring(lField.Length + 3)
 
-                                SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
-                                cManagerSettings.gSQLUserID = SQL_Server
-                                Selecteditem = Selecteditem.Substring(SQL_Server.Length + 3)
+                                lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                                cManagerSettings.gSQLUserID = lField
+                                Selecteditem = Selecteditem.Substring(lField.Length + 3)
 
-                                SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
-                                cManagerSettings.gSQLPassword = SQL_Server
-                                Selecteditem = Selecteditem.Substring(SQL_Server.Length + 3)
+                                lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                                cManagerSettings.gSQLPassword = lField
+                                Selecteditem = Selecteditem.Substring(lField.Length + 3)
 
-                                SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                                lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
                                 ' The script is the last field, so nothing after it, including the
                                 ' selected marker, is read.
-                                cManagerSettings.gStartupBatchScript = SQL_Server
+                                cManagerSettings.gStartupBatchScript = lField
 
                                 Exit For
                             End If
@@ -134,27 +134,27 @@ Partial Public Class cManagerBatch
                     If String.IsNullOrEmpty(cManagerSettings.gSQLServerName) Or String.IsNullOrEmpty(cManagerSettings.gSQLDatabaseName) Then
 
                         Selecteditem = My.Settings.CompanyDatabaseList.Item(0)
-                        SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
-                        Selecteditem = Selecteditem.Substring(SQL_Server.Length + 3)
+                        lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                        Selecteditem = Selecteditem.Substring(lField.Length + 3)
 
-                        SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
-                        cManagerSettings.gSQLServerName = SQL_Server
-                        Selecteditem = Selecteditem.Substring(SQL_Server.Length + 3)
+                        lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                        cManagerSettings.gSQLServerName = lField
+                        Selecteditem = Selecteditem.Substring(lField.Length + 3)
 
-                        SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
-                        cManagerSettings.gSQLDatabaseName = SQL_Server
-                        Selecteditem = Selecteditem.Substring(SQL_Server.Length + 3)
+                        lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                        cManagerSettings.gSQLDatabaseName = lField
+                        Selecteditem = Selecteditem.Substring(lField.Length + 3)
 
-                        SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
-                        cManagerSettings.gSQLUserID = SQL_Server
-                        Selecteditem = Selecteditem.Substring(SQL_Server.Length + 3)
+                        lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                        cManagerSettings.gSQLUserID = lField
+                        Selecteditem = Selecteditem.Substring(lField.Length + 3)
 
-                        SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
-                        cManagerSettings.gSQLPassword = SQL_Server
-                        Selecteditem = Selecteditem.Substring(SQL_Server.Length + 3)
+                        lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                        cManagerSettings.gSQLPassword = lField
+                        Selecteditem = Selecteditem.Substring(lField.Length + 3)
 
-                        SQL_Server = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
-                        cManagerSettings.gStartupBatchScript = SQL_Server
+                        lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
+                        cManagerSettings.gStartupBatchScript = lField
 
                     End If
 
