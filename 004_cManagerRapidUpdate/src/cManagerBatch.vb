@@ -174,7 +174,7 @@ Partial Public Class cManagerBatch
             ' Status is compared case-insensitively. A blank status counts as a failure and is
             ' reported as "null" in the message.
             If String.IsNullOrWhiteSpace(objStatusResponse.Status) OrElse objStatusResponse.Status.ToLower <> "success" Then
-                Throw New Exception("OIC Ping API Failed with status " & CStr(IIf(String.IsNullOrWhiteSpace(objStatusResponse.Status), "null", objStatusResponse.Status)).ToString & ". OIC Portal Not Synced")
+                Throw New Exception("OIC Ping API Failed with status " & CStr(IIf(String.IsNullOrWhiteSpace(objStatusResponse.Status), "null", objStatusResponse.Status)) & ". OIC Portal Not Synced")
             End If
             ' The token is only requested after a successful ping, so a failed ping skips the
             ' token and the notifications.

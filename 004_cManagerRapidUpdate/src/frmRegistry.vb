@@ -294,7 +294,7 @@ Public Class frmRegistry
                 Parm.ID = "SystemSMTPServerUseSSL"
                 ' The SSL and logging flags are stored as upper-case "TRUE"/"FALSE". The flags
                 ' from ViewInWord on use Boolean.ToString, which gives "True"/"False".
-                Parm.CharValue = If(chkSystemSMTPServerUseSSL.Checked = True, "TRUE", "FALSE").ToString
+                Parm.CharValue = If(chkSystemSMTPServerUseSSL.Checked = True, "TRUE", "FALSE")
                 Parm.UpdateParmRecord(cManagerSettings.gConn, cManagerSettings.gParameters, cManagerSettings.gUser.ID, False)
 
                 If txtUserSMTPServer.Text.Trim.Length > 0 Then
@@ -318,13 +318,13 @@ Public Class frmRegistry
                 Parm.Initialise()
                 Parm.Code = 9000
                 Parm.ID = "UserSMTPServerUseSSL"
-                Parm.CharValue = If(chkUserSMTPServerUseSSL.Checked = True, "TRUE", "FALSE").ToString
+                Parm.CharValue = If(chkUserSMTPServerUseSSL.Checked = True, "TRUE", "FALSE")
                 ' The SSL flag is written with IntValue reset and its value in CharValue.
                 Parm.IntValue = Nothing
                 Parm.UpdateParmRecord(cManagerSettings.gConn, cManagerSettings.gParameters, cManagerSettings.gUser.ID, False)
                 Parm.Code = 9000
                 Parm.ID = "SMTPLoggingEnabled"
-                Parm.CharValue = If(chkSMTPLogging.Checked = True, "TRUE", "FALSE").ToString
+                Parm.CharValue = If(chkSMTPLogging.Checked = True, "TRUE", "FALSE")
                 Parm.UpdateParmRecord(cManagerSettings.gConn, cManagerSettings.gParameters, cManagerSettings.gUser.ID, False)
                 If txtSystemSMTPUserID.Text.Trim.Length > 0 Then
                     Parm.Code = 9000
