@@ -530,7 +530,7 @@ namespace SOLMELIN
             resource.Update(pConn);
             if (resource.UniqueID > 0)
             {
-                string resId = DexEvAppointmentResource(resource.UniqueID);
+                string resId = DevExpressAppointmentResource(resource.UniqueID);
                 resource.ResourceID = resId;
                 resource.ResourceType = "User";
                 resource.Update(pConn);
@@ -538,7 +538,7 @@ namespace SOLMELIN
             return resource.UniqueID;
         }
 
-        private string DexEvAppointmentResource(int pResourceID)
+        private string DevExpressAppointmentResource(int pResourceID)
         {
             string result;
             ResourceIdCollection resources = new ResourceIdCollection();
