@@ -26,10 +26,10 @@ namespace SOLMELIN.beAAPI
                 request.AddHeader("content-type", "application/x-www-form-urlencoded"); 
                 request.AddHeader("bex-ident", bexIdent);
 
-                string decodedData = CryptoUtil.ByteToAsciiUTF8(json);
+                string encodedData = CryptoUtil.ByteToAsciiUTF8(json);
                 // The true argument marks the value as already encoded, so RestSharp does not
                 // encode it a second time.
-                request.AddParameter("j", decodedData, true);
+                request.AddParameter("j", encodedData, true);
 
                 RestResponse restClientResponse = client.Execute(request);
 
