@@ -41,11 +41,8 @@ namespace SOLMELIN.beAAPI
                 else
                 {
 
-                    // errMsg is built but not used; the exception thrown below carries only
-                    // RestSharp's ErrorMessage, which can be null when the server answered with an
-                    // error status.
-                    string errMsg = string.Format("StatusCode = {0} - {1}", restClientResponse.StatusCode, restClientResponse.ErrorMessage);
-
+                    // The exception carries only RestSharp's ErrorMessage, which can be null when
+                    // the server answered with an error status.
                     throw new Exception(restClientResponse.ErrorMessage, restClientResponse.ErrorException);
                         
                 }
