@@ -43,7 +43,7 @@ namespace SOLMELIN
             {
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.CommandText = "uspGetOrgDetails";
-                cmd.Parameters.Add("@OrgID", SqlDbType.VarChar, 10).Value = pBySecureID ? (object)DBNull.Value : Utilities.DbValue(ID);
+                cmd.Parameters.Add("@OrgID", SqlDbType.VarChar, 10).Value = pBySecureID ? DBNull.Value : Utilities.DbValue(ID);
                 cmd.Parameters.Add("@SecureID", SqlDbType.NVarChar, 255).Value = pBySecureID ? Utilities.DbValue(SecureID) : DBNull.Value;
                 conn.Open();
                 using (SqlDataReader dr = cmd.ExecuteReader())
