@@ -26,10 +26,10 @@ namespace SOLMELIN.beAAPI
                 request.AddHeader("content-type", "application/x-www-form-urlencoded"); 
                 request.AddHeader("bex-ident", bexIdent);
 
-                string decodedData = CryptoUtil.ByteToAsciiUTF8(json);
+                string encodedData = CryptoUtil.ByteToAsciiUTF8(json);
                 // The true argument marks the value as already encoded, so RestSharp does not
                 // encode it a second time.
-                request.AddParameter("j", decodedData, true);
+                request.AddParameter("j", encodedData, true);
 
                 RestResponse restClientResponse = client.Execute(request);
 
@@ -41,11 +41,8 @@ namespace SOLMELIN.beAAPI
                 else
                 {
 
-                    // errMsg is built but not used; the exception thrown below carries only
-                    // RestSharp's ErrorMessage, which can be null when the server answered with an
-                    // error status.
-                    string errMsg = string.Format("StatusCode = {0} - {1}", restClientResponse.StatusCode, restClientResponse.ErrorMessage);
-
+                    // The exception carries only RestSharp's ErrorMessage, which can be null when
+                    // the server answered with an error status.
                     throw new Exception(restClientResponse.ErrorMessage, restClientResponse.ErrorException);
                         
                 }

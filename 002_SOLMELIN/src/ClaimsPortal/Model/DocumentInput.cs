@@ -9,40 +9,39 @@ using Newtonsoft.Json.Converters;
 namespace SOLMELIN.ClaimsPortal.Model
 { 
     /// <summary>
-    /// The contract name is the same as the road traffic DocumentInput, so both roots serialize
-    /// under the type name "documentInput".
+    /// The contract name matches the employer and public liability root, so both serialize under
+    /// the type name "documentInput".
     /// </summary>
     [DataContractAttribute(Name = "documentInput")]
-    public class DocumentInputElpl : IValidatableObject
+    public class DocumentInput : IValidatableObject
     {
-
         /// <summary>
-        /// Json.NET deserializes through this constructor, so the required-part checks below are
-        /// not applied to parsed JSON.
+        /// Deserialization uses this constructor and skips the null checks in the public
+        /// constructor.
         /// </summary>
         [JsonConstructorAttribute]
-        protected DocumentInputElpl() { }
+        protected DocumentInput() { }
         /// <summary>
-        /// Initializes a new instance of the <see cref="DocumentInputElpl" /> class.
+        /// Initializes a new instance of the <see cref="DocumentInput" /> class.
         /// </summary>
         /// <param name="applicationData">applicationData (required).</param>
         /// <param name="claimAndClaimantDetails">claimAndClaimantDetails (required).</param>
         /// <param name="medicalDetails">medicalDetails (required).</param>
+        /// <param name="repairsAndAlternativeVehicleProvision">repairsAndAlternativeVehicleProvision (required).</param>
         /// <param name="accidentData">accidentData (required).</param>
+        /// <param name="otherPartyDetails">otherPartyDetails.</param>
         /// <param name="liabilityFunding">liabilityFunding (required).</param>
-        public DocumentInputElpl(DocumentInputApplicationDataElpl applicationData = default(DocumentInputApplicationDataElpl), DocumentInputClaimAndClaimantDetailsElpl claimAndClaimantDetails = default(DocumentInputClaimAndClaimantDetailsElpl), DocumentInputMedicalDetailsElpl medicalDetails = default(DocumentInputMedicalDetailsElpl), DocumentInputAccidentDataElpl accidentData = default(DocumentInputAccidentDataElpl), DocumentInputLiabilityFundingElpl liabilityFunding = default(DocumentInputLiabilityFundingElpl))
+        public DocumentInput(DocumentInputApplicationData applicationData = default(DocumentInputApplicationData), DocumentInputClaimAndClaimantDetails claimAndClaimantDetails = default(DocumentInputClaimAndClaimantDetails), DocumentInputMedicalDetails medicalDetails = default(DocumentInputMedicalDetails), DocumentInputRepairsAndAlternativeVehicleProvision repairsAndAlternativeVehicleProvision = default(DocumentInputRepairsAndAlternativeVehicleProvision), DocumentInputAccidentData accidentData = default(DocumentInputAccidentData), DocumentInputOtherPartyDetails otherPartyDetails = default(DocumentInputOtherPartyDetails), DocumentInputLiabilityFunding liabilityFunding = default(DocumentInputLiabilityFunding))
         {
             // to ensure "applicationData" is required (not null)
             if (applicationData == null)
             {
-                // The checks run in parameter order, so the first null argument is the one
-                // reported, even if later ones are also null.
+                // Arguments are checked in parameter order, skipping otherPartyDetails, so the
+                // first missing required part is the one reported.
                 throw new ArgumentNullException("applicationData is a required property for DocumentInput and cannot be null");
             }
             else
             {
-                // Properties set before a later check throws are lost along with the half-built
-                // object.
                 this.ApplicationData = applicationData;
             }
             // to ensure "claimAndClaimantDetails" is required (not null)
@@ -63,6 +62,17 @@ namespace SOLMELIN.ClaimsPortal.Model
             {
                 this.MedicalDetails = medicalDetails;
             }
+            // to ensure "repairsAndAlternativeVehicleProvision" is required (not null)
+            if (repairsAndAlternativeVehicleProvision == null)
+            {
+                throw new ArgumentNullException("repairsAndAlternativeVehicleProvision is a required property for DocumentInput and cannot be null");
+            }
+            else
+            {
+                // Repairs and alternative vehicle provision is required here, and the employer and
+                // public liability root has no such part.
+                this.RepairsAndAlternativeVehicleProvision = repairsAndAlternativeVehicleProvision;
+            }
             // to ensure "accidentData" is required (not null)
             if (accidentData == null)
             {
@@ -79,43 +89,55 @@ namespace SOLMELIN.ClaimsPortal.Model
             }
             else
             {
-                // Once construction completes, all five parts are non-null. The setters remain
-                // public, so a caller can set them to null afterward.
                 this.LiabilityFunding = liabilityFunding;
             }
+            // otherPartyDetails is the only optional part and is stored without a check. When it
+            // is null, it is left out of the JSON because of EmitDefaultValue=false.
+            this.OtherPartyDetails = otherPartyDetails;
         }
         
         /// <summary>
         /// Gets or Sets ApplicationData
         /// </summary>
         [DataMember(Name="applicationData", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputApplicationDataElpl ApplicationData { get; set; }
+        public DocumentInputApplicationData ApplicationData { get; set; }
 
         /// <summary>
         /// Gets or Sets ClaimAndClaimantDetails
         /// </summary>
         [DataMember(Name="claimAndClaimantDetails", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputClaimAndClaimantDetailsElpl ClaimAndClaimantDetails { get; set; }
+        public DocumentInputClaimAndClaimantDetails ClaimAndClaimantDetails { get; set; }
 
         /// <summary>
         /// Gets or Sets MedicalDetails
         /// </summary>
         [DataMember(Name="medicalDetails", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputMedicalDetailsElpl MedicalDetails { get; set; }
+        public DocumentInputMedicalDetails MedicalDetails { get; set; }
+
+        /// <summary>
+        /// Gets or Sets RepairsAndAlternativeVehicleProvision
+        /// </summary>
+        [DataMember(Name="repairsAndAlternativeVehicleProvision", IsRequired = true, EmitDefaultValue=true)]
+        public DocumentInputRepairsAndAlternativeVehicleProvision RepairsAndAlternativeVehicleProvision { get; set; }
 
 
         /// <summary>
         /// Gets or Sets AccidentData
         /// </summary>
         [DataMember(Name="accidentData", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputAccidentDataElpl AccidentData { get; set; }
+        public DocumentInputAccidentData AccidentData { get; set; }
 
+        /// <summary>
+        /// Gets or Sets OtherPartyDetails
+        /// </summary>
+        [DataMember(Name="otherPartyDetails", EmitDefaultValue=false)]
+        public DocumentInputOtherPartyDetails OtherPartyDetails { get; set; }
 
         /// <summary>
         /// Gets or Sets LiabilityFunding
         /// </summary>
         [DataMember(Name="liabilityFunding", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputLiabilityFundingElpl LiabilityFunding { get; set; }
+        public DocumentInputLiabilityFunding LiabilityFunding { get; set; }
 
         /// <summary>
         /// Returns the string presentation of the object
@@ -128,7 +150,9 @@ namespace SOLMELIN.ClaimsPortal.Model
             sb.Append("  ApplicationData: ").Append(this.ApplicationData).Append("\n");
             sb.Append("  ClaimAndClaimantDetails: ").Append(this.ClaimAndClaimantDetails).Append("\n");
             sb.Append("  MedicalDetails: ").Append(this.MedicalDetails).Append("\n");
+            sb.Append("  RepairsAndAlternativeVehicleProvision: ").Append(this.RepairsAndAlternativeVehicleProvision).Append("\n");
             sb.Append("  AccidentData: ").Append(this.AccidentData).Append("\n");
+            sb.Append("  OtherPartyDetails: ").Append(this.OtherPartyDetails).Append("\n");
             sb.Append("  LiabilityFunding: ").Append(this.LiabilityFunding).Append("\n");
             sb.Append("}\n");
             return sb.ToString();
@@ -140,8 +164,8 @@ namespace SOLMELIN.ClaimsPortal.Model
         /// <returns>JSON string presentation of the object</returns>
         public virtual string ToJson()
         {
-            // All five parts are marked EmitDefaultValue=true, so a null part is written as a JSON
-            // null rather than left out.
+            // Required parts that are null are written as JSON null, while a null
+            // OtherPartyDetails is omitted entirely.
             return Newtonsoft.Json.JsonConvert.SerializeObject(this, Newtonsoft.Json.Formatting.Indented);
         }
 
@@ -153,8 +177,7 @@ namespace SOLMELIN.ClaimsPortal.Model
         /// <returns>Validation Result</returns>
         IEnumerable<ValidationResult> IValidatableObject.Validate(ValidationContext validationContext)
         {
-            // Only this object is checked here, and it has no rules of its own. Nested parts are
-            // not validated by this call.
+            // This call has no rules of its own and does not validate the nested parts.
             yield break;
         }
     }

@@ -9,39 +9,40 @@ using Newtonsoft.Json.Converters;
 namespace SOLMELIN.ClaimsPortal.Model
 { 
     /// <summary>
-    /// The contract name matches the employer and public liability root, so both serialize under
-    /// the type name "documentInput".
+    /// The contract name is the same as the road traffic DocumentInput, so both roots serialize
+    /// under the type name "documentInput".
     /// </summary>
     [DataContractAttribute(Name = "documentInput")]
-    public class DocumentInput : IValidatableObject
+    public class DocumentInputElpl : IValidatableObject
     {
+
         /// <summary>
-        /// Deserialization uses this constructor and skips the null checks in the public
-        /// constructor.
+        /// Json.NET deserializes through this constructor, so the required-part checks below are
+        /// not applied to parsed JSON.
         /// </summary>
         [JsonConstructorAttribute]
-        protected DocumentInput() { }
+        protected DocumentInputElpl() { }
         /// <summary>
-        /// Initializes a new instance of the <see cref="DocumentInput" /> class.
+        /// Initializes a new instance of the <see cref="DocumentInputElpl" /> class.
         /// </summary>
         /// <param name="applicationData">applicationData (required).</param>
         /// <param name="claimAndClaimantDetails">claimAndClaimantDetails (required).</param>
         /// <param name="medicalDetails">medicalDetails (required).</param>
-        /// <param name="repairsAndAlternativeVehicleProvision">repairsAndAlternativeVehicleProvision (required).</param>
         /// <param name="accidentData">accidentData (required).</param>
-        /// <param name="otherPartyDetails">otherPartyDetails.</param>
         /// <param name="liabilityFunding">liabilityFunding (required).</param>
-        public DocumentInput(DocumentInputApplicationData applicationData = default(DocumentInputApplicationData), DocumentInputClaimAndClaimantDetails claimAndClaimantDetails = default(DocumentInputClaimAndClaimantDetails), DocumentInputMedicalDetails medicalDetails = default(DocumentInputMedicalDetails), DocumentInputRepairsAndAlternativeVehicleProvision repairsAndAlternativeVehicleProvision = default(DocumentInputRepairsAndAlternativeVehicleProvision), DocumentInputAccidentData accidentData = default(DocumentInputAccidentData), DocumentInputOtherPartyDetails otherPartyDetails = default(DocumentInputOtherPartyDetails), DocumentInputLiabilityFunding liabilityFunding = default(DocumentInputLiabilityFunding))
+        public DocumentInputElpl(DocumentInputApplicationDataElpl applicationData = default(DocumentInputApplicationDataElpl), DocumentInputClaimAndClaimantDetailsElpl claimAndClaimantDetails = default(DocumentInputClaimAndClaimantDetailsElpl), DocumentInputMedicalDetailsElpl medicalDetails = default(DocumentInputMedicalDetailsElpl), DocumentInputAccidentDataElpl accidentData = default(DocumentInputAccidentDataElpl), DocumentInputLiabilityFundingElpl liabilityFunding = default(DocumentInputLiabilityFundingElpl))
         {
             // to ensure "applicationData" is required (not null)
             if (applicationData == null)
             {
-                // Arguments are checked in parameter order, skipping otherPartyDetails, so the
-                // first missing required part is the one reported.
+                // The checks run in parameter order, so the first null argument is the one
+                // reported, even if later ones are also null.
                 throw new ArgumentNullException("applicationData is a required property for DocumentInput and cannot be null");
             }
             else
             {
+                // Properties set before a later check throws are lost along with the half-built
+                // object.
                 this.ApplicationData = applicationData;
             }
             // to ensure "claimAndClaimantDetails" is required (not null)
@@ -62,17 +63,6 @@ namespace SOLMELIN.ClaimsPortal.Model
             {
                 this.MedicalDetails = medicalDetails;
             }
-            // to ensure "repairsAndAlternativeVehicleProvision" is required (not null)
-            if (repairsAndAlternativeVehicleProvision == null)
-            {
-                throw new ArgumentNullException("repairsAndAlternativeVehicleProvision is a required property for DocumentInput and cannot be null");
-            }
-            else
-            {
-                // Repairs and alternative vehicle provision is required here, and the employer and
-                // public liability root has no such part.
-                this.RepairsAndAlternativeVehicleProvision = repairsAndAlternativeVehicleProvision;
-            }
             // to ensure "accidentData" is required (not null)
             if (accidentData == null)
             {
@@ -89,55 +79,43 @@ namespace SOLMELIN.ClaimsPortal.Model
             }
             else
             {
+                // Once construction completes, all five parts are non-null. The setters remain
+                // public, so a caller can set them to null afterward.
                 this.LiabilityFunding = liabilityFunding;
             }
-            // otherPartyDetails is the only optional part and is stored without a check. When it
-            // is null, it is left out of the JSON because of EmitDefaultValue=false.
-            this.OtherPartyDetails = otherPartyDetails;
         }
         
         /// <summary>
         /// Gets or Sets ApplicationData
         /// </summary>
         [DataMember(Name="applicationData", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputApplicationData ApplicationData { get; set; }
+        public DocumentInputApplicationDataElpl ApplicationData { get; set; }
 
         /// <summary>
         /// Gets or Sets ClaimAndClaimantDetails
         /// </summary>
         [DataMember(Name="claimAndClaimantDetails", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputClaimAndClaimantDetails ClaimAndClaimantDetails { get; set; }
+        public DocumentInputClaimAndClaimantDetailsElpl ClaimAndClaimantDetails { get; set; }
 
         /// <summary>
         /// Gets or Sets MedicalDetails
         /// </summary>
         [DataMember(Name="medicalDetails", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputMedicalDetails MedicalDetails { get; set; }
-
-        /// <summary>
-        /// Gets or Sets RepairsAndAlternativeVehicleProvision
-        /// </summary>
-        [DataMember(Name="repairsAndAlternativeVehicleProvision", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputRepairsAndAlternativeVehicleProvision RepairsAndAlternativeVehicleProvision { get; set; }
+        public DocumentInputMedicalDetailsElpl MedicalDetails { get; set; }
 
 
         /// <summary>
         /// Gets or Sets AccidentData
         /// </summary>
         [DataMember(Name="accidentData", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputAccidentData AccidentData { get; set; }
+        public DocumentInputAccidentDataElpl AccidentData { get; set; }
 
-        /// <summary>
-        /// Gets or Sets OtherPartyDetails
-        /// </summary>
-        [DataMember(Name="otherPartyDetails", EmitDefaultValue=false)]
-        public DocumentInputOtherPartyDetails OtherPartyDetails { get; set; }
 
         /// <summary>
         /// Gets or Sets LiabilityFunding
         /// </summary>
         [DataMember(Name="liabilityFunding", IsRequired = true, EmitDefaultValue=true)]
-        public DocumentInputLiabilityFunding LiabilityFunding { get; set; }
+        public DocumentInputLiabilityFundingElpl LiabilityFunding { get; set; }
 
         /// <summary>
         /// Returns the string presentation of the object
@@ -150,9 +128,7 @@ namespace SOLMELIN.ClaimsPortal.Model
             sb.Append("  ApplicationData: ").Append(this.ApplicationData).Append("\n");
             sb.Append("  ClaimAndClaimantDetails: ").Append(this.ClaimAndClaimantDetails).Append("\n");
             sb.Append("  MedicalDetails: ").Append(this.MedicalDetails).Append("\n");
-            sb.Append("  RepairsAndAlternativeVehicleProvision: ").Append(this.RepairsAndAlternativeVehicleProvision).Append("\n");
             sb.Append("  AccidentData: ").Append(this.AccidentData).Append("\n");
-            sb.Append("  OtherPartyDetails: ").Append(this.OtherPartyDetails).Append("\n");
             sb.Append("  LiabilityFunding: ").Append(this.LiabilityFunding).Append("\n");
             sb.Append("}\n");
             return sb.ToString();
@@ -164,8 +140,8 @@ namespace SOLMELIN.ClaimsPortal.Model
         /// <returns>JSON string presentation of the object</returns>
         public virtual string ToJson()
         {
-            // Required parts that are null are written as JSON null, while a null
-            // OtherPartyDetails is omitted entirely.
+            // All five parts are marked EmitDefaultValue=true, so a null part is written as a JSON
+            // null rather than left out.
             return Newtonsoft.Json.JsonConvert.SerializeObject(this, Newtonsoft.Json.Formatting.Indented);
         }
 
@@ -177,7 +153,8 @@ namespace SOLMELIN.ClaimsPortal.Model
         /// <returns>Validation Result</returns>
         IEnumerable<ValidationResult> IValidatableObject.Validate(ValidationContext validationContext)
         {
-            // This call has no rules of its own and does not validate the nested parts.
+            // Only this object is checked here, and it has no rules of its own. Nested parts are
+            // not validated by this call.
             yield break;
         }
     }
