@@ -42,7 +42,7 @@ namespace SOLMELIN
                 command.CommandType = System.Data.CommandType.StoredProcedure;
 
                 // FeeType is Char(6), so shorter codes come back space-padded. That can make the
-                // cache test at 898 fail for an unpadded pFeeType.
+                // cache test below fail for an unpadded pFeeType.
                 command.Parameters.Add("@FeeType", System.Data.SqlDbType.Char, 6).Value = pFeeType;
                 command.Parameters.Add("@DateRange", System.Data.SqlDbType.Int).Value = _dateRange;
                 // No precision or scale is set on the Decimal parameter, so they are taken from
@@ -82,8 +82,8 @@ namespace SOLMELIN
                         if (!sqlReader.IsDBNull(4))
                         {
                             _m.Fee = sqlReader.GetDecimal(4);
-                            // Keeps the Fee of the last row read. It is the result only if no band
-                            // at 898 matches; cached calls fall back to the last cached row instead.
+                            // Keeps the Fee of the last row read. It is the result when no band
+                            // below matches, as the last cached row is for cached calls.
                             _fee = _m.Fee;
                         }
 
