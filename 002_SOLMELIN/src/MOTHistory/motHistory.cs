@@ -65,10 +65,8 @@ namespace SOLMELIN.MOTHistory
 
                 });
 
-                motHistoryResponse MOT = m;
-
                 //Return
-                return MOT;
+                return m;
             }
             catch (WebException ex)
             {
