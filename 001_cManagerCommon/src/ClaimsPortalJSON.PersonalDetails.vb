@@ -105,7 +105,7 @@ Partial Public Class ClaimsPortalJSON
     ''' Builds other-party details. This single type serves both API types and never sets sex or
     ''' date of birth.
     ''' </summary>
-    Private Function SetOtherPartyersonalDetails(
+    Private Function SetOtherPartyPersonalDetails(
                 pEntity As String,
                 pHouseID As String,
                 pStreet1 As String,

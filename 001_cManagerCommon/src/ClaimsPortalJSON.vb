@@ -180,7 +180,7 @@ Partial Public Class ClaimsPortalJSON
                 thisclsOtherPartyCompleteDetailsWit.OpType = SOLMELIN.ClaimsPortal.Model.CtInputOtherParty.OpTypeEnum.W
                 ' New Date passes the default Date value, because no date of birth is sent for
                 ' witnesses.
-                thisclsOtherPartyCompleteDetailsWit.PersonalDetails = SetOtherPartyersonalDetails("Other Party", thisOtherPartyWit.HouseID, thisOtherPartyWit.Street1, thisOtherPartyWit.Street2, thisOtherPartyWit.District, thisOtherPartyWit.Town, thisOtherPartyWit.County, thisOtherPartyWit.Country, thisOtherPartyWit.Postcode, thisOtherPartyWit.MiddleName, thisOtherPartyWit.Gender, thisOtherPartyWit.Surname, thisOtherPartyWit.Title, thisOtherPartyWit.Forename, New Date, pAPItype)
+                thisclsOtherPartyCompleteDetailsWit.PersonalDetails = SetOtherPartyPersonalDetails("Other Party", thisOtherPartyWit.HouseID, thisOtherPartyWit.Street1, thisOtherPartyWit.Street2, thisOtherPartyWit.District, thisOtherPartyWit.Town, thisOtherPartyWit.County, thisOtherPartyWit.Country, thisOtherPartyWit.Postcode, thisOtherPartyWit.MiddleName, thisOtherPartyWit.Gender, thisOtherPartyWit.Surname, thisOtherPartyWit.Title, thisOtherPartyWit.Forename, New Date, pAPItype)
                 thisOPResponsability.Add(False)
                 thisOtherParty.Add(thisclsOtherPartyCompleteDetailsWit)
                 thisOtherPartyWit = Nothing
@@ -211,7 +211,7 @@ Partial Public Class ClaimsPortalJSON
                         Exit For
                     End If
                 Next
-                thisclsOtherPartyCompleteDetails.PersonalDetails = SetOtherPartyersonalDetails("Other Party", tOthPart.HouseID, tOthPart.Street1, tOthPart.Street2, tOthPart.District, tOthPart.Town, tOthPart.County, tOthPart.Country, tOthPart.Postcode, tOthPart.MiddleName, tOthPart.Gender, tOthPart.Surname, tOthPart.Title, tOthPart.Forename, tOthPart.DateofBirth, pAPItype)
+                thisclsOtherPartyCompleteDetails.PersonalDetails = SetOtherPartyPersonalDetails("Other Party", tOthPart.HouseID, tOthPart.Street1, tOthPart.Street2, tOthPart.District, tOthPart.Town, tOthPart.County, tOthPart.Country, tOthPart.Postcode, tOthPart.MiddleName, tOthPart.Gender, tOthPart.Surname, tOthPart.Title, tOthPart.Forename, tOthPart.DateofBirth, pAPItype)
                 Dim thisOPVeh = pOtherPartiesVehicle(thisSpot)
                 thisclsOtherPartyCompleteDetails.VehicleInformation = SetClientVehicle("Other Party Vehicle", thisOPVeh.EngineSize, thisOPVeh.Make, thisOPVeh.Registration, thisOPVeh.Colour, thisOPVeh.Model)
                 Dim thisOPInsurance = pOtherPartiesInsurance(thisSpot)
