@@ -248,8 +248,8 @@ Public Class OIC
               .UnitCost = 0
               .TypeofEntry = "U"
               .BranchID = pCase.BranchID
-              ' This is read before 213 overwrites the status, so the status-change entry records
-              ' the status the case is leaving. The "A" entry at 512 records the new one.
+              ' This is read before the status is overwritten, so the status-change entry records
+              ' the status the case is leaving. The "A" entry below records the new one.
               .CaseStatusAtTime = pCase.Status
               .FixedFeeEntry = pCase.FixedFeeCase
               .NonChargeable = False
@@ -831,7 +831,7 @@ Public Class OIC
 
     Dim lFromDateTime As DateTime
     Try
-      ' The stored value must have exactly the shape written at 795: yyyyMMddTHHmmss followed by
+      ' The stored value must have exactly the shape written below: yyyyMMddTHHmmss followed by
       ' ".000 GMT". 'K' accepts the absence of any zone suffix. Anything else, including an empty
       ' parameter, fails here and is reported. The method then returns Nothing without calling the
       ' portal or moving the saved start.
