@@ -116,8 +116,8 @@ Public Class frmRegistry
         Else
             Dim blnDBFound As Boolean = False
             Dim blnSelectedFound As Boolean = False
-            ' Blank lines are ignored. More than one line may contain ***Selected***, and 1266
-            ' uses the first.
+            ' Blank lines are ignored. More than one line may contain ***Selected***, and the
+            ' save below uses the first.
             For Each line As String In rchCompanyDatabase.Lines
                 If Not String.IsNullOrEmpty(line) Then
                     blnDBFound = True
@@ -155,8 +155,8 @@ Public Class frmRegistry
                             line = line.Substring(sParameter.Length + 3)
                             sParameter = line.Substring(1, line.IndexOf("]") - 1)
                             line = line.Substring(sParameter.Length + 3)
-                            ' Six bracketed fields are read here. The sixth is the one that 1283
-                            ' stores as gStartupBatchScript. Text after the sixth "]", such as
+                            ' Six bracketed fields are read here. The sixth is the one that the
+                            ' save below stores as gStartupBatchScript. Text after the sixth "]", such as
                             ' ***Selected***, is not examined.
                             sParameter = line.Substring(1, line.IndexOf("]") - 1)
                         Catch ex As Exception
@@ -229,8 +229,8 @@ Public Class frmRegistry
             My.Settings.Save()
 
             ' Company-wide records are written only when both name and serial number are
-            ' non-blank. Otherwise they are skipped without a message, but the in-memory values at
-            ' 1299 are still replaced.
+            ' non-blank. Otherwise they are skipped without a message, but the in-memory values
+            ' below are still replaced.
             If UserSettingsOnly = False And txtCompanyName.Text.Trim <> "" And txtSerialNumber.Text.Trim <> "" Then
                 ' One Parm instance is reused for every record below. Each record is keyed by Code
                 ' 9000 and its ID.
@@ -480,7 +480,7 @@ Public Class frmRegistry
                 ' previous values.
                 cManagerSettings.gConn = "packet size=4096;Trusted_Connection=no;uid=" & TDES.DecryptString(cManagerSettings.gSQLUserID) & ";pwd=" & TDES.DecryptString(cManagerSettings.gSQLPassword) & ";Server=" & cManagerSettings.gSQLServerName & ";database=" & cManagerSettings.gSQLDatabaseName & _
                     ";Application Name=cManager;Pooling=True;MultipleActiveResultSets=true"
-                ' This is assigned after My.Settings.Save at 1061, so it reaches disk only if
+                ' This is assigned after My.Settings.Save above, so it reaches disk only if
                 ' settings are saved again later.
                 My.Settings.RuntimeSqlConnectionString = cManagerSettings.gConn
                 'and we have to update the variables in memory ad not rely on the application retstarting
@@ -500,7 +500,7 @@ Public Class frmRegistry
                     cManagerSettings.gCompanyName = txtCompanyName.Text
                     cManagerSettings.gSerialNumber = txtSerialNumber.Text
                     ' MinutesPerUnit is held in memory as Short but written to the database as
-                    ' Integer at 1077. MaxLength 2 keeps it within 99.
+                    ' Integer above. MaxLength 2 keeps it within 99.
                     cManagerSettings.gMinutesPerUnit = CType(txtMinutesPerUnit.Text, Short)
                     cManagerSettings.gAutoLoadLetterCode = txtAutoLoadLetterCode.Text
                     cManagerSettings.gBCCEmailAddress = txtBCCEmailAddress.Text
@@ -524,7 +524,7 @@ Public Class frmRegistry
                     cManagerSettings.gUseMailForSettlementPackDefaultFolder = chkUseMailForSettlementPackDefaultFolder.Checked
                     cManagerSettings.gMoveDocsToCaseFolder = chkMoveDocsToCaseFolder.Checked
                 End If
-                ' This reads the value just saved at 1057, so the visual style switch takes effect
+                ' This reads the value just saved above, so the visual style switch takes effect
                 ' without a restart. Both branches first load DevExpress application settings and
                 ' then override them.
                 If My.Settings.DisableVisualStyles Then
