@@ -203,8 +203,8 @@ Partial Public Class cManagerBatch
 
         Try
 
-            Dim InterestRateTabe As New Rate
-            Dim latestRates As List(Of Rate) = InterestRateTabe.GetAllRatesForType(pConn, "DEINT")
+            Dim InterestRate As New Rate
+            Dim latestRates As List(Of Rate) = InterestRate.GetAllRatesForType(pConn, "DEINT")
             ' With no stored rates, the baseline stays at the default date and a rate of zero.
             ' Every scraped row then counts as newer, and all non-zero rates are inserted.
             If latestRates Is Nothing Or latestRates.Count = 0 Then
@@ -293,12 +293,12 @@ Partial Public Class cManagerBatch
                     If newRate.Rate1 <> dblAverageRate Then  ' if the rate has not changed since the most recent then there is nothing more to do
                         ' The same Rate object is reused for every insert, so ID is reset each
                         ' time.
-                        InterestRateTabe.ID = 0
-                        InterestRateTabe.TypeOfRate = "DEINT"
-                        InterestRateTabe.EffectiveFrom = newRate.EffectiveFrom
-                        InterestRateTabe.Rate1 = newRate.Rate1
-                        InterestRateTabe.Rate2 = Nothing
-                        InterestRateTabe.AddUpdate(pConn, pUser.ID)
+                        InterestRate.ID = 0
+                        InterestRate.TypeOfRate = "DEINT"
+                        InterestRate.EffectiveFrom = newRate.EffectiveFrom
+                        InterestRate.Rate1 = newRate.Rate1
+                        InterestRate.Rate2 = Nothing
+                        InterestRate.AddUpdate(pConn, pUser.ID)
                         Dim dbmessage = "New Bundesbank Interest Rate added to database. Rate: " & newRate.Rate1.ToString & " Effective From: " & newRate.EffectiveFrom.ToString
                         txtStatus.Text += dbmessage + System.Environment.NewLine
                         ' Advancing the baseline stops a later row with an unchanged rate from
