@@ -865,15 +865,15 @@ namespace SOLMELIN.beA
                                 int i = 0;
                                 foreach (var aName in attachmentNames)
                                 {
-                                    var tmp2 = new AttachmentCipherData();
+                                    var cipherData = new AttachmentCipherData();
 
                                     // The "cid:" prefix is removed so the name matches the
                                     // attachment reference compared below.
-                                    tmp2.name = aName.Replace("cid:", "");
-                                    tmp2.key = attachmentKeys[i];
+                                    cipherData.name = aName.Replace("cid:", "");
+                                    cipherData.key = attachmentKeys[i];
 
 
-                                    attachmentCipherData.Add(tmp2);
+                                    attachmentCipherData.Add(cipherData);
                                     i++;
                                 }
 
