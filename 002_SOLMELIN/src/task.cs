@@ -451,7 +451,7 @@ namespace SOLMELIN
         /// </summary>
         public bool DeleteSpecialTaskForCase(string pConn, char pTaskType, int pCaseID, string pUserID)
         {
-            var tasks = Utilities.GetTasks(pConn, pCaseID, (string)null, pTaskType, false);
+            var tasks = Utilities.GetTasks(pConn, pCaseID, null, pTaskType, false);
             if (tasks.Count > 0)
             {
                 foreach (var t in tasks)
