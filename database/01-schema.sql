@@ -1,5 +1,5 @@
 -- cManager case database: tables (MariaDB dialect). Re-runnable: every table is CREATE TABLE IF NOT EXISTS.
--- Column order follows the readers in 002_SOLMELIN (most read by ordinal), so several procedures can
+-- Column order follows the readers in SOLMELIN (most read by ordinal), so several procedures can
 -- SELECT a table's columns in table order. Money columns are DECIMAL(19,4) (SQL Server money), columns
 -- read with GetFloat are FLOAT (SQL real), bits are TINYINT(1), datetimes DATETIME(3).
 
@@ -480,7 +480,7 @@ CREATE TABLE IF NOT EXISTS TransactionTypes (
   PRIMARY KEY (ID)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
--- Chart of accounts: 004 selects rows with "AccountNumber = n" and reads TransactionTypeID.
+-- Chart of accounts: cManagerRapidUpdate selects rows with "AccountNumber = n" and reads TransactionTypeID.
 CREATE TABLE IF NOT EXISTS ChartOfAccounts (
   AccountNumber INT NOT NULL, AccountName VARCHAR(100), TransactionTypeID INT,
   PRIMARY KEY (AccountNumber)
@@ -639,7 +639,7 @@ CREATE TABLE IF NOT EXISTS UFNCounters (
   PRIMARY KEY (UFNDate)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
--- UK bank holidays (004 inserts with ad-hoc SQL: INSERT INTO BankHolidays (HolidayDate, Name)).
+-- UK bank holidays (cManagerRapidUpdate inserts with ad-hoc SQL: INSERT INTO BankHolidays (HolidayDate, Name)).
 CREATE TABLE IF NOT EXISTS BankHolidays (
   HolidayDate DATETIME NOT NULL, Name VARCHAR(200),
   PRIMARY KEY (HolidayDate)

@@ -130,7 +130,7 @@ BEGIN
   UPDATE beaMessages m SET m.LockUser = NULL WHERE m.ID = ID;
 END//
 
--- Sent and Failed keep LastUpdatedUser: the outbox job (004 cManagerBatch.ProcessbeAOutboxMessages) confirms and resends a user's
+-- Sent and Failed keep LastUpdatedUser: the outbox job (cManagerBatch.ProcessbeAOutboxMessages) confirms and resends a user's
 -- messages picked by LastUpdatedUser = that user, while these are called with the batch's name ("BatchUser").
 DROP PROCEDURE IF EXISTS uspMarkbeaMessageAsSent//
 CREATE PROCEDURE uspMarkbeaMessageAsSent(

@@ -1,4 +1,4 @@
--- Billing (time records) and financial transaction procedures (Billing.cs, Transaction.cs), and 004's chart of accounts.
+-- Billing (time records) and financial transaction procedures (Billing.cs, Transaction.cs), and cManagerRapidUpdate's chart of accounts.
 DELIMITER //
 
 DROP PROCEDURE IF EXISTS uspInsertBilling//
@@ -472,7 +472,7 @@ BEGIN
   ORDER BY x.InvoiceDate, x.ID;
 END//
 
--- 004 (Xero): rows filtered by "AccountNumber = n", reading TransactionTypeID.
+-- cManagerRapidUpdate (Xero): rows filtered by "AccountNumber = n", reading TransactionTypeID.
 DROP PROCEDURE IF EXISTS uspGetChartOfAccounts//
 CREATE PROCEDURE uspGetChartOfAccounts()
 BEGIN

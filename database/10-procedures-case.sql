@@ -1172,7 +1172,7 @@ BEGIN
   UPDATE CaseVehicles v SET v.DriverID = NULL WHERE v.CaseID = CaseID AND v.Registration = Registration;
 END//
 
--- 004 jobs ------------------------------------------------------------------------------------
+-- cManagerRapidUpdate jobs --------------------------------------------------------------------
 
 -- Columns 0..3 are read by position: ID, Status, CaseType, LockUser.
 DROP PROCEDURE IF EXISTS uspGetAllCasesList//

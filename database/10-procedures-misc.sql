@@ -533,7 +533,7 @@ BEGIN
   WHERE f.FeeType = FeeType AND f.DateRange = DateRange AND f.Rate = Rate ORDER BY f.`Limit`;
 END//
 
--- Newest first: 004 takes row 0 as the latest rate.
+-- Newest first: cManagerRapidUpdate takes row 0 as the latest rate.
 DROP PROCEDURE IF EXISTS uspGetRates//
 CREATE PROCEDURE uspGetRates(
   `Type` CHAR(5))

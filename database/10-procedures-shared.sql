@@ -1,5 +1,5 @@
 -- Procedures of the SOLMELIN classes the first commit lacked (Parm, Org, ThirdParty, Insurance, settlement packs,
--- Utilities) and of 001 FormSubs.
+-- Utilities) and of cManagerCommon's FormSubs.
 DELIMITER //
 
 -- Parameters (Parm) -------------------------------------------------------------------------

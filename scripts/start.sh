@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Starts the program, cManagerRapidUpdate (004), under Mono (MONO_IOMAP=all: the code writes
+# Starts the program, cManagerRapidUpdate, under Mono (MONO_IOMAP=all: the code writes
 # backslash paths) and, when no display is set, under Xvfb. Every argument is passed on:
 #   scripts/start.sh <RunMode> [/company:[Company Name]] [/settings] [/hospitals] [/forceunlock]
 #                    [/insurers] [/notifications] [/claimslist] [/bundesbankurl:<URL>]
@@ -22,7 +22,7 @@ export MONO_IOMAP=all
 # bEA.SignCmsOpenSSL runs "cmd.exe /c openssl.exe ...": stubs/WindowsShell/cmd.exe stands in for the Windows shell.
 export PATH="$ROOT/stubs/WindowsShell:$PATH"
 
-(cd "$ROOT" && BUILD_SLOT=$SLOT dotnet build 004_cManagerRapidUpdate/src/cManagerRapidUpdate.vbproj -nologo -v q >/tmp/cmanager-start-build.log 2>&1) \
+(cd "$ROOT" && BUILD_SLOT=$SLOT dotnet build cManagerRapidUpdate/src/cManagerRapidUpdate.vbproj -nologo -v q >/tmp/cmanager-start-build.log 2>&1) \
   || { cat /tmp/cmanager-start-build.log >&2; exit 1; }
 
 # --- stand-ins (hook) ---------------------------------------------------------------------------

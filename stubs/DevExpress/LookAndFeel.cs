@@ -1,5 +1,5 @@
 // Stand-in for the DevExpress look-and-feel and skin switches (DevExpress WinForms, not served):
-// only the members 004 frmRegistry sets. They hold the chosen style for the application;
+// only the members frmRegistry sets. They hold the chosen style for the application;
 // plain WinForms controls draw with Application.VisualStyleState, which frmRegistry sets itself.
 namespace DevExpress.LookAndFeel
 {

@@ -1,5 +1,5 @@
 // Stand-in for DevExpress.Utils tool tips (DevExpress WinForms, not served): only the members that
-// 004 frmRegistry's designer calls, shown through a System.Windows.Forms.ToolTip.
+// frmRegistry's designer calls, shown through a System.Windows.Forms.ToolTip.
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Windows.Forms;

@@ -1,5 +1,5 @@
 // Stand-in for DevExpress.XtraEditors (DevExpress WinForms, not served): only the members that
-// 004 frmRegistry and its designer call, done with the plain WinForms controls.
+// frmRegistry and its designer call, done with the plain WinForms controls.
 using System.ComponentModel;
 using System.Windows.Forms;
 

@@ -1,4 +1,4 @@
-// Stand-in for the PasswordGenerator package (not served): the fluent members that 001 RapidClass
+// Stand-in for the PasswordGenerator package (not served): the fluent members that RapidClass
 // calls, New Password().IncludeLowercase()...LengthRequired(n).Next(). Characters are drawn with
 // RNGCryptoServiceProvider; every included set contributes at least one character.
 using System;

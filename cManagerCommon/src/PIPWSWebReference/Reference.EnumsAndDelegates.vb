@@ -10,7 +10,7 @@ Namespace PIPWSWebReference
         Ok
         [Error]
         Failure
-        ' 004 tests replies against success: the same value as Ok, kept off the wire.
+        ' cManagerRapidUpdate tests replies against success: the same value as Ok, kept off the wire.
         <System.Xml.Serialization.XmlIgnoreAttribute()> success = Ok
     End Enum
     
