@@ -174,7 +174,7 @@ Partial Public Class ClaimsPortal
                                         ' even when the alert or email above failed. A failure of
                                         ' the delete itself reaches the outer Catch.
                                         tNotificationsAPI.deleteNotification(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID,
-                                                                             tNotification.ApplicationId, tNotification.ApplicationId)
+                                                                             tNotification.ApplicationId, tNotification.NotificationGuid.ToString)
                                     End Try
                                 End If
                             End If
@@ -1026,6 +1026,7 @@ Partial Public Class ClaimsPortal
                                                                                                     pUser.AlternateID, tClaimStatusAPIResponse.ApplicationId, New Model.ActivityEngineGuid(New Guid(tClaimStatusAPIResponse.ActivityEngineGuid.ToString.ToUpper)))
                                         tClaimStatusAPIResponse.ActivityEngineGuid = tSuccessfullResponse.ActivityEngineGuid
                                         tClaimStatusAPIResponse.PhaseCacheId = tSuccessfullResponse.PhaseCacheId
+                                        tClaimStatusAPIResponse.PhaseCacheName = tSuccessfullResponse.PhaseCacheName
                                         pphaseCacheId = tSuccessfullResponse.PhaseCacheId
                                         pactivityEngineGuid = tSuccessfullResponse.ActivityEngineGuid.ToString.ToUpper
                                         tCase.AlternativeID = tNotification.ApplicationId & "::" & pactivityEngineGuid
