@@ -198,12 +198,16 @@ Partial Public Class ClaimsPortal
                                 Dim vDInsContactCountry As String = ""
                                 Dim vDInsContactPostCode As String = ""
 
-                                ' These three reads are not wrapped. If DefendantsInsurer is
-                                ' missing, a NullReferenceException leaves the method before the
-                                ' case is saved or documents are fetched.
-                                vDInsContactName = vReponse.Data.InsurerResponse.ProvidedServices.DefendantsInsurer.ContactName
-                                vDInsContactSurname = vReponse.Data.InsurerResponse.ProvidedServices.DefendantsInsurer.ContactSurname
-                                vDInsContactTelephoneNumber = vReponse.Data.InsurerResponse.ProvidedServices.DefendantsInsurer.TelephoneNumber
+                                ' These three reads share one Try. If DefendantsInsurer is
+                                ' missing, they stay blank and the claim handler is left as it is.
+                                Dim vHasClaimHandler As Boolean = False
+                                Try
+                                    vDInsContactName = vReponse.Data.InsurerResponse.ProvidedServices.DefendantsInsurer.ContactName
+                                    vDInsContactSurname = vReponse.Data.InsurerResponse.ProvidedServices.DefendantsInsurer.ContactSurname
+                                    vDInsContactTelephoneNumber = vReponse.Data.InsurerResponse.ProvidedServices.DefendantsInsurer.TelephoneNumber
+                                    vHasClaimHandler = True
+                                Catch ex As Exception
+                                End Try
                                 Try
                                     vDInsContactEmailAddress = vReponse.Data.InsurerResponse.ProvidedServices.DefendantsInsurer.EmailAddress
                                 Catch
@@ -257,7 +261,7 @@ Partial Public Class ClaimsPortal
                                 ' and which has an ID, becomes the claim handler. Only that one
                                 ' contact is updated.
                                 For Each vPerson In vOrg.GetOrgContacts(gConn)
-                                    If vPerson.Surname = vDInsContactSurname And
+                                    If vHasClaimHandler And vPerson.Surname = vDInsContactSurname And
                                             vPerson.Forename = vDInsContactName And Not String.IsNullOrWhiteSpace(vPerson.ID) Then
                                         vDInsurer.ClaimHandler = vPerson.ID
 
@@ -288,10 +292,10 @@ Partial Public Class ClaimsPortal
                                         Exit For
                                     End If
                                 Next
-                                ' When no contact matches, a new contact is created and linked to
-                                ' the insurer organisation. That way, the next run can match it by
-                                ' name instead of creating another one.
-                                If Not vMatchedPerson Then
+                                ' When the portal names a claim handler and no contact matches, a new
+                                ' contact is created and linked to the insurer organisation. That way,
+                                ' the next run can match it by name instead of creating another one.
+                                If vHasClaimHandler And Not vMatchedPerson Then
                                     Dim vTP As New ThirdParty
                                     vTP.TypeOfPerson = "Contact"
                                     ' Title is set to a single space rather than left empty.
@@ -308,6 +312,7 @@ Partial Public Class ClaimsPortal
                                     End If
                                     vTP.Street1 = vDInsContact1stLineAddress1
                                     vTP.Street2 = vDInsContact1stLineAddress2
+                                    vTP.District = vDInsContact2ndLineAddress
                                     vTP.Town = vDInsContact3rdLineAddress
                                     vTP.County = vDInsContactCounty
                                     vTP.Country = vDInsContactCountry
@@ -316,8 +321,7 @@ Partial Public Class ClaimsPortal
                                     vDInsurer.ClaimHandler = vTP.ID
                                     vOrg.AddOrgContact(gConn, vDInsurer.InsuranceCompanyID, vDInsurer.ClaimHandler)
                                 End If
-                                ' The insurer record is saved even when nothing changed, because
-                                ' the claim handler is always reassigned above.
+                                ' The insurer record is saved even when nothing changed.
                                 vDInsurer.Update(gConn, "Defendant", pUser.ID, pCase.ID)
 
                                 'Acknowledge liability admitted
@@ -608,9 +612,8 @@ Partial Public Class ClaimsPortal
 
                         End If
 
-                    ' Any failure in this Try, including the acknowledgement call, is swallowed.
-                    ' The remaining steps are skipped, but the case is still saved below with the
-                    ' unacknowledged phase, so a later run compares against that phase.
+                    ' Any failure in this Try, including the acknowledgement call, is rethrown,
+                    ' so the case is not saved and a later run retries. The caller logs it.
                     Case "Stage2SettlementPackDecisionTimeout"
                         Try
                             Dim vObj = cpAPIClaims2.acknowledgeStage2SPFDecisionTimeout(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID, pApplicationID, New SOLMELIN.ClaimsPortal.Model.ActivityEngineGuid(New Guid(pactivityEngineGuid)))
@@ -627,7 +630,7 @@ Partial Public Class ClaimsPortal
                             pCase.Portal_S2_DecisionTimeout = Now
                             pCase.Portal_EndOfClaim = Now
                         Catch ex As Exception
-                            'Do nothing
+                            Throw
                         End Try
 
                     Case "Stage2SettlementPackRepudiation"
@@ -743,9 +746,8 @@ Partial Public Class ClaimsPortal
                         pCase.Portal_EndOfClaim = Now
                     Case "Stage2SettlementPackAgreedCR"
 
-                        ' As with other wrapped branches, a failure anywhere in here leaves the
-                        ' settlement pack partly processed and the status unacknowledged, with no
-                        ' error reported. Execution then continues to the save.
+                        ' A failure anywhere in here leaves the settlement pack partly processed
+                        ' and the status unacknowledged. It is rethrown, so the case is not saved.
                         Try
                             ProcessSettlementPack(ptxtStatus, pUser, pCase, pApplicationID, "Stage 2 Settlement Pack Agreed by Insurer", "Stage2SettlementPack", pAPIType, pAPIVersion)
                             vDocName = "SettlementPack.pdf"
@@ -768,6 +770,7 @@ Partial Public Class ClaimsPortal
                                 AddPortalCostsDueTask(pCase, "Batch", Now.AddDays(14), "2")
                             End If
                         Catch ex As Exception
+                            Throw
                         End Try
 
                     Case "Stage2SettlementPackNotAgreedCR"
@@ -789,6 +792,7 @@ Partial Public Class ClaimsPortal
                             End If
                             pCase.Portal_S2_Confirmed = Now
                         Catch ex As Exception
+                            Throw
                         End Try
 
                     Case "Stage2SettlementPackAllDamagesAgreed"

@@ -268,6 +268,20 @@ Public Class JobTests
     End Sub
 
     ''' <summary>A case in the portal process whose AlternativeID holds the held claim RTA0000000001002 (liability admitted) with another activity GUID.</summary>
+    <Fact>
+    Public Sub ClaimsPortalKeepsThePhaseOfAnUnacknowledgedDecisionTimeout()
+        SetUserSettings()
+        Dim lCase As SOLMELIN.Case = NewCase()
+        Exec("UPDATE Cases SET AlternativeID = @p1, Status = 'Stage2SettlementPackDecision', ProcessInd = 'I' WHERE ID = @p0", lCase.ID, "RTA0000000001003::" & Guid.NewGuid().ToString.ToUpper)
+
+        ' Another portal user holds the stand-in's claim, so the acknowledgement is refused.
+        Dim lLog As String = RunJob("ClaimsPortal", "/claimslist")
+
+        Assert.Contains("is locked by OTHERFIRM01", lLog)
+        ' The case is not saved with the unacknowledged phase, so the next run acknowledges again.
+        Assert.Equal("Stage2SettlementPackDecision", Scalar("SELECT Status FROM Cases WHERE ID = @p0", lCase.ID))
+    End Sub
+
     Private Function PortalCase() As SOLMELIN.Case
         Dim lCase As SOLMELIN.Case = NewCase()
         Exec("UPDATE Cases SET AlternativeID = @p1, Status = 'ClaimSubmitted', ProcessInd = 'I' WHERE ID = @p0", lCase.ID, "RTA0000000001002::" & Guid.NewGuid().ToString.ToUpper)
