@@ -10,8 +10,8 @@ Partial Public Class ClaimsPortal
 
 #Region "Get Data From Portal"
     ''' <summary>
-    ''' Returns DateTime.MinValue whenever the timeout cannot be read or parsed, because every error
-    ''' is appended to ptxtStatus and never rethrown. The portal fetch below sits outside the Try,
+    ''' Returns the case's stored raPIDTimeLimit whenever the timeout cannot be read or parsed; the
+    ''' error is appended to ptxtStatus and never rethrown. The portal fetch below sits outside the Try,
     ''' so a failed getClaim still throws to the caller. Pass pClaimData when it has already been
     ''' fetched, to avoid a second portal request.
     ''' </summary>
@@ -45,6 +45,7 @@ Partial Public Class ClaimsPortal
         Catch ex As Exception
             ptxtStatus &= Environment.NewLine & Now.ToString & " An Error has occurred " & ex.Message & Environment.NewLine
             ptxtStatus &= ex.StackTrace & Environment.NewLine
+            TimeOutDate = pCase.raPIDTimeLimit
         End Try
 
         Return TimeOutDate

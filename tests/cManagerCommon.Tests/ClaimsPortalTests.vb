@@ -64,4 +64,14 @@ Public Class ClaimsPortalTests
         IO.Directory.Delete(lFolders, True)
     End Sub
 
+    <Fact>
+    Public Sub GetRapidTimeOut_KeepsTheStoredTimeLimitWhenTheClaimHasNoTimeout()
+        Dim lCase As New [Case] With {.CaseSubType = "C", .raPIDTimeLimit = New Date(2027, 1, 29)}
+        Dim lRestClaim As New SOLMELIN.ClaimsPortal.Model.GetClaimClaimData With {.Data = New SOLMELIN.ClaimsPortal.Model.ClaimData}
+        Assert.Equal(New Date(2027, 1, 29), New ClaimsPortal().GetRapidTimeOut("", New User, "ELPL000000002001", lCase, lRestClaim, "elpl", "1"))
+        Dim lSoapClaim As New Xml.XmlDocument
+        lSoapClaim.LoadXml("<Data/>")
+        Assert.Equal(New Date(2027, 1, 29), New RapidClass().GetRapidTimeOut("", New User, "ELPL000000002001", lCase, lSoapClaim))
+    End Sub
+
 End Class
