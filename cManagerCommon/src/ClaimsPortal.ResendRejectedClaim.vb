@@ -75,7 +75,7 @@ Partial Public Class ClaimsPortal
                     Next
                 End If
             Catch ex As Exception
-
+                System.Diagnostics.Trace.TraceError("ResendRejectedClaim: case documents could not be fetched: " & ex.ToString())
             End Try
 
         End If
