@@ -98,6 +98,10 @@ Partial Public Class ClaimsPortalJSON
         End If
 
         'Total Accident Location + Town
+        If pAccident.NearestTown Is Nothing Then
+            Throw New Exception("Accident/Exposure Nearest Town is required")
+        End If
+
         If pAccident.Location.Trim.Length + pAccident.NearestTown.Trim.Length > 99 Then
             ' The limit is 99 because the two parts are sent joined by a comma. Location 60 plus
             ' town 39 is 99, plus the comma gives 100 characters.
@@ -405,6 +409,7 @@ Partial Public Class ClaimsPortalJSON
                 pCtAccidentCircumstances.Other = False
             Else
                 pCtAccidentCircumstances.Other = True
+                pCtAccidentCircumstances.OtherDetails = System.Text.Encoding.UTF8.GetString(thisRMRXMLUtils.StringToByteArray(pAccident.Circumstance_Other))
             End If
 
             If pPoliceDetails.WhoCalledPolice <> Nothing AndAlso pPoliceDetails.WhoCalledPolice.Trim <> "" Then
