@@ -263,6 +263,8 @@ Partial Public Class ClaimsPortalJSON
 
             For Each vTmpCaseHospital As SOLMELIN.CaseHospital In pCase.CaseHospitals
 
+                If vTmpCaseHospital.HospitalID = Nothing Then Continue For
+
                 vTempOrg.ID = vTmpCaseHospital.HospitalID
 
                 vTmpOrgDetails = vTempOrg.GetOrgDetails(cManagerSettings.gConn, False)
