@@ -155,11 +155,11 @@ Partial Public Class ClaimsPortalJSON
 
                 wPolicyNumber = pDefInsurance.PolicyNumber
 
-                ' Make and Model on pDVehicle must not be Nothing here, because Trim is called on
-                ' them directly.
+                ' Make and Model on pDVehicle are passed trimmed; a missing value is passed as an
+                ' empty string.
                 If pCase.CaseSubType = "A" Then
                     'Set the Vehicle node
-                    wDefendentVehicle = SetVehicle("Defendant Vehicle", "Vehicle", pDVehicle.EngineSize, pDVehicle.Make.Trim, pDVehicle.Registration, pDVehicle.Colour, pDVehicle.Model.Trim)
+                    wDefendentVehicle = SetVehicle("Defendant Vehicle", "Vehicle", pDVehicle.EngineSize, If(pDVehicle.Make, "").Trim, pDVehicle.Registration, pDVehicle.Colour, If(pDVehicle.Model, "").Trim)
                 End If
 
                 wInsurerInfo = SetInsurerInformation("InsurerInformation", pDefInsurance.InsuranceCompanyID, pAPIType)
