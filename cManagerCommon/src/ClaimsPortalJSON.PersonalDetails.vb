@@ -65,7 +65,7 @@ Partial Public Class ClaimsPortalJSON
         Dim lTitleType As String
         ' Matching ignores case and surrounding spaces, e.g. " mrs " gives "2". A blank title
         ' falls through to Case Else and throws.
-        Select Case pTitle.Trim.ToUpper()
+        Select Case If(pTitle, "").Trim.ToUpper()
             Case "MR"
                 lTitleType = "1"
             Case "MRS"
@@ -141,7 +141,7 @@ Partial Public Class ClaimsPortalJSON
 
         ' Title is required or assumed
         Dim lTitleType As String
-        Select Case pTitle.Trim.ToUpper()
+        Select Case If(pTitle, "").Trim.ToUpper()
             Case "MR"
                 lTitleType = "1"
             Case "MRS"
@@ -220,7 +220,7 @@ Partial Public Class ClaimsPortalJSON
 
         ' Title is required or assumed
         Dim lTitleType As String
-        Select Case pTitle.Trim.ToUpper()
+        Select Case If(pTitle, "").Trim.ToUpper()
             Case "MR"
                 lTitleType = "1"
             Case "MRS"
