@@ -176,9 +176,14 @@ Partial Public Class ClaimsPortalJSON
         ' Unlike stage 2, the interim enum takes the report count as it is: 0 reports gives "0".
         Dim s2mr = New InterimSettlementPackRequestMedicalReport(CType([Enum].Parse(GetType(InterimSettlementPackRequestMedicalReport.MedicalReportStage21Enum), MedicalReportCount.ToString), InterimSettlementPackRequestMedicalReport.MedicalReportStage21Enum))
 
-        ' The requested interim amount is always sent as 0, with only the reasons taken from the
-        ' pack.
-        Dim s2ip = New InterimSettlementPackRequestInterimPayment(New CtA2AClaimantRequestForInterimPayment(0D, pInterimSettlementPack.ReasonsForInterimPaymentRequest))
+        ' The requested interim amount is taken from the pack only up to release 1, as in the XML
+        ' request; later process versions send 0. The reasons are always taken from the pack.
+        Dim lValueOfInterimRequest As Decimal = 0D
+        If (pCase.CaseSubType = "A" AndAlso pCase.ProcessVersion <= cManagerSettings.gRapidRelease_1_ProcessVersion) Or
+            (pCase.CaseSubType <> "A" AndAlso pCase.ProcessVersion <= cManagerSettings.gRapidRelease_1_ProcessVersion_ELPL) Then
+            lValueOfInterimRequest = pInterimSettlementPack.ValueOfInterimRequest
+        End If
+        Dim s2ip = New InterimSettlementPackRequestInterimPayment(New CtA2AClaimantRequestForInterimPayment(lValueOfInterimRequest, pInterimSettlementPack.ReasonsForInterimPaymentRequest))
 
         Dim s2cl As InterimSettlementPackRequestClaimantLosses = SetInterimClaimantLossesToDate(pInterimSettlementPack.InterimLosses, False)
 
