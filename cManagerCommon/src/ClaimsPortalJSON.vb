@@ -197,16 +197,17 @@ Partial Public Class ClaimsPortalJSON
                 thisclsOtherPartyCompleteDetails.OpType = SOLMELIN.ClaimsPortal.Model.CtInputOtherParty.OpTypeEnum.O
 
                 thisSpot += 1
-                ' OpOther and a responsibility flag are set only when a defendant record matches
-                ' this party's ID. A responsible match is sent as "Co-Defendant".
+                ' Every party takes a responsibility flag, False unless a responsible defendant
+                ' record matches this party's ID. OpOther is set only when a defendant record
+                ' matches. A responsible match is sent as "Co-Defendant".
+                thisOPResponsability.Add(False)
                 For Each tDefInfo As DefendantInfo In pCase.Defendants
                     If tDefInfo.DefendantID = tOthPart.ID Then
                         If tDefInfo.Responsibility Then
                             thisclsOtherPartyCompleteDetails.OpOther = "Co-Defendant"
-                            thisOPResponsability.Add(True)
+                            thisOPResponsability(thisOPResponsability.Count - 1) = True
                         Else
                             thisclsOtherPartyCompleteDetails.OpOther = "Other Party"
-                            thisOPResponsability.Add(False)
                         End If
                         Exit For
                     End If
