@@ -24,7 +24,7 @@ Public Class OIC
     ' until the name is unused. Today and Now are read again on each pass.
     While System.IO.File.Exists(New_datefilename)
       i = i + 1
-      New_name = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & i.ToString & ") " & pFileInfo.Name
+      New_name = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & i.ToString & ") " & pFileInfo.Name
       New_datefilename = pCase.Dir & "\" & New_name
     End While
     Dim oaptr As New SOLMELIN.OIC.OICAPI
@@ -803,7 +803,7 @@ Public Class OIC
       lParm2.ID = "Assignment"
       ' Saved as yyyyMMddTHHmmss followed by ".000 GMT". The "s" pattern gives
       ' yyyy-MM-ddTHH:mm:ss, and the dashes and colons are stripped.
-      lParm2.CharValue = mCurrDate.ToString("s").Replace("-", "").Replace(":", "") & ".000 GMT"
+      lParm2.CharValue = mCurrDate.ToUniversalTime().ToString("s").Replace("-", "").Replace(":", "") & ".000 GMT"
       cManagerSettings.gParameters = lParm2.UpdateParmRecord(cManagerSettings.gConn, cManagerSettings.gParameters, pUser.ID, False)
     Catch ex As Exception
       ptxtStatus = ptxtStatus & "..........An Error has occurred in " & ex.Message & System.Environment.NewLine
@@ -846,7 +846,7 @@ Public Class OIC
       Return Nothing
     End Try
 
-    Dim mCurrDate As DateTime = Now
+    Dim mCurrDate As DateTime = DateTime.UtcNow
     Dim lDateDiff As TimeSpan = mCurrDate - lFromDateTime
     'Set a limit for max 7 days
     If lDateDiff.Days > 7 Then

@@ -230,7 +230,7 @@ Public Class JobTests
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Tasks WHERE CaseID = @p0 AND Task = @p1", lCase.ID, "Portal Notification: LiabilityDecisionDue")))
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Tasks WHERE CaseID = @p0 AND Task = @p1", lCase.ID, "Portal Assignment: Upload the client's signed statement of truth")))
         Assert.Contains("Processing OIC Notification: OfferReceived Claim ID: OIC-10000002" & Environment.NewLine & "..........Claim not found on cManager Database", lLog)
-        Assert.True(Date.ParseExact(ParmValue(200021, "Notification"), "yyyyMMdd'T'HHmmss'.000 GMT'", Globalization.CultureInfo.InvariantCulture) > Now.AddMinutes(-5))
+        Assert.True(Date.ParseExact(ParmValue(200021, "Notification"), "yyyyMMdd'T'HHmmss'.000 GMT'", Globalization.CultureInfo.InvariantCulture) > Date.UtcNow.AddMinutes(-5))
     End Sub
 
     <Fact>
