@@ -490,12 +490,12 @@ Partial Public Class RapidClass
         a2a_ELPL.Timeout = 120000
         Dim lremoveNotification As New cManagerCommon.ELPLWSWebReference.removeNotification
         If pBulkTransferNotifications Then
-            Dim lToken As PIPWSWebReference.tokenResponse = GetToken_ELPL(pUser, True).ReturnData
+            Dim lToken As ELPLWSWebReference.tokenResponse = GetToken_ELPL(pUser, True).ReturnData
             lremoveNotification.accessToken = lToken.accessToken
             lremoveNotification.A2ANotification = True
             lremoveNotification.A2ANotificationSpecified = True
         Else
-            lremoveNotification.accessToken = GetClaimsPortalToken(pUser, False)
+            lremoveNotification.accessToken = GetClaimsPortalToken_ELPL(pUser, False)
         End If
 
         lremoveNotification.notificationGuid = pNotificationGUID
