@@ -349,9 +349,9 @@ Partial Public Class RapidClass
 							' fetched only when this call returns code 0.
 							Dim oDocumentRapidResponse As RapidClassResponse = GetDocumentList_ELPL(pUser, pCase, pnewApplicationId)
 							If oDocumentRapidResponse.ResponseCode = 0 Then
-								Dim oAttachments As ELPLWSWebReference.attachment() = oDocumentRapidResponse.ReturnData
+								Dim oAttachments As PIPWSWebReference.attachment() = oDocumentRapidResponse.ReturnData
 								If oAttachments IsNot Nothing Then
-									For Each oAttachment As ELPLWSWebReference.attachment In oAttachments
+									For Each oAttachment As PIPWSWebReference.attachment In oAttachments
 										' The flag becomes True when the attachment's GUID
 										' matches the ID of a document already stored on the
 										' case.
