@@ -20,9 +20,9 @@ Partial Public Class RapidClass
     ''' <remarks></remarks>
     Private Function ProcessNotifications(pClaimTypes As String, ByRef ptxtStatus As String, pUser As User, pCase As [Case], pApplicationID As String, ByRef pphaseCacheId As String, pphaseCacheName As String, ByRef pactivityEngineGuid As String, pSingleCase As Boolean, pBulkTransferNotifications As Boolean, pIgnoreClaimsNotOncManager As Boolean) As [Case]
 
-        ' Declared once for the whole run, not per notification, so a file name set by one branch
-        ' stays set for later notifications and is handed to CheckAndDownloadDocuments for them
-        ' too.
+        ' Declared once for the whole run and cleared at the start of each notification, so a file
+        ' name set by one branch is handed to CheckAndDownloadDocuments only for that
+        ' notification.
         Dim vAttachmentFolder As String = Nothing
 
         ' In single-case mode the caller's case object is used as given and is never re-read,
@@ -92,6 +92,7 @@ Partial Public Class RapidClass
                             ' portal store the claim info here, so the status update at the end
                             ' reuses it instead of asking again.
                             Dim tmpClaimInfo As PIPWSWebReference.claimInfo = Nothing
+                            vAttachmentFolder = Nothing
                             If pSingleCase = False Then
                                 vCase = New [Case]
                                 ' The lookup key is the application ID and the upper-cased
@@ -131,10 +132,11 @@ Partial Public Class RapidClass
                                         Try
 
                                             Dim vClaimResponse As RapidClass.RapidClassResponse
-                                            ' The service follows CaseSubType: "A" uses the RTA
-                                            ' calls and any other value the ELPL ones. The same
-                                            ' rule picks the service everywhere below.
-                                            If vCase.CaseSubType = "A" Then
+                                            ' The case's sub-type is unknown here, so the service
+                                            ' follows the claim type of this run: "rta" uses the RTA
+                                            ' calls and any other value the ELPL ones. Elsewhere
+                                            ' CaseSubType "A" picks the RTA service.
+                                            If pClaimTypes = "rta" Then
                                                 vClaimResponse = vRapid.GetClaim(pUser, vThisNotification.applicationId)
                                             Else
                                                 vClaimResponse = vRapid.GetClaim_ELPL(pUser, vThisNotification.applicationId)
@@ -212,7 +214,7 @@ Partial Public Class RapidClass
                                             ' even when the lookup or the e-mails failed. A
                                             ' failing e-mail therefore does not make the same
                                             ' report repeat on every run.
-                                            If vCase.CaseSubType = "A" Then
+                                            If pClaimTypes = "rta" Then
                                                 vRapid.RemoveNotification(pUser, vThisNotification.notificationGuid, pBulkTransferNotifications)
                                             Else
                                                 vRapid.RemoveNotification_ELPL(pUser, vThisNotification.notificationGuid, pBulkTransferNotifications)
@@ -1013,7 +1015,7 @@ Partial Public Class RapidClass
                                             vCase.Status = pphaseCacheId
                                         End If
 
-                                        vCase.Portal_InterimPaymentRequestRejected = Now
+                                        vCase.Portal_LiabilityAdmittedWithNeg = Now()
 
                                         If pSingleCase = False Then
                                             Dim vBatchUser As New User
