@@ -321,6 +321,7 @@ Partial Public Class RapidClass
                                         End If
                                         vCH.Street1 = vClaimHandlerStreet1
                                         vCH.Street2 = vClaimHandlerStreet2
+                                        vCH.District = vClaimHandlerDistrict
                                         vCH.Town = vClaimHandlerTown
                                         vCH.County = vClaimHandlerCounty
                                         vCH.Country = vClaimHandlerCountry
