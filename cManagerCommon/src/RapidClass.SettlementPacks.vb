@@ -10,7 +10,7 @@ Partial Public Class RapidClass
     ''' Returns the portal's current time limit for the claim. When pClaimXML is Nothing, the claim
     ''' is fetched again: GetClaim for subtype "A", GetClaim_ELPL otherwise. Callers that already
     ''' hold the claim pass it in to avoid a second request. Any failure here is appended to
-    ''' ptxtStatus instead of thrown, and the result is then the default DateTime.
+    ''' ptxtStatus instead of thrown, and the case's stored time limit is returned.
     ''' </summary>
     Public Function GetRapidTimeOut(ByRef ptxtStatus As String, pUser As User, pApplicationId As String, pCase As [Case], pClaimXML As XmlDocument) As DateTime
         Dim oRapid As New RapidClass
@@ -40,6 +40,7 @@ Partial Public Class RapidClass
         Catch ex As Exception
             ptxtStatus = ptxtStatus & Environment.NewLine & Now.ToString & " An Error has occurred " & ex.Message & Environment.NewLine
             ptxtStatus = ptxtStatus & ex.StackTrace & Environment.NewLine
+            dtTimeOut = pCase.raPIDTimeLimit
         End Try
 
         Return dtTimeOut
@@ -298,7 +299,7 @@ Partial Public Class RapidClass
 
 
         ' Passes the claim already fetched, so no second portal request is made. If the timeout
-        ' cannot be read, the time limit becomes the default DateTime.
+        ' cannot be read, the stored time limit is kept.
         pCase.raPIDTimeLimit = GetRapidTimeOut(ptxtStatus, pUser, pApplicationID, pCase, xmlClaimDoc)
 
     End Function
@@ -559,8 +560,8 @@ Partial Public Class RapidClass
         SettlementPack.LossesOfferedToDate = totalInterest
         SettlementPack.Update(gConn, pUser)
 
-        ' The time limit is set after Update. If the timeout cannot be read, it becomes the
-        ' default DateTime.
+        ' The time limit is set after Update. If the timeout cannot be read, the stored time
+        ' limit is kept.
         pCase.raPIDTimeLimit = GetRapidTimeOut(ptxtStatus, pUser, pApplicationID, pCase, xmlClaimDoc)
 
     End Function
