@@ -26,6 +26,10 @@ Partial Public Class RapidClass
 			lGetClaimResponse = lRapidInterface.GetClaim_ELPL(pUser, pApplicationID)
 		End If
 
+		If lGetClaimResponse.ResponseCode <> PIPWSWebReference.responseCode.Ok Then
+			Throw New Exception("Error Obtaining GetClaim for " & pApplicationID & " " & lGetClaimResponse.Message & " : " & lGetClaimResponse.ResponseString)
+		End If
+
 		Dim lReturnedClaim As XmlDocument = lGetClaimResponse.ReturnData
 
 
@@ -355,6 +359,7 @@ Partial Public Class RapidClass
 		' All settlement changes are saved in this single call, so any earlier exception leaves
 		' the record as it was.
 		lSettlementPack.Update(gConn, pUser)
+		Return True
 	End Function
 
 
