@@ -107,9 +107,9 @@ Partial Public Class RapidClass
 
                             Dim Data As Byte() = Resp.attachmentResponse.attachment.dataAttachmentFileZip
 
-                            Dim Output As New FileStream(FullFilePath, FileMode.Create)
-                            Output.Write(Data, 0, Data.Length)
-                            Output.Close()
+                            Using Output As New FileStream(FullFilePath, FileMode.Create)
+                                Output.Write(Data, 0, Data.Length)
+                            End Using
 
 
                             Dim Bill As New Billing
@@ -294,9 +294,9 @@ Partial Public Class RapidClass
 
                         Dim Data As Byte() = Resp.attachmentResponse.attachment.dataAttachmentFileZip
 
-                        Dim Output As New FileStream(FullFilePath, FileMode.Create)
-                        Output.Write(Data, 0, Data.Length)
-                        Output.Close()
+                        Using Output As New FileStream(FullFilePath, FileMode.Create)
+                            Output.Write(Data, 0, Data.Length)
+                        End Using
 
                         Dim Bill As New Billing
                         With Bill
