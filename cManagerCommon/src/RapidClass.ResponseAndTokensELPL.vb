@@ -340,12 +340,18 @@ Partial Public Class RapidClass
 
         If mustGetNewToken Then
             thisTokenResponse = GetToken_ELPL(pUser, False).ReturnData
+            If thisTokenResponse Is Nothing Then
+                Throw New Exception("Unable to get a Claims Portal token for user " + pUser.ID)
+            End If
             retVal = thisTokenResponse.accessToken
             UpdateToken_ELPL(pUser, thisTokenResponse)
         ElseIf mustGetNewRefreshToken Then
             thisTokenResponse = RefreshToken_ELPL(pUser).ReturnData
-            If thisTokenResponse.message = "Bad Token" Then
+            If thisTokenResponse Is Nothing OrElse thisTokenResponse.message = "Bad Token" Then
                 thisTokenResponse = GetToken_ELPL(pUser, False).ReturnData
+            End If
+            If thisTokenResponse Is Nothing Then
+                Throw New Exception("Unable to get a Claims Portal token for user " + pUser.ID)
             End If
             retVal = thisTokenResponse.accessToken
             UpdateToken_ELPL(pUser, thisTokenResponse)
