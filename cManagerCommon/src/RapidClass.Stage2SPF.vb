@@ -273,8 +273,8 @@ Partial Public Class RapidClass
 
                         Result.ReturnData = response.claimInfoResponse.claimInfo
                         ' Documents are fetched only after the portal has accepted the pack. Any
-                        ' exception here is swallowed, so a failed listing or download still
-                        ' returns Ok with the new claim details.
+                        ' exception here is traced and noted in Message, and a failed listing or
+                        ' download still returns Ok with the new claim details.
                         Try
 
 
@@ -316,9 +316,12 @@ Partial Public Class RapidClass
 
                                 End If
 
+                            Else
+                                Result.Message &= "Documents could not be listed: " & pResult.Message & Environment.NewLine
                             End If
                         Catch ex As Exception
-
+                            System.Diagnostics.Trace.TraceError(ex.ToString())
+                            Result.Message &= "Documents could not be retrieved: " & ex.Message & Environment.NewLine
                         End Try
                     Case responseCode.Error
                         Result.Message = response.claimInfoResponse.message
