@@ -311,16 +311,20 @@ Partial Public Class RapidClass
     End If
 
     If GetNewToken Then
-      thisTokenResponse = CType(GetToken(pUser, False).ReturnData, PIPWSWebReference.tokenResponse)
+      Dim thisGetTokenResult = GetToken(pUser, False)
+      If thisGetTokenResult.ReturnData Is Nothing Then Throw New Exception("Unable to get a Portal token for user " & pUser.ID & ": " & thisGetTokenResult.Message)
+      thisTokenResponse = CType(thisGetTokenResult.ReturnData, PIPWSWebReference.tokenResponse)
       rtnToken = thisTokenResponse.accessToken
       UpdateToken(pUser, thisTokenResponse)
     Else
       If RefreshExistingToken Then
         thisTokenResponse = CType(RefreshToken(pUser).ReturnData, PIPWSWebReference.tokenResponse)
-        ' A "Bad Token" reply from the refresh is replaced by a full token request. Either way the
-        ' result is stored through UpdateToken.
-        If thisTokenResponse.message = "Bad Token" Then
-          thisTokenResponse = CType(GetToken(pUser, False).ReturnData, PIPWSWebReference.tokenResponse)
+        ' A "Bad Token" reply, or a refresh that returns no token, is replaced by a full token
+        ' request. Either way the result is stored through UpdateToken.
+        If thisTokenResponse Is Nothing OrElse thisTokenResponse.message = "Bad Token" Then
+          Dim thisGetTokenResult = GetToken(pUser, False)
+          If thisGetTokenResult.ReturnData Is Nothing Then Throw New Exception("Unable to get a Portal token for user " & pUser.ID & ": " & thisGetTokenResult.Message)
+          thisTokenResponse = CType(thisGetTokenResult.ReturnData, PIPWSWebReference.tokenResponse)
         End If
         rtnToken = thisTokenResponse.accessToken
         UpdateToken(pUser, thisTokenResponse)
