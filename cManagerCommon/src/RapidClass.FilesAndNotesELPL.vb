@@ -570,9 +570,9 @@ Partial Public Class RapidClass
                         Dim lBytBLOB() As Byte = lgetAttachmentResponse.attachmentResponse.attachment.dataAttachmentFileZip
                         ' FileMode.Create overwrites an existing file. The loop above picked a
                         ' name that did not exist when it ran.
-                        Dim lFileStream As New System.IO.FileStream(LFullFileMame, IO.FileMode.Create)
-                        lFileStream.Write(lBytBLOB, 0, lBytBLOB.Length)
-                        lFileStream.Close()
+                        Using lFileStream As New System.IO.FileStream(LFullFileMame, IO.FileMode.Create)
+                            lFileStream.Write(lBytBLOB, 0, lBytBLOB.Length)
+                        End Using
 
                         Dim lBilling As New Billing
                         lBilling.ID = 0 'New
