@@ -631,7 +631,7 @@ Partial Public Class RapidClass
                         lnote.CaseID = pCase.ID
                         lnote.DocumentID = Res.stringResponse.value
                         lnote.Title = pNote
-                        lnote.Description = Ins.attachment.dataAttachmentTitle
+                        lnote.Description = Ins.attachment.dataAttachmentDesc
                         lnote.LastUpdatedUser = pUser.ID
                         lnote.Status = "Downloaded"
                         lnote.Type = "Note"
