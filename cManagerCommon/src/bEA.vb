@@ -419,7 +419,7 @@ Public Class bEA
                     cd.Description += ". Empfangsbestaetigung " & messageResponse.acceptedOn
                 Else
                     cd.Description += ". Stoerungsmeldung "
-                    cd.Description += gParameters.FirstOrDefault(Function(p) p.Code = 200024 AndAlso p.ID = messageResponse.rejectCode).CharValue & " "
+                    cd.Description += gParameters.FirstOrDefault(Function(p) p.Code = 200024 AndAlso p.ID = messageResponse.rejectCode)?.CharValue & " "
                     cd.Description += "StoerungsGrund " & messageResponse.rejectReason
                 End If
             Else
@@ -513,8 +513,11 @@ Public Class bEA
 
         If rawReceptionTime.Length > 0 Then
             Dim parsedDateTime As Date
-            ' Invariant culture is tried before de-DE, so text that both cultures accept takes
-            ' the invariant reading.
+            ' Day.month.year text is read in German order first. Other text is tried with
+            ' invariant culture before de-DE.
+            If Date.TryParseExact(rawReceptionTime, New String() {"d.M.yyyy H:mm:ss", "d.M.yyyy H:mm", "d.M.yyyy"}, CultureInfo.InvariantCulture, DateTimeStyles.AssumeLocal, parsedDateTime) Then
+                Return parsedDateTime
+            End If
             If Date.TryParse(rawReceptionTime, CultureInfo.InvariantCulture, DateTimeStyles.None, parsedDateTime) Then
                 Return parsedDateTime
             End If
@@ -1057,7 +1060,7 @@ Public Class bEA
                             ' A send counts as done only when validation returns info other
                             ' than "false", no error and a message ID.
                             If sendMessageValidationResponse.info = "false" OrElse Not String.IsNullOrWhiteSpace(sendMessageValidationResponse.error) OrElse sendMessageValidationResponse.messageId = Nothing Then
-                                msgErrorMessage = sendMessageValidationResponse.error
+                                msgErrorMessage = If(String.IsNullOrWhiteSpace(sendMessageValidationResponse.error), "sendMessageValidation failed", sendMessageValidationResponse.error)
                                 strToken = strToken & "||sendMessageResponse.error:" & sendMessageValidationResponse.error
                             End If
                             pbeAMessageID = sendMessageValidationResponse.messageId
@@ -1401,9 +1404,10 @@ Public Class bEA
     ''' </summary>
     Private Function BuildRequestLogin2(pUser As User, cert As X509Certificate2, response1 As LoginStep1Response) As LoginStep2Request
         Dim request2 As New LoginStep2Request
+        Dim userTempPath As String = Nothing
         Try
             ' 1. Create per-user temp folder
-            Dim userTempPath As String = Path.Combine(Path.GetTempPath(), "cManager_beA_temp_" & pUser.ID & Guid.NewGuid().ToString())
+            userTempPath = Path.Combine(Path.GetTempPath(), "cManager_beA_temp_" & pUser.ID & Guid.NewGuid().ToString())
 
             ' The GUID makes the folder unique per call, so concurrent logins do not share
             ' files. An existing folder is cleared first anyway.
@@ -1456,10 +1460,17 @@ Public Class bEA
             base64cert = String.Format("-----BEGIN CERTIFICATE-----{0}-----END CERTIFICATE-----", ControlChars.Cr & base64cert & ControlChars.CrLf)
             request2.userCert = CryptoUtil.ByteToAscii(base64cert)
             request2.userCert = CryptoUtil.ByteToAsciiUTF8(base64cert)
-            ' 3. Clean up
-            Directory.Delete(userTempPath, True)
         Catch ex As Exception
             NorteVo.ErrorHandler.UnhandledExceptionHandler(ex, cert.SubjectName.Name, gDebug, True, gUser.ID, gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName,, gSystemSMTPServer, gSystemSMTPServerPort, gSystemSMTPServerUseSSL, gSystemEmailUserName, gSystemEmailPassword)
+        Finally
+            ' 3. Clean up
+            Try
+                If userTempPath IsNot Nothing AndAlso Directory.Exists(userTempPath) Then
+                    Directory.Delete(userTempPath, True)
+                End If
+            Catch exDel As Exception
+                NorteVo.ErrorHandler.UnhandledExceptionHandler(exDel, cert.SubjectName.Name, gDebug, True, gUser.ID, gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName,, gSystemSMTPServer, gSystemSMTPServerPort, gSystemSMTPServerUseSSL, gSystemEmailUserName, gSystemEmailPassword)
+            End Try
         End Try
         Return request2
 
