@@ -125,7 +125,7 @@ Partial Public Class cManagerBatch
                 ' the account number.
                 lTransaction.TransactionTypeID = 2 'Disbursement
 
-                If Not String.IsNullOrWhiteSpace(pLineItem.AccountCode) Then
+                If Not String.IsNullOrWhiteSpace(pLineItem.AccountCode) AndAlso Integer.TryParse(pLineItem.AccountCode, Nothing) Then
 
                     Dim rows() As DataRow = COAdt.Select("AccountNumber = " & pLineItem.AccountCode)
 
@@ -236,7 +236,7 @@ Partial Public Class cManagerBatch
                 If oBankTrans.IsReconciled.GetValueOrDefault(True) AndAlso oBankTrans.Status = BankTransaction.StatusEnum.AUTHORISED Then
 
                     'Get the bank trans into a single memory structure
-                    Dim _BankTrans As BankTransaction
+                    Dim _BankTrans As BankTransaction = Nothing
 
                     ' Repeats only after a 401, once a new token has been fetched into
                     ' thisXeroAuthToken. A 429 sets the rate-limit flag, and any other error
@@ -366,7 +366,7 @@ Partial Public Class cManagerBatch
 
                                         Dim sWhere2 As String = "Contact.Name.StartsWith(""" & _case.ID.ToString & """)"
 
-                                        Dim oInvoices As List(Of Invoice)
+                                        Dim oInvoices As List(Of Invoice) = Nothing
 
                                         ' a) Payment on bills
 
