@@ -160,11 +160,11 @@ Partial Public Class cManagerBatch
         Dim pNewVersion As String = ""
 
         ' Download
+        Dim endresponse As System.Net.HttpWebResponse = Nothing
+        Dim myStreamReader As System.IO.StreamReader = Nothing
         Try
             Dim newRequest As System.Net.HttpWebRequest
-            Dim endresponse As System.Net.HttpWebResponse
             Dim tmpStream As System.IO.Stream
-            Dim myStreamReader As System.IO.StreamReader
 
             newRequest = CType(System.Net.WebRequest.Create(My.Settings.InsurerListBaseURL & "InsurerIDList_" & pApiType.ToUpper & ".txt"), System.Net.HttpWebRequest)
             ' Timeout in milliseconds. 60000 is 60 seconds.
@@ -208,6 +208,9 @@ Partial Public Class cManagerBatch
             txtStatus.Text &= "Error Getting RTA Insurer List from Details https://www.downloads.example/cManager/InsurerIDList_" & pApiType.ToUpper & ".txt" & System.Environment.NewLine
             txtStatus.Text &= ex.StackTrace & System.Environment.NewLine
             Call NorteVo.ErrorHandler.UnhandledExceptionHandler(ex, "Error Getting RTA Insurer List from Details https://www.downloads.example/cManager/InsurerIDList_" & pApiType.ToUpper & ".txt", gDebug, False, pUser.ID, gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, Nothing, gSystemSMTPServer, gSystemSMTPServerPort, gSystemSMTPServerUseSSL, gSystemEmailUserName, gSystemEmailPassword)
+        Finally
+            If myStreamReader IsNot Nothing Then myStreamReader.Close()
+            If endresponse IsNot Nothing Then endresponse.Close()
         End Try
 
 
@@ -216,7 +219,7 @@ Partial Public Class cManagerBatch
         If Not System.IO.File.Exists(vInsurerListFileName) Then
             txtStatus.Text &= "Can't find file: " & vInsurerListFileName & System.Environment.NewLine
         Else
-            Dim objInsurerList As System.IO.StreamReader = System.IO.File.OpenText(vInsurerListFileName)
+            Using objInsurerList As System.IO.StreamReader = System.IO.File.OpenText(vInsurerListFileName)
             Dim vRowString As String = objInsurerList.ReadLine
             Dim vInsurerName As String = ""
             Dim vOldInsurerName As String = ""
@@ -261,7 +264,7 @@ Partial Public Class cManagerBatch
                                 ' are read, and only insurers found in the list are made active
                                 ' again. A row that fails after this point leaves its insurer
                                 ' inactive.
-                                MaintainDownloadedOrgs("SetAllInactive", "Insurance", "I")
+                                MaintainDownloadedOrgs("SetAllInactive", If(pApiType = "rta", "Insurance", "ELPL_Ins"), "I")
 
                             End If
                         Else
@@ -400,6 +403,7 @@ Partial Public Class cManagerBatch
                 End Try
                 vRowString = objInsurerList.ReadLine
             Loop
+            End Using
 
         End If
 
@@ -416,7 +420,7 @@ Partial Public Class cManagerBatch
             gParameters = lParmToSet.UpdateParmRecord(gConn, gParameters, pUser.ID, False)
 
             ' Runs only after a complete run with a new version has saved that version.
-            MaintainDownloadedOrgs("ClearAlternateIDs", "Insurance", "I")
+            MaintainDownloadedOrgs("ClearAlternateIDs", If(pApiType = "rta", "Insurance", "ELPL_Ins"), "I")
 
         End If
     End Sub
