@@ -54,7 +54,9 @@ Partial Public Class cManagerBatch
             Dim myHttpWebRequest As Net.HttpWebRequest = Net.WebRequest.Create(My.Settings.OrgListBaseURL & pOrgType & "List.txt")
             myHttpWebRequest.Timeout = 60000
             Dim myHttpWebResponse As Net.HttpWebResponse = myHttpWebRequest.GetResponse()
-            Dim myStreamReader As New StreamReader(myHttpWebResponse.GetResponseStream())
+            Dim myStreamReader As StreamReader = Nothing
+            Try
+            myStreamReader = New StreamReader(myHttpWebResponse.GetResponseStream())
             Dim lineRead As String = myStreamReader.ReadLine
             Dim buff() As String = lineRead.Split("|")
 
@@ -80,7 +82,10 @@ Partial Public Class cManagerBatch
                                 Environment.NewLine & lineRead & Environment.NewLine
                 NorteVo.ErrorHandler.UnhandledExceptionHandler(New Exception("File Format Of http://www.orglists.example/cManager/" & pOrgType & "List.txt Incorrect"), lineRead, gDebug, False, pUser.ID, gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, smtpServer:=gSystemSMTPServer, smtpServerPort:=gSystemSMTPServerPort, smtpUseSSL:=gSystemSMTPServerUseSSL, smtpUserName:=gSystemEmailUserName, smtpPassword:=gSystemEmailPassword)
             End If
-            myHttpWebResponse.Close()
+            Finally
+                If myStreamReader IsNot Nothing Then myStreamReader.Close()
+                myHttpWebResponse.Close()
+            End Try
             myHttpWebResponse = Nothing
 
         Catch ex As Exception
@@ -98,6 +103,7 @@ Partial Public Class cManagerBatch
 
         Dim objInStream As StreamReader
         objInStream = File.OpenText(strFileName)
+        Try
         Dim lineRec As String
 
         lineRec = objInStream.ReadLine
@@ -219,6 +225,9 @@ Partial Public Class cManagerBatch
 
             lineRec = objInStream.ReadLine
         End While
+        Finally
+            objInStream.Close()
+        End Try
 
         If newVersion Then
             cManagerCommon.FormSubs.MaintainDownloadedOrgs("ClearAlternateIDs", pOrgType, pOrgSubType)
