@@ -30,6 +30,7 @@ Partial Public Class cManagerBatch
         Dim lCase As New [Case]
 
         For Each lClaimApplication In pClaimsList
+            Dim lLocked As Boolean = False
 
             Try
                 ' lError only adds context to the error message. It names the claim until a case
@@ -61,6 +62,7 @@ Partial Public Class cManagerBatch
                     ' Trying the lock under "BATCH" keeps the sync from changing a case that a
                     ' user has open.
                     Dim lRes As Integer = lCase.TryLock(cManagerSettings.gConn, "BATCH", pUser.AuthorisedCaseTypes, lNote)
+                    lLocked = (lRes <> -9 AndAlso lRes <> -1)
                     ' Any result other than -9 or -1 is treated as the lock being held by this
                     ' run. Only that branch goes on to unlock the case.
                     If lRes = -9 Then
@@ -139,9 +141,9 @@ Partial Public Class cManagerBatch
                 txtStatus.Text &= ex.StackTrace & Environment.NewLine
                 ErrorHandler.UnhandledExceptionHandler(ex, "Error Processing Case " & lError, False, False, "BatchUser", cManagerSettings.gAppName, $"{cManagerSettings.gAppVersionMajor}.{cManagerSettings.gAppVersionMinor}", cManagerSettings.gCompanyName, Nothing, TDES.DecryptString(s), port, SecureSSL, TDES.DecryptString(u), TDES.DecryptString(p))
                 Try
-                    ' The case is unlocked only once an ID was found. The nested Try makes sure an
+                    ' The case is unlocked only once this run holds its lock. The nested Try makes sure an
                     ' unlock failure cannot stop the loop over the remaining claims.
-                    If lCase.ID > 0 Then
+                    If lCase.ID > 0 AndAlso lLocked Then
                         lCase.UnLock(cManagerSettings.gConn)
                     End If
                 Catch ex2 As Exception
@@ -168,6 +170,7 @@ Partial Public Class cManagerBatch
         Dim lCase As New [Case]
 
         For Each lClaimApplication In pClaimsList
+            Dim lLocked As Boolean = False
 
             Try
                 lError = " Processing Claim " & lClaimApplication.applicationId.ToString
@@ -186,6 +189,7 @@ Partial Public Class cManagerBatch
                                     $"{cManagerSettings.gAppVersionMajor}.{cManagerSettings.gAppVersionMinor}", cManagerSettings.gDeviceName, cManagerSettings.gIPAddress)
                     Dim lNote As String = ""
                     Dim lRes As Integer = lCase.TryLock(cManagerSettings.gConn, "BATCH", pUser.AuthorisedCaseTypes, lNote)
+                    lLocked = (lRes <> -9 AndAlso lRes <> -1)
                     If lRes = -9 Then
                         txtStatus.Text &= Date.Now.ToLongTimeString & "..........Claim Not Processed. Case being updated by:  " & lCase.LockUser & Environment.NewLine
                         Dim lTask As New SOLMELIN.Task
@@ -257,7 +261,7 @@ Partial Public Class cManagerBatch
                 txtStatus.Text &= ex.StackTrace & Environment.NewLine
                 ErrorHandler.UnhandledExceptionHandler(ex, "Error Processing Case " & lError, False, False, "BatchUser", cManagerSettings.gAppName, $"{cManagerSettings.gAppVersionMajor}.{cManagerSettings.gAppVersionMinor}", cManagerSettings.gCompanyName, Nothing, TDES.DecryptString(s), port, SecureSSL, TDES.DecryptString(u), TDES.DecryptString(p))
                 Try
-                    If lCase.ID > 0 Then
+                    If lCase.ID > 0 AndAlso lLocked Then
                         lCase.UnLock(cManagerSettings.gConn)
                     End If
                 Catch ex2 As Exception
