@@ -83,16 +83,16 @@ Partial Public Class cManagerBatch
                     Dim Selecteditem As String
                     Dim lField As String
 
-                    ' Only a non-null branch name is matched. An empty name matches the first
-                    ' entry, and a null name skips the loop and falls through to the first-entry
-                    ' fallback.
+                    ' A non-empty branch name is matched by prefix. With no name, the entry marked
+                    ' as selected is used, and if none is marked the loop falls through to the
+                    ' first-entry fallback.
                     For Each Selecteditem In My.Settings.CompanyDatabaseList
-                        If pCompanyToProcess IsNot Nothing Then
+                        If pCompanyToProcess IsNot Nothing OrElse Selecteditem.Contains("***Selected***") Then
 
 
                             ' This is a prefix test on the whole entry text, and every entry
                             ' starts with "[".
-                            If (Selecteditem.StartsWith(pCompanyToProcess) OrElse (pCompanyToProcess = Nothing AndAlso Selecteditem.Contains("***Selected***"))) Then
+                            If ((Not String.IsNullOrEmpty(pCompanyToProcess) AndAlso Selecteditem.StartsWith(pCompanyToProcess)) OrElse (pCompanyToProcess = Nothing AndAlso Selecteditem.Contains("***Selected***"))) Then
 
                                 'Select value from between first set of []s
                                 lField = Selecteditem.Substring(1, Selecteditem.IndexOf("]") - 1)
@@ -226,8 +226,8 @@ Partial Public Class cManagerBatch
 
         Dim lCaseID As String = ""
         Dim lBeA As New bEA
-        ' This client is replaced by the configured one inside the Try.
-        Dim lClient As New RestClient
+        ' The configured client is created inside the Try.
+        Dim lClient As RestClient = Nothing
 
         Try
 
@@ -281,6 +281,7 @@ Partial Public Class cManagerBatch
 
         End Try
         lBeA = Nothing
+        If lClient IsNot Nothing Then lClient.Dispose()
         lClient = Nothing
     End Sub
 #End Region

@@ -18,6 +18,20 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub WithoutACompanyTheSelectedEntryIsUsed()
+        SetUserSettings()
+        Global.cManagerRapidUpdate.My.MySettings.Default.CompanyDatabaseList.Insert(0, "[Old Company].[127.0.0.1,1].[olddb].[].[].[None]")
+        ' As at the program's start: no database read yet.
+        cManagerCommon.cManagerSettings.gSQLServerName = ""
+        cManagerCommon.cManagerSettings.gSQLDatabaseName = ""
+        Dim lBatch As New cManagerBatch({"ClosedCases"})
+        Application.Run(lBatch)
+
+        Assert.Equal(0, lBatch.ExitCode)
+        Assert.Equal(CaseDb, cManagerCommon.cManagerSettings.gSQLDatabaseName)
+    End Sub
+
+    <Fact>
     Public Sub RunModeCompanyAndSettingsAreRead()
         Dim lBatch As cManagerBatch = New cManagerBatch()
         Assert.True(lBatch.ReadArguments({"closedcases", "/company:[Default Branch]", "/settings"}))
