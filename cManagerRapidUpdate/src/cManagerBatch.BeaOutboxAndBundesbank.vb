@@ -30,7 +30,7 @@ Partial Public Class cManagerBatch
         Dim intMessagesSent As Integer = 0 'user
         Dim intTotalConfirmations As Integer = 0
         Dim intConfirmations As Integer = 0
-        Dim client As RestClient = New RestClient()
+        Dim client As RestClient = Nothing
         Dim UNCPath As String = Nothing
 
         Try
@@ -182,6 +182,7 @@ Partial Public Class cManagerBatch
         End Try
 
         beAMessaging = Nothing
+        If client IsNot Nothing Then client.Dispose()
         client = Nothing
 
         ' Only sent messages count toward the result; confirmations are tallied but not returned.
@@ -207,7 +208,7 @@ Partial Public Class cManagerBatch
             Dim latestRates As List(Of Rate) = InterestRate.GetAllRatesForType(pConn, "DEINT")
             ' With no stored rates, the baseline stays at the default date and a rate of zero.
             ' Every scraped row then counts as newer, and all non-zero rates are inserted.
-            If latestRates Is Nothing Or latestRates.Count = 0 Then
+            If latestRates Is Nothing OrElse latestRates.Count = 0 Then
                 Dim Debugmessage = "No exsiting rates the database"
                 txtStatus.Text += Debugmessage + System.Environment.NewLine
             Else
