@@ -115,7 +115,7 @@ Partial Public Class cManagerBatch
             Dim lifModifiedSince As DateTime = DateTime.ParseExact(lLastRun, "yyyy-MM-ddTHH:mm:ss.fffzzz", CultureInfo.InvariantCulture)
             ' Captured before any Xero call, so anything changed in Xero while this run is in
             ' progress falls inside the next run's window rather than being missed.
-            Dim lUpdateLastRun As String = Date.Now.ToString("yyyy-MM-ddTHH:mm:ss.fffzzz")
+            Dim lUpdateLastRun As String = Date.Now.ToString("yyyy-MM-ddTHH:mm:ss.fffzzz", CultureInfo.InvariantCulture)
 
             Dim COAdt As DataTable = Utilities.GetDataTable(gConn, "uspGetChartOfAccounts", Nothing, 300)
 
@@ -187,7 +187,7 @@ Partial Public Class cManagerBatch
 
                 ' Invoice numbers containing "/office" in any letter case are not case invoices
                 ' and are skipped.
-                If Not lInvoice.InvoiceNumber.ToLower.Contains("/office") Then
+                If lInvoice.InvoiceNumber IsNot Nothing AndAlso Not lInvoice.InvoiceNumber.ToLower.Contains("/office") Then
 
                     Dim lCaseID As Integer = FormSubs.ExtractCaseIDfromXeroRef(lInvoice.InvoiceNumber)
 
@@ -327,7 +327,9 @@ Partial Public Class cManagerBatch
                     lApiEx = ex.InnerException
 
                     ' After a 401 the token is refreshed and the While loop repeats the same
-                    ' request with the new token; every other outcome leaves the loop.
+                    ' request with the new token. A 429 or a 404 (Xero holds no such invoice, so
+                    ' there is nothing to post) leaves the loop with the blank Invoice; any other
+                    ' error is passed on, so the caller returns False and LastRun is kept.
                     If lApiEx.ErrorCode = 401 Then
                         Dim lXeroToken As oAuth.tokenResponse = FormSubs.GetXeroToken()
                         thisXeroAuthToken = lXeroToken.access_token
@@ -336,13 +338,15 @@ Partial Public Class cManagerBatch
                         thisXeroDailyRateLimitHit = True
                         txtStatus.Text += Environment.NewLine & Now.ToString & " " & gDeviceName & " Xero API Rate Limit Hit. Get XERO Invoice. Inv: " & pInvoiceID.Value.ToString & Environment.NewLine
                         Exit While
-                    Else
+                    ElseIf lApiEx.ErrorCode = 404 Then
                         Exit While
+                    Else
+                        Throw
                     End If
                 Else
-                    ' On any other error, including an empty result at _Invoices(0), the blank
-                    ' Invoice created at the top is returned, not Nothing.
-                    Exit While
+                    ' On any other error, including an empty result at _Invoices(0), the
+                    ' exception is passed on to the caller.
+                    Throw
                 End If
 
 
