@@ -44,9 +44,9 @@ Partial Public Class cManagerBatch
             ' Type 2 is the default. It is replaced only when exactly one chart-of-accounts row
             ' matches the account code.
             pTransaction.TransactionTypeID = 2
-            If Not String.IsNullOrWhiteSpace(pLineItem.AccountCode) Then
-                ' The account code goes into the filter without quotes, so it is compared as a
-                ' numeric literal.
+            If Not String.IsNullOrWhiteSpace(pLineItem.AccountCode) AndAlso Integer.TryParse(pLineItem.AccountCode, Nothing) Then
+                ' The account code goes into the filter without quotes, so only a numeric code is
+                ' looked up; any other code keeps the default type.
                 Dim drArray() As DataRow = COAdt.Select("AccountNumber = " & pLineItem.AccountCode)
                 If drArray IsNot Nothing And drArray.Length = 1 Then
                     pTransaction.TransactionTypeID = drArray(0)("TransactionTypeID").ToString
@@ -134,7 +134,7 @@ Partial Public Class cManagerBatch
                     For Each _payment As Payment In batchPayment.Payments
 
 
-                        Dim SourcePayment As Payment
+                        Dim SourcePayment As Payment = Nothing
 
                         Try
                             Dim SourcePaymentTask As System.Threading.Tasks.Task(Of Payments) =
@@ -147,7 +147,7 @@ Partial Public Class cManagerBatch
                             'carry on
 
                         End Try
-                        If SourcePayment.Invoice IsNot Nothing Then
+                        If SourcePayment IsNot Nothing AndAlso SourcePayment.Invoice IsNot Nothing Then
 
                             Dim InvoiceIDString As String = SourcePayment.Invoice.InvoiceID.ToString
                             Dim InvoiceNumberString As String = SourcePayment.Invoice.InvoiceNumber
