@@ -819,6 +819,7 @@ Partial Public Class ClaimsPortal
                                 AddPortalCostsDueTask(pCase, "Batch", Now.AddDays(14), "2")
                             End If
                         Catch ex As Exception
+                            Throw
                         End Try
 
                     Case "Stage2SettlementPackAllDamagesAgreedCR"
@@ -843,6 +844,7 @@ Partial Public Class ClaimsPortal
                                 AddPortalCostsDueTask(pCase, "Batch", Now.AddDays(14), "2")
                             End If
                         Catch ex As Exception
+                            Throw
                         End Try
 
                     Case "Stage2SettlementPackAdditionalDamagesDecisionCR"

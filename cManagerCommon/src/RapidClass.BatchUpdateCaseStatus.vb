@@ -674,9 +674,8 @@ Partial Public Class RapidClass
 
                         Case "Stage2SettlementPackDecisionTimeout"
                             ' Status and AlternativeID are set first. If any later step throws,
-                            ' the exception is swallowed below and the case is still saved with
-                            ' the new phase. Any steps after the one that failed are skipped,
-                            ' including notes, task removal and timestamps.
+                            ' the exception is rethrown below, so the case is not saved and a
+                            ' later run retries.
                             Try
                                 pCase.AlternativeID = pApplicationID & "::" & pactivityEngineGuid.ToUpper()
                                 pCase.Status = pphaseCacheId
@@ -699,7 +698,7 @@ Partial Public Class RapidClass
                                 pCase.Portal_S2_DecisionTimeout = Now
                                 pCase.Portal_EndOfClaim = Now
                             Catch ex As Exception
-                                'Already done
+                                Throw
                             End Try
 
                         Case "Stage2SettlementPackRepudiation"
@@ -811,9 +810,8 @@ Partial Public Class RapidClass
                             pCase.Portal_EndOfClaim = Now
 
                         Case "Stage2SettlementPackAgreedCR" ' Call handler claim handled
-                            ' Any failure in this block is swallowed. Status and AlternativeID are
-                            ' set before the acknowledgement so the phase is still saved, but the
-                            ' steps after the failure are skipped.
+                            ' Any failure in this block is rethrown, so the case is not saved and a
+                            ' later run retries.
                             Try
                                 Call ProcessSettlementPack(ptxtStatus, pUser, pCase, pApplicationID, "Stage 2 Settlement Pack Agreed by Insurer", "Stage2SettlementPack")
                                 vDocName = "SettlementPack.pdf"
@@ -842,11 +840,11 @@ Partial Public Class RapidClass
                                     Call AddPortalCostsDueTask(pCase, "Batch", Now.AddDays(14), "2")
                                 End If
                             Catch ex As Exception
-                                ' Already done
+                                Throw
                             End Try
                         Case "Stage2SettlementPackNotAgreedCR" ' Call handler claim handled
-                            ' As in the other Try blocks here, a failure skips the remaining steps
-                            ' but leaves Status and AlternativeID at the new phase.
+                            ' As in the other Try blocks here, a failure is rethrown and the case
+                            ' is not saved.
                             Try
                                 Call ProcessSettlementPack(ptxtStatus, pUser, pCase, pApplicationID, "Stage 2 Settlement Pack Not Agreed by Insurer", "Stage2SettlementPack")
                                 vDocName = "SettlementPack.pdf"
@@ -873,11 +871,11 @@ Partial Public Class RapidClass
                                 End If
                                 pCase.Portal_S2_Confirmed = Now
                             Catch ex As Exception
-                                ' Already done
+                                Throw
                             End Try
                         Case "Stage2SettlementPackAllDamagesAgreed"
-                            ' Status is set before the portal call so the phase is saved even if
-                            ' the call, or ProcessSettlementPack after it, throws.
+                            ' Status is set before the portal call; if the call, or
+                            ' ProcessSettlementPack after it, throws, the case is not saved.
                             Try
                                 pCase.AlternativeID = pApplicationID & "::" & pactivityEngineGuid.ToUpper()
                                 pCase.Status = pphaseCacheId
@@ -903,11 +901,10 @@ Partial Public Class RapidClass
                                     Call AddPortalCostsDueTask(pCase, "Batch", Now.AddDays(14), "2")
                                 End If
                             Catch ex As Exception
-                                ' Already done
+                                Throw
                             End Try
                         Case "Stage2SettlementPackAllDamagesAgreedCR"
-                            ' As above, a failure here is swallowed after Status and AlternativeID
-                            ' already hold the new phase.
+                            ' As above, a failure here is rethrown and the case is not saved.
                             Try
                                 pCase.AlternativeID = pApplicationID & "::" & pactivityEngineGuid.ToUpper()
                                 pCase.Status = pphaseCacheId
@@ -933,7 +930,7 @@ Partial Public Class RapidClass
                                     Call AddPortalCostsDueTask(pCase, "Batch", Now.AddDays(14), "2")
                                 End If
                             Catch ex As Exception
-                                ' Already done
+                                Throw
                             End Try
 
 
