@@ -419,6 +419,7 @@ Partial Public Class ClaimsPortal
                                                         If String.IsNullOrWhiteSpace(tCMContactHouseNumber) = False Then tinsuranceContact.HouseID &= tCMContactHouseNumber
                                                         tinsuranceContact.Street1 = tCMContactStreet1
                                                         tinsuranceContact.Street2 = tCMContactStreet2
+                                                        tinsuranceContact.District = tCMContactDistrict
                                                         tinsuranceContact.Town = tCMContactTown
                                                         tinsuranceContact.County = tCMContactCounty
                                                         tinsuranceContact.Country = tCMContactCountry
@@ -721,6 +722,7 @@ Partial Public Class ClaimsPortal
                                                             If String.IsNullOrWhiteSpace(tCMContactHouseNumber) = False Then tinsuranceContact.HouseID &= tCMContactHouseNumber
                                                             tinsuranceContact.Street1 = tCMContactStreet1
                                                             tinsuranceContact.Street2 = tCMContactStreet2
+                                                            tinsuranceContact.District = tCMContactDistrict
                                                             tinsuranceContact.Town = tCMContactTown
                                                             tinsuranceContact.County = tCMContactCounty
                                                             tinsuranceContact.Country = tCMContactCountry

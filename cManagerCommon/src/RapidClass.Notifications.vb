@@ -477,6 +477,7 @@ Partial Public Class RapidClass
                                                             End If
                                                             vContactDefendantSolicitor.Street1 = thisinsurerAddressStreet1
                                                             vContactDefendantSolicitor.Street2 = thisinsurerAddressStreet2
+                                                            vContactDefendantSolicitor.District = thisInsurerAddressDistrict
                                                             vContactDefendantSolicitor.Town = thisinsurerAddressTown
                                                             vContactDefendantSolicitor.County = thisinsurerAddressCounty
                                                             vContactDefendantSolicitor.Country = thisinsurerAddressCountry
@@ -783,6 +784,7 @@ Partial Public Class RapidClass
                                                                 End If
                                                                 vContactDefendantSolicitor.Street1 = thisinsurerAddressStreet1
                                                                 vContactDefendantSolicitor.Street2 = thisinsurerAddressStreet2
+                                                                vContactDefendantSolicitor.District = thisInsurerAddressDistrict
                                                                 vContactDefendantSolicitor.Town = thisinsurerAddressTown
                                                                 vContactDefendantSolicitor.County = thisinsurerAddressCounty
                                                                 vContactDefendantSolicitor.Country = thisinsurerAddressCountry
