@@ -204,14 +204,17 @@ Partial Public Class RapidClass
                                     Dim vClaimHandlerCounty As String = ""
                                     Dim vClaimHandlerCountry As String = ""
                                     Dim vClaimHandlerPostcode As String = ""
-                                    ' These three attributes are read without a Try. If the
-                                    ' DefendantsInsurer node or any of the three is missing, the
-                                    ' exception leaves this method. The case is then not saved by
-                                    ' pCase.Update and no documents are fetched. The case note and
-                                    ' billing entry written earlier are not undone by this method.
-                                    vClaimHandlerFirstName = vDefInsData.Attributes("ContactName").Value
-                                    vClaimHandlerLastName = vDefInsData.Attributes("ContactSurname").Value
-                                    vClaimHandlerTelephone = vDefInsData.Attributes("TelephoneNumber").Value
+                                    ' These three attributes share one Try. If the DefendantsInsurer
+                                    ' node or any of the three is missing, the claim handler is left
+                                    ' as it is.
+                                    Dim vHasClaimHandler As Boolean = False
+                                    Try
+                                        vClaimHandlerFirstName = vDefInsData.Attributes("ContactName").Value
+                                        vClaimHandlerLastName = vDefInsData.Attributes("ContactSurname").Value
+                                        vClaimHandlerTelephone = vDefInsData.Attributes("TelephoneNumber").Value
+                                        vHasClaimHandler = True
+                                    Catch ex As Exception
+                                    End Try
                                     Try
                                         vClaimHandlerEMail = vDefInsData.Attributes("EmailAddress").Value
                                     Catch ex As Exception
@@ -219,7 +222,7 @@ Partial Public Class RapidClass
 
                                     ' If the Address node is missing, every Try below fails and
                                     ' each address field stays "".
-                                    Dim vAddressDetails As XmlNode = vDefInsData.SelectSingleNode("Address")
+                                    Dim vAddressDetails As XmlNode = vDefInsData?.SelectSingleNode("Address")
                                     Try
                                         vClaimHandlerHouseNumber = vAddressDetails.Attributes("HouseNumber").Value
                                     Catch ex As Exception
@@ -264,7 +267,7 @@ Partial Public Class RapidClass
                                     ' and surname both match is used. Contacts with a blank ID are
                                     ' skipped. If no contact matches, a new one is created below.
                                     For Each vCP As BasicPersonDetails In vOrg.GetOrgContacts(gConn)
-                                        If vCP.Surname = vClaimHandlerLastName And
+                                        If vHasClaimHandler And vCP.Surname = vClaimHandlerLastName And
                                            vCP.Forename = vClaimHandlerFirstName And
                                            vCP.ID.Trim <> "" Then
                                             vIns.ClaimHandler = vCP.ID
@@ -303,7 +306,7 @@ Partial Public Class RapidClass
                                             Exit For
                                         End If
                                     Next
-                                    If vCHSet = False Then
+                                    If vHasClaimHandler And vCHSet = False Then
                                         Dim vCH As New ThirdParty
                                         vCH.TypeOfPerson = "Contact"
                                         vCH.Title = " "
@@ -336,8 +339,8 @@ Partial Public Class RapidClass
                                         vOrg.AddOrgContact(gConn, vIns.InsuranceCompanyID, vIns.ClaimHandler)
                                     End If
                                     ' The insurance record is saved once, whether the handler was
-                                    ' matched or newly created. This save also stores any claim
-                                    ' reference change made above.
+                                    ' matched, newly created or left as it was. This save also stores
+                                    ' any claim reference change made above.
                                     vIns.Update(gConn, "Defendant", pUser.ID, pCase.ID)
 
                                     ' The child-claim acknowledgement is sent at every process
