@@ -58,6 +58,7 @@ Partial Public Class ClaimsPortal
                     ptxtStatus &= Date.Now.ToLongTimeString & " Processing " & pAPIType & " Notification: " & tmpNotification
                     Try
                         Dim tClaimStatusAPIResponse As Model.ClaimStatusResponse = Nothing
+                        tAttachmentName = Nothing
                         If pSingleCase = False Then
                             tCase = New SOLMELIN.Case
                             ' This is the lookup key for the case: ApplicationId, "::", then the
@@ -808,9 +809,8 @@ Partial Public Class ClaimsPortal
                                         tCase.Update(gConn, tUser)
                                     End If
                                     ' The attachment name is used only in the single-case tail,
-                                    ' where it is passed to the document download. It is not reset
-                                    ' between notifications, so it carries over to later ones in
-                                    ' the same call.
+                                    ' where it is passed to the document download. It is reset at
+                                    ' the start of each notification.
                                     tAttachmentName = "InterimSettlementPack.pdf"
 
                                 ElseIf tNotification.NotificationMessage.Contains(" rejected by ") And Not tNotification.NotificationMessage.Contains("Interim payment request rejected by ") Then
