@@ -51,6 +51,7 @@ Partial Public Class ClaimsPortal
                     ' Every branch that writes its own note sets this False, so the message is not
                     ' recorded twice.
                     Dim tDoneTheAppendNotes As Boolean = True
+                    Dim tLocked As Boolean = False
                     Dim tmpNotification As String = "[" & tNotification.ApplicationId & "] "
                     ' The log line reads "[ApplicationId] NotificationDateTime: message", with the
                     ' date in its default ToString form.
@@ -207,6 +208,7 @@ Partial Public Class ClaimsPortal
                                 ' The batch lock is taken as "BATCH" and is limited to the user's
                                 ' authorised case types.
                                 lockOK = tCase.TryLock(gConn, "BATCH", pUser.AuthorisedCaseTypes, lockError)
+                                tLocked = (lockOK <> -9 AndAlso lockOK <> -1)
                             End If
 
                             ' The notification is left on the portal here, so it is tried again on
@@ -1302,10 +1304,10 @@ Partial Public Class ClaimsPortal
                                                  "BatchUser",
                                                  gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, Nothing, TDES.DecryptString(gTmpMACKey), tPort, tSSL,
                                                  TDES.DecryptString(gTmpUNCPath), TDES.DecryptString(gTmpEncryptionKey))
-                        ' A failed unlock is swallowed so that one bad case cannot stop the rest
-                        ' of the batch.
+                        ' Only a lock this run took is released. A failed unlock is swallowed so
+                        ' that one bad case cannot stop the rest of the batch.
                         Try
-                            If pSingleCase = False Then tCase.UnLock(gConn)
+                            If pSingleCase = False AndAlso tLocked Then tCase.UnLock(gConn)
                         Catch
                         End Try
                     End Try

@@ -86,6 +86,7 @@ Partial Public Class RapidClass
                         End If
                         vMessage = vMessage & vThisNotification.notificationMessage & Environment.NewLine
                         ptxtStatus &= Now.ToLongTimeString & " Processing " & pClaimTypes & " Notification: " & vMessage
+                        Dim vLocked As Boolean = False
 
                         Try
                             ' Reset for each notification. Branches that already queried the
@@ -244,6 +245,7 @@ Partial Public Class RapidClass
                                 Else
                                     Dim vLockMsg As String = ""
                                     vLockStatus = vCase.TryLock(gConn, "BATCH", pUser.AuthorisedCaseTypes, vLockMsg)
+                                    vLocked = (vLockStatus <> -9 AndAlso vLockStatus <> -1)
                                 End If
                                 ' -9 means another user holds the lock. That user gets a
                                 ' high-priority task due now, and the notification stays on the
@@ -1418,15 +1420,15 @@ Partial Public Class RapidClass
                             End If
                         Catch ex As Exception
                             ' Any failure reaching here skips removal, so the notification is
-                            ' fetched again on the next run. The lock is released so the case is
-                            ' not left locked.
+                            ' fetched again on the next run. A lock this run took is released so
+                            ' the case is not left locked.
                             ptxtStatus &= ".........." & "An Error has occurred " & ex.Message & Environment.NewLine
                             ptxtStatus &= ex.StackTrace & Environment.NewLine
                             ' Unlike the per-branch reports, this one passes gDebug, pSingleCase
                             ' and the logged-in user ID.
                             Call ErrorHandler.UnhandledExceptionHandler(ex, vThisNotification.applicationId & Environment.NewLine & vThisNotification.notificationMessage, gDebug, pSingleCase, gUser.ID, gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, Nothing, DecryptString(vSMTPUsername), vSMTPPort, vSMTPSSL, DecryptString(vSMTPServer), DecryptString(vSMTPPassword))
                             Try
-                                If Not pSingleCase Then vCase.UnLock(gConn)
+                                If Not pSingleCase AndAlso vLocked Then vCase.UnLock(gConn)
                             Catch
                             End Try
                         End Try

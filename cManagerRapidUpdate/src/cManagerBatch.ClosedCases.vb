@@ -117,6 +117,7 @@ Partial Public Class cManagerBatch
         Dim lnCases As Integer = 0
 
         For Each cRow As DataRow In SOLMELIN.Utilities.GetDataTable(cManagerSettings.gConn, "uspRepClosedCasesForDeletion", Nothing, 600).Rows
+            Dim lLocked As Boolean = False
 
             Try
 
@@ -147,6 +148,7 @@ Partial Public Class cManagerBatch
                     Case -9 'Case already locked by another user
                         txtStatus.Text &= "..........Cases Not Processed: " & lCase.ID.ToString & " Case being updated by:  " & lCase.LockUser & Environment.NewLine
                     Case Else
+                        lLocked = True
 
                         ' Status comes from the Read above, not from the query row, so a case
                         ' reopened after the list was fetched is left unmarked.
@@ -172,10 +174,10 @@ Partial Public Class cManagerBatch
                 txtStatus.Text &= ex.StackTrace & Environment.NewLine
                 NorteVo.ErrorHandler.UnhandledExceptionHandler(ex, "Error Marking Cases For Deletion " & msg, False, False, "BatchUser", cManagerSettings.gAppName, cManagerSettings.gAppVersionMajor & "." & cManagerSettings.gAppVersionMinor, cManagerSettings.gCompanyName, Nothing, NorteVo.TDES.DecryptString(s), port, SecureSSL, NorteVo.TDES.DecryptString(u), NorteVo.TDES.DecryptString(p))
                 FlushLogFile(pRunMode)
-                ' The lock may or may not have been taken when the error occurred. Unlock errors
-                ' are swallowed so that one case cannot stop the loop.
+                ' Only a lock this run took is released. Unlock errors are swallowed so that one
+                ' case cannot stop the loop.
                 Try
-                    If lCase.ID > 0 Then
+                    If lCase.ID > 0 AndAlso lLocked Then
                         lCase.UnLock(cManagerSettings.gConn)
                     End If
                 Catch ex2 As Exception
@@ -335,6 +337,7 @@ Partial Public Class cManagerBatch
         End If
 
         For Each cRow As DataRow In SOLMELIN.Utilities.GetDataTable(cManagerSettings.gConn, "uspGetCasesConfirmedDeletion", Params, 600).Rows
+            Dim lLocked As Boolean = False
 
             Try
 
@@ -358,6 +361,7 @@ Partial Public Class cManagerBatch
                     Case -9 'Case already locked by another user
                         txtStatus.Text &= "..........Cases Not Processed: " & lCase.ID.ToString & " Case being updated by:  " & lCase.LockUser & Environment.NewLine
                     Case Else
+                        lLocked = True
 
                         ' The record is deleted and counted before the folder is removed. If
                         ' DeleteCaseFolder throws, the case is already deleted and counted, but
@@ -378,7 +382,7 @@ Partial Public Class cManagerBatch
                 NorteVo.ErrorHandler.UnhandledExceptionHandler(ex, "Error Deleting Cases " & msg, False, False, "BatchUser", cManagerSettings.gAppName, cManagerSettings.gAppVersionMajor & "." & cManagerSettings.gAppVersionMinor, cManagerSettings.gCompanyName, Nothing, NorteVo.TDES.DecryptString(s), port, SecureSSL, NorteVo.TDES.DecryptString(u), NorteVo.TDES.DecryptString(p))
                 FlushLogFile(pRunMode)
                 Try
-                    If lCase.ID > 0 Then
+                    If lCase.ID > 0 AndAlso lLocked Then
                         lCase.UnLock(cManagerSettings.gConn)
                     End If
                 Catch ex2 As Exception

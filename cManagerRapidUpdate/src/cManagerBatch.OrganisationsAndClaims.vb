@@ -245,6 +245,7 @@ Partial Public Class cManagerBatch
         Dim OICCaseMessagesResponse As New SOLMELIN.OIC.Responses.messagesResponse
 
         For Each objCase In SOLMELIN.Utilities.GetPortalCases(gConn, "1")
+            Dim lLocked As Boolean = False
             Try
                 strCurrentRecord = " Processing Case " & objCase.ID.ToString & " OIC Claim ID :" & objCase.AlternativeID
                 If gDebug Then
@@ -257,6 +258,7 @@ Partial Public Class cManagerBatch
 
                 Dim strLockMessage As String = ""
                 Dim lockResult As Integer = thisCase.TryLock(gConn, "BATCH", pUser.AuthorisedCaseTypes, strLockMessage)
+                lLocked = (lockResult <> -9 AndAlso lockResult <> -1)
                 If lockResult = -9 Then
                     txtStatus.Text &= ".........." & "Claim Not Processed. Case being updated by:  " & thisCase.LockUser & Environment.NewLine
                     Dim objTask As New SOLMELIN.Task
@@ -293,7 +295,7 @@ Partial Public Class cManagerBatch
 
                 'untinterested in sucessful attempts. only count failures
                 thisCase.PortalRetryCount = 0
-                thisCase.UnLock(gConn)
+                If lLocked Then thisCase.UnLock(gConn)
 
             Catch ex As Exception
                 Dim strResult As String = If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message)
@@ -312,7 +314,7 @@ Partial Public Class cManagerBatch
                 txtStatus.Text &= ex.StackTrace & Environment.NewLine
                 NorteVo.ErrorHandler.UnhandledExceptionHandler(ex, "Error Processing Case " & strCurrentRecord, gDebug, False, "BatchUser", gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, smtpServer:=TDES.DecryptString(s), smtpServerPort:=Port, smtpUseSSL:=SecureSSL, smtpUserName:=TDES.DecryptString(u), smtpPassword:=TDES.DecryptString(p))
                 Try
-                    If thisCase.ID > 0 Then
+                    If thisCase.ID > 0 AndAlso lLocked Then
                         thisCase.UnLock(gConn)
                     End If
                 Catch e As Exception

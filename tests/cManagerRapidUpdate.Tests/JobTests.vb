@@ -234,6 +234,21 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub OICLeavesTheLockOfAUserWhoHasTheCaseOpen()
+        SetUserSettings()
+        Dim lCase As SOLMELIN.Case = NewCase()
+        Exec("UPDATE Cases SET AlternativeID = @p1, ProcessInd = '1', LockUser = 'JSMITH' WHERE ID = @p0", lCase.ID, "OIC-10000099")
+        Try
+            Dim lLog As String = RunJob("OIC")
+
+            Assert.Contains("Claim Not Processed. Case being updated by:  JSMITH", lLog)
+            Assert.Equal("JSMITH", Convert.ToString(Scalar("SELECT LockUser FROM Cases WHERE ID = @p0", lCase.ID)))
+        Finally
+            Exec("UPDATE Cases SET ProcessInd = 'N', LockUser = NULL WHERE ID = @p0", lCase.ID)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ClaimsPortalLoadsTheInsurerListAndReadsTheClaimsList()
         SetUserSettings()
         SetParm(6, "InsurerListVersion_RTA", "")
