@@ -215,8 +215,9 @@ Partial Public Class ClaimsPortal
         ' name is still returned.
         If response IsNot Nothing AndAlso response.DataAttachmentFileZip IsNot Nothing Then
             f = New FileStream(FullFilePath, FileMode.Create)
-            f.Write(response.DataAttachmentFileZip, 0, response.DataAttachmentFileZip.Length)
-            f.Close()
+            Using f
+                f.Write(response.DataAttachmentFileZip, 0, response.DataAttachmentFileZip.Length)
+            End Using
 
             Dim b As New SOLMELIN.Billing
             b.ID = 0
@@ -337,8 +338,9 @@ Partial Public Class ClaimsPortal
 
                 ' The path reserved above is written only here, for attachments that carry a file.
                 f = New FileStream(FullFilePath, FileMode.Create)
-                f.Write(response.DataAttachmentFileZip, 0, response.DataAttachmentFileZip.Length)
-                f.Close()
+                Using f
+                    f.Write(response.DataAttachmentFileZip, 0, response.DataAttachmentFileZip.Length)
+                End Using
 
                 b = New SOLMELIN.Billing
                 b.ID = 0

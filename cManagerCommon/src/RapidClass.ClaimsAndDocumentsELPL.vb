@@ -129,9 +129,9 @@ Partial Public Class RapidClass
                         ' The file is written before the billing entry and the document record are
                         ' saved. If either save throws, the file is left in the case directory
                         ' with no record pointing to it.
-                        Dim lDownloadedFileStream As New FileStream(lLocalfilename, FileMode.Create)
-                        lDownloadedFileStream.Write(lFilebytes, 0, lFilebytes.Length)
-                        lDownloadedFileStream.Close()
+                        Using lDownloadedFileStream As New FileStream(lLocalfilename, FileMode.Create)
+                            lDownloadedFileStream.Write(lFilebytes, 0, lFilebytes.Length)
+                        End Using
 
                         ' A zero-length, zero-cost entry that records the download against the
                         ' case and fee earner. EndTime equals StartTime, and units, quantity and
