@@ -205,7 +205,7 @@ Partial Public Class ClaimsPortal
         While System.IO.File.Exists(FullFilePath)
             'File Exists need to uniq name
             fileCounter += 1
-            FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
+            FileName = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
             FullFilePath = pCase.Dir & "\" & FileName
         End While
 
@@ -287,7 +287,7 @@ Partial Public Class ClaimsPortal
         While System.IO.File.Exists(FullFilePath)
             'File Exists need to uniq name
             fileCounter += 1
-            FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
+            FileName = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
             FullFilePath = pCase.Dir & "\" & FileName
         End While
 

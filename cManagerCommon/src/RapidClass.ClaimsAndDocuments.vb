@@ -37,7 +37,7 @@ Partial Public Class RapidClass
 
         While System.IO.File.Exists(FullFilePath)
             FileNo = FileNo + 1
-            FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & FileNo.ToString & ") " & pSaveFileName
+            FileName = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & FileNo.ToString & ") " & pSaveFileName
             FullFilePath = pCase.Dir & "\" & FileName
         End While
 
@@ -266,7 +266,7 @@ Partial Public Class RapidClass
         Dim FileNo As Integer
         While System.IO.File.Exists(FullFilePath)
             FileNo = FileNo + 1
-            FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & FileNo.ToString & ") " & pSaveFileName
+            FileName = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & FileNo.ToString & ") " & pSaveFileName
             FullFilePath = pCase.Dir & "\" & FileName
         End While
 
