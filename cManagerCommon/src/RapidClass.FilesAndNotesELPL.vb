@@ -351,9 +351,7 @@ Partial Public Class RapidClass
                     lDocument.CaseID = pCase.ID
                     lDocument.DocumentID = laddAttachmentResponse.stringResponse.value
                     lDocument.Title = pNote
-                    ' dataAttachmentTitle was set to pNote above, so Title and Description hold
-                    ' the same text.
-                    lDocument.Description = laddAttachment.attachment.dataAttachmentTitle
+                    lDocument.Description = laddAttachment.attachment.dataAttachmentDesc
                     lDocument.LastUpdatedUser = pUser.ID
                     lDocument.Status = "Downloaded"
                     lDocument.Type = "Note"
