@@ -327,7 +327,7 @@ Partial Public Class ClaimsPortal
                 End If
 
             Catch ex As Exception
-
+                System.Diagnostics.Trace.TraceError("AddStage2SPFRequest: case documents could not be fetched: " & ex.ToString())
             End Try
 
         End If

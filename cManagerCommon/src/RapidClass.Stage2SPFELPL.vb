@@ -312,8 +312,8 @@ Partial Public Class RapidClass
                         lReply.ReturnData = lPIPClaimInfo
 
                         ' Document syncing runs only after the portal has accepted the request.
-                        ' Any exception here is swallowed, so a failed download never changes the
-                        ' Ok reply or the ByRef values already set.
+                        ' Any exception here is traced and noted in Message, so a failed download
+                        ' never changes the Ok reply or the ByRef values already set.
                         Try
                             Dim lFileName As String = "SettlementPack.pdf"
                             Dim lDocuments As List(Of SOLMELIN.CaseDocument) = pCase.GetCaseDocuments(gConn, Nothing, Nothing, Nothing, Nothing)
@@ -349,7 +349,8 @@ Partial Public Class RapidClass
                                 End If
                             End If
                         Catch ex As Exception
-
+                            System.Diagnostics.Trace.TraceError(ex.ToString())
+                            lReply.Message &= "Documents could not be retrieved: " & ex.Message & Environment.NewLine
                         End Try
 
                     Case ELPLWSWebReference.responseCode.Error

@@ -382,7 +382,7 @@ Partial Public Class RapidClass
                         pnewActivityEngineGuid = Res.claimInfoResponse.claimInfo.activityEngineGuid.ToUpper
                         lReturn.ReturnData = Res.claimInfoResponse.claimInfo
                         ' Everything after the portal accepted the resend is best effort. Any
-                        ' exception while fetching or downloading documents is swallowed and the
+                        ' exception while fetching or downloading documents is traced and the
                         ' Ok result is still returned.
                         Try
                             ' The case's documents are loaded before the downloads below.
@@ -401,7 +401,7 @@ Partial Public Class RapidClass
                             End If
 
                         Catch ex As Exception
-
+                            System.Diagnostics.Trace.TraceError("ResendRejectedClaim: case documents could not be fetched: " & ex.ToString())
                         End Try
                     Case responseCode.Error
                         lReturn.Message = Res.claimInfoResponse.message
