@@ -63,6 +63,9 @@ Partial Public Class RapidClass
         Else
             respDetails = oRapid.GetClaim_ELPL(pUser, pApplicationID)
         End If
+        If respDetails.ResponseCode <> PIPWSWebReference.responseCode.Ok Then
+            Throw New Exception("Error Obtaining GetClaim for " & pApplicationID & " " & respDetails.Message & " : " & respDetails.ResponseString)
+        End If
         xmlClaimDoc = respDetails.ReturnData
 
         Dim xmlResponseToInterimPaymentRequestNode As XmlNode
@@ -328,6 +331,9 @@ Partial Public Class RapidClass
             respDetails = oRapid.GetClaim(pUser, pApplicationID)
         Else
             respDetails = oRapid.GetClaim_ELPL(pUser, pApplicationID)
+        End If
+        If respDetails.ResponseCode <> PIPWSWebReference.responseCode.Ok Then
+            Throw New Exception("Error Obtaining GetClaim for " & pApplicationID & " " & respDetails.Message & " : " & respDetails.ResponseString)
         End If
 
         xmlClaimDoc = respDetails.ReturnData
