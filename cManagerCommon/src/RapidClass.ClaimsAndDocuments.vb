@@ -592,6 +592,7 @@ Partial Public Class RapidClass
 
         If pBulkTransferNotifications Then
             Dim TokenResp As PIPWSWebReference.tokenResponse = GetToken(pUser, True).ReturnData
+            If TokenResp Is Nothing Then Throw New Exception("Unable to get a Portal token for user " & pUser.ID)
             Params.accessToken = TokenResp.accessToken
             Params.A2ANotification = True
             Params.A2ANotificationSpecified = True
@@ -657,6 +658,7 @@ Partial Public Class RapidClass
 
         If pBulkTransferNotifications Then
             Dim TokenResp As PIPWSWebReference.tokenResponse = GetToken(pUser, True).ReturnData
+            If TokenResp Is Nothing Then Throw New Exception("Unable to get a Portal token for user " & pUser.ID)
             Params.accessToken = TokenResp.accessToken
             Params.A2ANotification = True
             Params.A2ANotificationSpecified = True

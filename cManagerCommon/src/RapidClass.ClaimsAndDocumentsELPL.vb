@@ -423,6 +423,7 @@ Partial Public Class RapidClass
             ' and reads ReturnData as an ELPL tokenResponse. It does not use the per-user claims
             ' portal token.
             Dim lToken As ELPLWSWebReference.tokenResponse = GetToken_ELPL(pUser, True).ReturnData
+            If lToken Is Nothing Then Throw New Exception("Unable to get a Claims Portal token for user " + pUser.ID)
             lgetNotificationsList.accessToken = lToken.accessToken
             lgetNotificationsList.A2ANotification = True
             ' The generated proxy sends A2ANotification only when its Specified flag is True.
@@ -491,6 +492,7 @@ Partial Public Class RapidClass
         Dim lremoveNotification As New cManagerCommon.ELPLWSWebReference.removeNotification
         If pBulkTransferNotifications Then
             Dim lToken As ELPLWSWebReference.tokenResponse = GetToken_ELPL(pUser, True).ReturnData
+            If lToken Is Nothing Then Throw New Exception("Unable to get a Claims Portal token for user " + pUser.ID)
             lremoveNotification.accessToken = lToken.accessToken
             lremoveNotification.A2ANotification = True
             lremoveNotification.A2ANotificationSpecified = True
