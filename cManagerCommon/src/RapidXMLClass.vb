@@ -661,9 +661,8 @@ Public Class RapidXMLClass
                 End If
 
                 If pCase.CaseSubType = "A" Then
-                    ' Make and Model are trimmed before the call, so they must not be Nothing for
-                    ' motor cases.
-                    WriteVehicleXMLNode("Defendant Vehicle", "Vehicle", pDVehicle.EngineSize, pDVehicle.Make.Trim, pDVehicle.Registration, pDVehicle.Colour, pDVehicle.Model.Trim)
+                    ' Make and Model are passed trimmed; a missing value is passed as an empty string.
+                    WriteVehicleXMLNode("Defendant Vehicle", "Vehicle", pDVehicle.EngineSize, If(pDVehicle.Make, "").Trim, pDVehicle.Registration, pDVehicle.Colour, If(pDVehicle.Model, "").Trim)
                 End If
                 WriteInsurerInformationFoundXMLNode("InsurerInformation", pDefInsurance.InsuranceCompanyID)
 
@@ -1018,7 +1017,7 @@ Public Class RapidXMLClass
             Dim TitleType As String
             ' The comparison ignores case and surrounding spaces, so " mrs " maps to 2. Any other
             ' title, such as "Dr", gives TitleType 5 with OtherTitle "Dr".
-            Select Case pTitle.Trim.ToUpper
+            Select Case If(pTitle, "").Trim.ToUpper
                 Case "MR"
                     TitleType = "1"
                 Case "MRS"
@@ -1363,6 +1362,7 @@ Public Class RapidXMLClass
         If HospitalAttendance = "1" Then
             Dim HospitalDetails As New SOLMELIN.Org
             For Each H As CaseHospital In pCase.CaseHospitals
+                If H.HospitalID = Nothing Then Continue For
                 Dim thisHospitalDetails As BasicOrgDetails
                 HospitalDetails.ID = H.HospitalID
                 thisHospitalDetails = HospitalDetails.GetOrgDetails(gConn, False)
@@ -1766,8 +1766,10 @@ Public Class RapidXMLClass
 
         ' Location and town are trimmed and joined with one comma when written, so a total of 99
         ' gives at most 100 characters. For example, a 60-character location plus a 39-character
-        ' town gives a 100-character AccidentLocation. NearestTown must not be Nothing here
-        ' because it is trimmed.
+        ' town gives a 100-character AccidentLocation.
+        If pAccident.NearestTown Is Nothing Then
+            Throw New Exception("Accident/Exposure Nearest Town is required")
+        End If
         If pAccident.Location.Trim.Length + pAccident.NearestTown.Trim.Length > 99 Then
             Throw New Exception("Accident Details and Town are Too Long. Please limit to 100 characters")
         End If
@@ -2052,6 +2054,7 @@ Public Class RapidXMLClass
                 writer.WriteAttributeString("Other", "0")
             Else
                 writer.WriteAttributeString("Other", "1")
+                writer.WriteAttributeString("OtherDetails", Encoding.UTF8.GetString(thisRMRXMLUtils.StringToByteArray(pAccident.Circumstance_Other)))
             End If
             writer.WriteEndElement() 'accidentcircumstances
 
@@ -2213,18 +2216,18 @@ Public Class RapidXMLClass
                 writer.WriteAttributeString("OPType", "O")
 
 
-                ' A party with no matching DefendantID in pCase.Defendants gets no OPOther
-                ' attribute and adds nothing to thisOPResponsability. The OPn numbering therefore
-                ' counts only witnesses and matched parties.
+                ' Every party takes a responsibility flag, "0" unless a responsible defendant
+                ' record matches this party's ID. OPOther is written only when a defendant record
+                ' matches.
+                thisOPResponsability.Add("0")
                 For Each thisDef As DefendantInfo In pCase.Defendants
                     If thisDef.DefendantID = o.ID Then
                         'BUG 5804
                         If thisDef.Responsibility Then
                             writer.WriteAttributeString("OPOther", "Co-Defendant")
-                            thisOPResponsability.Add("1")
+                            thisOPResponsability(thisOPResponsability.Count - 1) = "1"
                         Else
                             writer.WriteAttributeString("OPOther", "Other Party")
-                            thisOPResponsability.Add("0")
                         End If
 
                         Exit For
