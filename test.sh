@@ -19,7 +19,7 @@ for proj in tests/*/*.*proj; do
   dll="$(dirname "$proj")/bin/Debug/net48/$name.dll"
   [ -n "${BUILD_SLOT:-}" ] && dll="/tmp/build/$BUILD_SLOT/$name/bin/Debug/net48/$name.dll"
   echo "== $name"
-  xvfb-run -a mono "$runner" "$dll" -noshadow | tee /tmp/xunit-$name.log || status=1
+  xvfb-run -a mono "$runner" "$dll" -noshadow -noappdomain | tee /tmp/xunit-$name.log || status=1
   line=$(grep -E "^ +$name +Total:" /tmp/xunit-$name.log | tail -1)
   total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); bad=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line")
   errs=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
