@@ -10,7 +10,7 @@ Partial Public Class RapidClass
     ''' if the file is present in the notify folder
     ''' Return any active instructions for the Claim too if applicable
     ''' </summary>
-    ''' <param name="pClaimTypes">"RTA" or "ELPL"</param>
+    ''' <param name="pClaimTypes">"rta" or "elpl"</param>
     ''' <param name="ptxtStatus">Add any processing messages to this string</param>
     ''' <param name="pUser">Authenticated User to access the Rapid API</param>
     ''' <param name="pCase">The Case in question</param>
