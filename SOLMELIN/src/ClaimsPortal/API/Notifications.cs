@@ -28,11 +28,11 @@ namespace SOLMELIN.ClaimsPortal.API
             try
             {
                 // The ternary only copies the flag, so the query gets exactly the value passed in.
-                bool A2APayAddress = (pBulkTransferNotifications) ? true : false;
+                bool fetchBulkTransferClaims = (pBulkTransferNotifications) ? true : false;
                 baseApiCaller apiCaller = new baseApiCaller(ClaimBase_URL, token, null, loginAs);
                 // Concatenating a bool gives "True" or "False" with a capital letter, so the query
                 // is "?A2Anotification=True" or "?A2Anotification=False".
-                NotificationsResponse getNotificationsResponse = apiCaller.Get<NotificationsResponse>("/api/" + apiType + "-static/v" + apiVersion + "/claims/notifications?A2Anotification=" + A2APayAddress);
+                NotificationsResponse getNotificationsResponse = apiCaller.Get<NotificationsResponse>("/api/" + apiType + "-static/v" + apiVersion + "/claims/notifications?A2Anotification=" + fetchBulkTransferClaims);
                 return getNotificationsResponse;
             }
             catch (Exception ex)
