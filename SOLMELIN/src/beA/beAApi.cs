@@ -27,8 +27,8 @@ namespace SOLMELIN.beA
         public T CallAPI<T>(RestClient client, string endpoint, string bexIdent, string json)
         {
             beAClient beac = new beAClient();
-            var emptyValue =  beac.APIExecute<T>(client, Method.Post, endpoint, bexIdent, json);
-            return emptyValue;
+            var resp = beac.APIExecute<T>(client, Method.Post, endpoint, bexIdent, json);
+            return resp;
         }
 
         public BexVersion ConnectivityTest(RestClient client, string bexIdent)
