@@ -93,15 +93,15 @@ Partial Public Class RapidClass
                     ' Only the guid is upper-cased. The application id and phase id are passed
                     ' back as the portal sent them.
                     pnewActivityEngineGuid = lresendRejectedClaimResponse.claimInfoResponse.claimInfo.activityEngineGuid.ToUpper
-                    Dim lDocumentDetail As New PIPWSWebReference.claimInfo
+                    Dim lPIPClaimInfo As New PIPWSWebReference.claimInfo
                     Dim lTargetProps As PropertyInfo() = Nothing
                     Dim lSourceProps As PropertyInfo() = GetType(ELPLWSWebReference.claimInfo).GetProperties
                     lTargetProps = GetType(PIPWSWebReference.claimInfo).GetProperties
 
                     ' The ELPL claimInfo is copied into a PIP claimInfo so that ReturnData uses
                     ' the same family of types as the ResponseCode enum.
-                    NorteVo.PropertyHandler.SetProperties(lSourceProps, lTargetProps, lresendRejectedClaimResponse.claimInfoResponse.claimInfo, lDocumentDetail)
-                    lRapidClassResponse.ReturnData = lDocumentDetail
+                    NorteVo.PropertyHandler.SetProperties(lSourceProps, lTargetProps, lresendRejectedClaimResponse.claimInfoResponse.claimInfo, lPIPClaimInfo)
+                    lRapidClassResponse.ReturnData = lPIPClaimInfo
 
 
                     'Get ClaimForms
