@@ -222,8 +222,8 @@ Public Class bEA
     ''' on any failure, so the caller decides whether to go on with the next message. A message
     ''' is returned only when it was saved.
     ''' </summary>
-    Public Function DownloadAndSaveMessage(pbeAResetClient As RestClient, _beAApi As beAApi, pUser As User, pPostBoxDisplayName As String, pPostBoxSafeID As String, sessionKey As String, token As String, messageId As String, ByRef ptxtStatus As String, pReProcessingMessage As Boolean) As GetMessageResponse
-        Dim messageResponse As GetMessageResponse = _beAApi.GetMessage(pbeAResetClient, gbeA_bexIdent, sessionKey, token, messageId)
+    Public Function DownloadAndSaveMessage(pbeARestClient As RestClient, _beAApi As beAApi, pUser As User, pPostBoxDisplayName As String, pPostBoxSafeID As String, sessionKey As String, token As String, messageId As String, ByRef ptxtStatus As String, pReProcessingMessage As Boolean) As GetMessageResponse
+        Dim messageResponse As GetMessageResponse = _beAApi.GetMessage(pbeARestClient, gbeA_bexIdent, sessionKey, token, messageId)
         ' In Visual Basic "<> Nothing" on a string is False for an empty string too, so an
         ' empty error text counts as no error.
         If messageResponse.error <> Nothing Then
