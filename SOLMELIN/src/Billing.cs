@@ -94,7 +94,7 @@ namespace SOLMELIN
 			if (Cost == 0.00m)
 			{
 				if (UnitType == "H")
-					Cost = Convert.ToDecimal(Math.Round(pUserCaseChargingRate * ((decimal)pMinutesPerUnit / 60), 2) * NoOfUnits);
+					Cost = Math.Round(pUserCaseChargingRate * ((decimal)pMinutesPerUnit / 60), 2) * NoOfUnits;
 				else Cost = (pUserCaseCorrespondenceRate * Quantity);
 			}
 			theSelectCommand.Parameters.Add("@Cost", SqlDbType.Money).Value = Cost;

@@ -417,7 +417,7 @@ Partial Public Class ClaimsPortal
             ReDim FileContent(fileSize - 1)
             fs.Read(FileContent, 0, fileSize)
         Finally
-            If fs IsNot Nothing Then CType(fs, IDisposable).Dispose()
+            If fs IsNot Nothing Then fs.Dispose()
         End Try
 
         PnewAttachmentRequest = New SOLMELIN.ClaimsPortal.Model.AddAttachmentRequest With {

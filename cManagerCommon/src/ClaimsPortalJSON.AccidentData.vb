@@ -231,7 +231,7 @@ Partial Public Class ClaimsPortalJSON
         ' Sent as "Location,Town" with both parts trimmed, for example "Main Road,Anytown".
         pCtInputAccidentDetails.AccidentLocation = System.Text.Encoding.UTF8.GetString(thisRMRXMLUtils.StringToByteArray(pAccident.Location.Trim & "," & pAccident.NearestTown.Trim))
 
-        pCtInputAccidentDetails.AccidentDescription = System.Text.Encoding.UTF8.GetString(thisRMRXMLUtils.StringToByteArray(pAccident.AccidentDetails.ToString))
+        pCtInputAccidentDetails.AccidentDescription = System.Text.Encoding.UTF8.GetString(thisRMRXMLUtils.StringToByteArray(pAccident.AccidentDetails))
 
         If pCase.CaseSubType = "A" Then
             ' A blank caller sends PoliceReported 1 and clears PoliceDetails. Any caller sends 2.

@@ -1877,7 +1877,7 @@ Public Class RapidXMLClass
         End If
 
         writer.WriteAttributeString("AccidentLocation", Encoding.UTF8.GetString(thisRMRXMLUtils.StringToByteArray(pAccident.Location.Trim & "," & pAccident.NearestTown.Trim)))
-        writer.WriteAttributeString("AccidentDescription", Encoding.UTF8.GetString(thisRMRXMLUtils.StringToByteArray(pAccident.AccidentDetails.ToString)))
+        writer.WriteAttributeString("AccidentDescription", Encoding.UTF8.GetString(thisRMRXMLUtils.StringToByteArray(pAccident.AccidentDetails)))
 
         ' PoliceReported must stay ahead of the Driver, Owner and insurance children written
         ' below.

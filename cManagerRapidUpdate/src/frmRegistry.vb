@@ -351,7 +351,7 @@ Public Class frmRegistry
                 If cboSMSProvider.Text.Trim.Length > 0 Then
                     Parm.Code = 9000
                     Parm.ID = "SMSProvider"
-                    Parm.CharValue = CType(cboSMSProvider.Text.Trim, String)
+                    Parm.CharValue = cboSMSProvider.Text.Trim
                     Parm.UpdateParmRecord(cManagerSettings.gConn, cManagerSettings.gParameters, cManagerSettings.gUser.ID, False)
                 Else
                     Parm.Code = 9000
@@ -388,7 +388,7 @@ Public Class frmRegistry
                 If txtSMSOriginator.Text.Trim.Length > 0 Then
                     Parm.Code = 9000
                     Parm.ID = "SMSOriginator"
-                    Parm.CharValue = CType(txtSMSOriginator.Text.Trim, String)
+                    Parm.CharValue = txtSMSOriginator.Text.Trim
                     Parm.UpdateParmRecord(cManagerSettings.gConn, cManagerSettings.gParameters, cManagerSettings.gUser.ID, False)
                 Else
                     Parm.Code = 9000
