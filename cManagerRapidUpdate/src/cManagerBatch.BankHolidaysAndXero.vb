@@ -253,7 +253,6 @@ Partial Public Class cManagerBatch
 
         Try
 
-            Dim XeroApi As New XeroAPI
             Dim lXPay As Task(Of Payments) = System.Threading.Tasks.Task.Run(Function() thisXeroApi.GetPaymentsAsync(thisXeroAuthToken, gXeroTenantID, pifModifiedSince))
             lXPay.Wait()
             For Each lPayment In lXPay.Result._Payments

@@ -69,8 +69,6 @@ Partial Public Class cManagerBatch
 
             If pLineItem.AccountCode IsNot Nothing AndAlso strACs.Contains(pLineItem.AccountCode) Then
 
-                Dim id = pInvoice.InvoiceID
-                id.ToString()
                 pInvoice.InvoiceNumber.ToString
                 ' Calling .Value on an empty nullable throws. AmountDue, Total, SubTotal,
                 ' TotalTax, Date and DueDate must therefore all be set, or the catch below skips
