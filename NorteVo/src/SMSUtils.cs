@@ -13,7 +13,7 @@ namespace NorteVo
 {
     public class SMSUtils
     {
-        #region massaging systems
+        #region messaging systems
         public String SendSMS(String pAPIKey, String pPhoneNumber, String pMessage, String pFrom)
         {
             API lAPI = new API(pAPIKey);
