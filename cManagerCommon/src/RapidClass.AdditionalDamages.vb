@@ -106,7 +106,7 @@ Partial Public Class RapidClass
                             ' Downloads happen only when GetDocumentList returns a ResponseCode of
                             ' zero and a non-Nothing attachment array; otherwise nothing is
                             ' fetched.
-                            If lWSResp.ResponseCode = 0 Then
+                            If lWSResp.ResponseCode = PIPWSWebReference.responseCode.Ok Then
                                 Dim lRetDocs As cManagerCommon.PIPWSWebReference.attachment() = lWSResp.ReturnData
                                 If lRetDocs IsNot Nothing Then
                                     For Each lDocument In lRetDocs

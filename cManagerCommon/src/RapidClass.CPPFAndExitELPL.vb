@@ -180,7 +180,7 @@ Partial Public Class RapidClass
                             ' just returned, not the one split from AlternativeID. Only a zero
                             ' ResponseCode goes on to download.
                             Dim lDocumentResponse As RapidClassResponse = GetDocumentList_ELPL(pUser, pCase, pnewApplicationId)
-                            If lDocumentResponse.ResponseCode = 0 Then
+                            If lDocumentResponse.ResponseCode = PIPWSWebReference.responseCode.Ok Then
 
                                 Dim lDocuments As PIPWSWebReference.attachment() = lDocumentResponse.ReturnData
                                 If Not lDocuments Is Nothing Then

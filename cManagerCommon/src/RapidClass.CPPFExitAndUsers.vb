@@ -96,7 +96,7 @@ Partial Public Class RapidClass
 
                             ' Documents are fetched only when GetDocumentList reports code 0. Any
                             ' other code skips them silently.
-                            If lDocListResp.ResponseCode = 0 Then
+                            If lDocListResp.ResponseCode = PIPWSWebReference.responseCode.Ok Then
 
                                 Dim lResp As PIPWSWebReference.attachment() = lDocListResp.ReturnData
                                 If lResp IsNot Nothing Then

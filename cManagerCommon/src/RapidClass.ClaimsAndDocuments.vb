@@ -189,7 +189,7 @@ Partial Public Class RapidClass
 
         Dim Response As RapidClassResponse
         Response = GetDocumentList(pUser, pCase, pApplicationID)
-        If Response.ResponseCode <> 0 Then
+        If Response.ResponseCode <> PIPWSWebReference.responseCode.Ok Then
             Throw New Exception(Response.Message & " : " & Response.ResponseString)
         End If
 

@@ -53,7 +53,7 @@ Partial Public Class RapidClass
         End If
         ' A failed fetch throws before any notification is touched, so nothing is removed from the
         ' portal and the whole batch comes back on the next run.
-        If vGetNotificationsResponse.ResponseCode <> 0 Then
+        If vGetNotificationsResponse.ResponseCode <> PIPWSWebReference.responseCode.Ok Then
             Throw New Exception(vGetNotificationsResponse.Message & " : " & vGetNotificationsResponse.ResponseString)
         Else
             Dim vNotifications As notification() = vGetNotificationsResponse.ReturnData

@@ -348,7 +348,7 @@ Partial Public Class RapidClass
 							' the portal, not the one read from AlternativeID. Documents are
 							' fetched only when this call returns code 0.
 							Dim oDocumentRapidResponse As RapidClassResponse = GetDocumentList_ELPL(pUser, pCase, pnewApplicationId)
-							If oDocumentRapidResponse.ResponseCode = 0 Then
+							If oDocumentRapidResponse.ResponseCode = PIPWSWebReference.responseCode.Ok Then
 								Dim oAttachments As PIPWSWebReference.attachment() = oDocumentRapidResponse.ReturnData
 								If oAttachments IsNot Nothing Then
 									For Each oAttachment As PIPWSWebReference.attachment In oAttachments
@@ -462,7 +462,7 @@ Partial Public Class RapidClass
 							Dim sSettlementPackName = "SettlementPack.pdf"
 							Dim pCaseDocuments As List(Of CaseDocument) = pCase.GetCaseDocuments(gConn, Nothing, Nothing, Nothing, Nothing)
 							Dim oDocumentRapidResponse As RapidClassResponse = GetDocumentList_ELPL(pUser, pCase, pnewApplicationId)
-							If oDocumentRapidResponse.ResponseCode = 0 Then
+							If oDocumentRapidResponse.ResponseCode = PIPWSWebReference.responseCode.Ok Then
 								Dim oAttachments As PIPWSWebReference.attachment() = oDocumentRapidResponse.ReturnData
 								If oAttachments IsNot Nothing Then
 									For Each oAttachment As PIPWSWebReference.attachment In oAttachments

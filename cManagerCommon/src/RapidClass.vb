@@ -391,7 +391,7 @@ Partial Public Class RapidClass
                             Dim lDocListResponse As RapidClassResponse = GetDocumentList(pUser, pCase, pnewApplicationId)
                             ' Attachments are downloaded only when the list call returns code 0. A
                             ' missing list is skipped rather than iterated.
-                            If lDocListResponse.ResponseCode = 0 Then
+                            If lDocListResponse.ResponseCode = PIPWSWebReference.responseCode.Ok Then
                                 Dim lAttachments As attachment() = lDocListResponse.ReturnData
                                 If Not lAttachments Is Nothing Then
                                     For Each Doc As attachment In lAttachments
