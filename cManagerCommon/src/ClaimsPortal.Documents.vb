@@ -205,7 +205,7 @@ Partial Public Class ClaimsPortal
         While System.IO.File.Exists(FullFilePath)
             'File Exists need to uniq name
             fileCounter += 1
-            FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
+            FileName = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
             FullFilePath = pCase.Dir & "\" & FileName
         End While
 
@@ -215,8 +215,9 @@ Partial Public Class ClaimsPortal
         ' name is still returned.
         If response IsNot Nothing AndAlso response.DataAttachmentFileZip IsNot Nothing Then
             f = New FileStream(FullFilePath, FileMode.Create)
-            f.Write(response.DataAttachmentFileZip, 0, response.DataAttachmentFileZip.Length)
-            f.Close()
+            Using f
+                f.Write(response.DataAttachmentFileZip, 0, response.DataAttachmentFileZip.Length)
+            End Using
 
             Dim b As New SOLMELIN.Billing
             b.ID = 0
@@ -286,7 +287,7 @@ Partial Public Class ClaimsPortal
         While System.IO.File.Exists(FullFilePath)
             'File Exists need to uniq name
             fileCounter += 1
-            FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
+            FileName = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & fileCounter.ToString & ") " & pSaveFileName
             FullFilePath = pCase.Dir & "\" & FileName
         End While
 
@@ -337,8 +338,9 @@ Partial Public Class ClaimsPortal
 
                 ' The path reserved above is written only here, for attachments that carry a file.
                 f = New FileStream(FullFilePath, FileMode.Create)
-                f.Write(response.DataAttachmentFileZip, 0, response.DataAttachmentFileZip.Length)
-                f.Close()
+                Using f
+                    f.Write(response.DataAttachmentFileZip, 0, response.DataAttachmentFileZip.Length)
+                End Using
 
                 b = New SOLMELIN.Billing
                 b.ID = 0
@@ -415,7 +417,7 @@ Partial Public Class ClaimsPortal
             ReDim FileContent(fileSize - 1)
             fs.Read(FileContent, 0, fileSize)
         Finally
-            If fs IsNot Nothing Then CType(fs, IDisposable).Dispose()
+            If fs IsNot Nothing Then fs.Dispose()
         End Try
 
         PnewAttachmentRequest = New SOLMELIN.ClaimsPortal.Model.AddAttachmentRequest With {

@@ -51,6 +51,7 @@ Partial Public Class ClaimsPortal
                     ' Every branch that writes its own note sets this False, so the message is not
                     ' recorded twice.
                     Dim tDoneTheAppendNotes As Boolean = True
+                    Dim tLocked As Boolean = False
                     Dim tmpNotification As String = "[" & tNotification.ApplicationId & "] "
                     ' The log line reads "[ApplicationId] NotificationDateTime: message", with the
                     ' date in its default ToString form.
@@ -58,6 +59,7 @@ Partial Public Class ClaimsPortal
                     ptxtStatus &= Date.Now.ToLongTimeString & " Processing " & pAPIType & " Notification: " & tmpNotification
                     Try
                         Dim tClaimStatusAPIResponse As Model.ClaimStatusResponse = Nothing
+                        tAttachmentName = Nothing
                         If pSingleCase = False Then
                             tCase = New SOLMELIN.Case
                             ' This is the lookup key for the case: ApplicationId, "::", then the
@@ -174,7 +176,7 @@ Partial Public Class ClaimsPortal
                                         ' even when the alert or email above failed. A failure of
                                         ' the delete itself reaches the outer Catch.
                                         tNotificationsAPI.deleteNotification(gClaimsPortal_BaseURL, pAPIType, pAPIVersion, gClaimsPortal_AuthToken, pUser.AlternateID,
-                                                                             tNotification.ApplicationId, tNotification.ApplicationId)
+                                                                             tNotification.ApplicationId, tNotification.NotificationGuid.ToString)
                                     End Try
                                 End If
                             End If
@@ -206,6 +208,7 @@ Partial Public Class ClaimsPortal
                                 ' The batch lock is taken as "BATCH" and is limited to the user's
                                 ' authorised case types.
                                 lockOK = tCase.TryLock(gConn, "BATCH", pUser.AuthorisedCaseTypes, lockError)
+                                tLocked = (lockOK <> -9 AndAlso lockOK <> -1)
                             End If
 
                             ' The notification is left on the portal here, so it is tried again on
@@ -419,6 +422,7 @@ Partial Public Class ClaimsPortal
                                                         If String.IsNullOrWhiteSpace(tCMContactHouseNumber) = False Then tinsuranceContact.HouseID &= tCMContactHouseNumber
                                                         tinsuranceContact.Street1 = tCMContactStreet1
                                                         tinsuranceContact.Street2 = tCMContactStreet2
+                                                        tinsuranceContact.District = tCMContactDistrict
                                                         tinsuranceContact.Town = tCMContactTown
                                                         tinsuranceContact.County = tCMContactCounty
                                                         tinsuranceContact.Country = tCMContactCountry
@@ -721,6 +725,7 @@ Partial Public Class ClaimsPortal
                                                             If String.IsNullOrWhiteSpace(tCMContactHouseNumber) = False Then tinsuranceContact.HouseID &= tCMContactHouseNumber
                                                             tinsuranceContact.Street1 = tCMContactStreet1
                                                             tinsuranceContact.Street2 = tCMContactStreet2
+                                                            tinsuranceContact.District = tCMContactDistrict
                                                             tinsuranceContact.Town = tCMContactTown
                                                             tinsuranceContact.County = tCMContactCounty
                                                             tinsuranceContact.Country = tCMContactCountry
@@ -806,9 +811,8 @@ Partial Public Class ClaimsPortal
                                         tCase.Update(gConn, tUser)
                                     End If
                                     ' The attachment name is used only in the single-case tail,
-                                    ' where it is passed to the document download. It is not reset
-                                    ' between notifications, so it carries over to later ones in
-                                    ' the same call.
+                                    ' where it is passed to the document download. It is reset at
+                                    ' the start of each notification.
                                     tAttachmentName = "InterimSettlementPack.pdf"
 
                                 ElseIf tNotification.NotificationMessage.Contains(" rejected by ") And Not tNotification.NotificationMessage.Contains("Interim payment request rejected by ") Then
@@ -1026,6 +1030,7 @@ Partial Public Class ClaimsPortal
                                                                                                     pUser.AlternateID, tClaimStatusAPIResponse.ApplicationId, New Model.ActivityEngineGuid(New Guid(tClaimStatusAPIResponse.ActivityEngineGuid.ToString.ToUpper)))
                                         tClaimStatusAPIResponse.ActivityEngineGuid = tSuccessfullResponse.ActivityEngineGuid
                                         tClaimStatusAPIResponse.PhaseCacheId = tSuccessfullResponse.PhaseCacheId
+                                        tClaimStatusAPIResponse.PhaseCacheName = tSuccessfullResponse.PhaseCacheName
                                         pphaseCacheId = tSuccessfullResponse.PhaseCacheId
                                         pactivityEngineGuid = tSuccessfullResponse.ActivityEngineGuid.ToString.ToUpper
                                         tCase.AlternativeID = tNotification.ApplicationId & "::" & pactivityEngineGuid
@@ -1299,10 +1304,10 @@ Partial Public Class ClaimsPortal
                                                  "BatchUser",
                                                  gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, Nothing, TDES.DecryptString(gTmpMACKey), tPort, tSSL,
                                                  TDES.DecryptString(gTmpUNCPath), TDES.DecryptString(gTmpEncryptionKey))
-                        ' A failed unlock is swallowed so that one bad case cannot stop the rest
-                        ' of the batch.
+                        ' Only a lock this run took is released. A failed unlock is swallowed so
+                        ' that one bad case cannot stop the rest of the batch.
                         Try
-                            If pSingleCase = False Then tCase.UnLock(gConn)
+                            If pSingleCase = False AndAlso tLocked Then tCase.UnLock(gConn)
                         Catch
                         End Try
                     End Try

@@ -204,14 +204,17 @@ Partial Public Class RapidClass
                                     Dim vClaimHandlerCounty As String = ""
                                     Dim vClaimHandlerCountry As String = ""
                                     Dim vClaimHandlerPostcode As String = ""
-                                    ' These three attributes are read without a Try. If the
-                                    ' DefendantsInsurer node or any of the three is missing, the
-                                    ' exception leaves this method. The case is then not saved by
-                                    ' pCase.Update and no documents are fetched. The case note and
-                                    ' billing entry written earlier are not undone by this method.
-                                    vClaimHandlerFirstName = vDefInsData.Attributes("ContactName").Value
-                                    vClaimHandlerLastName = vDefInsData.Attributes("ContactSurname").Value
-                                    vClaimHandlerTelephone = vDefInsData.Attributes("TelephoneNumber").Value
+                                    ' These three attributes share one Try. If the DefendantsInsurer
+                                    ' node or any of the three is missing, the claim handler is left
+                                    ' as it is.
+                                    Dim vHasClaimHandler As Boolean = False
+                                    Try
+                                        vClaimHandlerFirstName = vDefInsData.Attributes("ContactName").Value
+                                        vClaimHandlerLastName = vDefInsData.Attributes("ContactSurname").Value
+                                        vClaimHandlerTelephone = vDefInsData.Attributes("TelephoneNumber").Value
+                                        vHasClaimHandler = True
+                                    Catch ex As Exception
+                                    End Try
                                     Try
                                         vClaimHandlerEMail = vDefInsData.Attributes("EmailAddress").Value
                                     Catch ex As Exception
@@ -219,7 +222,7 @@ Partial Public Class RapidClass
 
                                     ' If the Address node is missing, every Try below fails and
                                     ' each address field stays "".
-                                    Dim vAddressDetails As XmlNode = vDefInsData.SelectSingleNode("Address")
+                                    Dim vAddressDetails As XmlNode = vDefInsData?.SelectSingleNode("Address")
                                     Try
                                         vClaimHandlerHouseNumber = vAddressDetails.Attributes("HouseNumber").Value
                                     Catch ex As Exception
@@ -264,7 +267,7 @@ Partial Public Class RapidClass
                                     ' and surname both match is used. Contacts with a blank ID are
                                     ' skipped. If no contact matches, a new one is created below.
                                     For Each vCP As BasicPersonDetails In vOrg.GetOrgContacts(gConn)
-                                        If vCP.Surname = vClaimHandlerLastName And
+                                        If vHasClaimHandler And vCP.Surname = vClaimHandlerLastName And
                                            vCP.Forename = vClaimHandlerFirstName And
                                            vCP.ID.Trim <> "" Then
                                             vIns.ClaimHandler = vCP.ID
@@ -303,7 +306,7 @@ Partial Public Class RapidClass
                                             Exit For
                                         End If
                                     Next
-                                    If vCHSet = False Then
+                                    If vHasClaimHandler And vCHSet = False Then
                                         Dim vCH As New ThirdParty
                                         vCH.TypeOfPerson = "Contact"
                                         vCH.Title = " "
@@ -321,6 +324,7 @@ Partial Public Class RapidClass
                                         End If
                                         vCH.Street1 = vClaimHandlerStreet1
                                         vCH.Street2 = vClaimHandlerStreet2
+                                        vCH.District = vClaimHandlerDistrict
                                         vCH.Town = vClaimHandlerTown
                                         vCH.County = vClaimHandlerCounty
                                         vCH.Country = vClaimHandlerCountry
@@ -335,8 +339,8 @@ Partial Public Class RapidClass
                                         vOrg.AddOrgContact(gConn, vIns.InsuranceCompanyID, vIns.ClaimHandler)
                                     End If
                                     ' The insurance record is saved once, whether the handler was
-                                    ' matched or newly created. This save also stores any claim
-                                    ' reference change made above.
+                                    ' matched, newly created or left as it was. This save also stores
+                                    ' any claim reference change made above.
                                     vIns.Update(gConn, "Defendant", pUser.ID, pCase.ID)
 
                                     ' The child-claim acknowledgement is sent at every process
@@ -673,9 +677,8 @@ Partial Public Class RapidClass
 
                         Case "Stage2SettlementPackDecisionTimeout"
                             ' Status and AlternativeID are set first. If any later step throws,
-                            ' the exception is swallowed below and the case is still saved with
-                            ' the new phase. Any steps after the one that failed are skipped,
-                            ' including notes, task removal and timestamps.
+                            ' the exception is rethrown below, so the case is not saved and a
+                            ' later run retries.
                             Try
                                 pCase.AlternativeID = pApplicationID & "::" & pactivityEngineGuid.ToUpper()
                                 pCase.Status = pphaseCacheId
@@ -698,7 +701,7 @@ Partial Public Class RapidClass
                                 pCase.Portal_S2_DecisionTimeout = Now
                                 pCase.Portal_EndOfClaim = Now
                             Catch ex As Exception
-                                'Already done
+                                Throw
                             End Try
 
                         Case "Stage2SettlementPackRepudiation"
@@ -810,9 +813,8 @@ Partial Public Class RapidClass
                             pCase.Portal_EndOfClaim = Now
 
                         Case "Stage2SettlementPackAgreedCR" ' Call handler claim handled
-                            ' Any failure in this block is swallowed. Status and AlternativeID are
-                            ' set before the acknowledgement so the phase is still saved, but the
-                            ' steps after the failure are skipped.
+                            ' Any failure in this block is rethrown, so the case is not saved and a
+                            ' later run retries.
                             Try
                                 Call ProcessSettlementPack(ptxtStatus, pUser, pCase, pApplicationID, "Stage 2 Settlement Pack Agreed by Insurer", "Stage2SettlementPack")
                                 vDocName = "SettlementPack.pdf"
@@ -841,11 +843,11 @@ Partial Public Class RapidClass
                                     Call AddPortalCostsDueTask(pCase, "Batch", Now.AddDays(14), "2")
                                 End If
                             Catch ex As Exception
-                                ' Already done
+                                Throw
                             End Try
                         Case "Stage2SettlementPackNotAgreedCR" ' Call handler claim handled
-                            ' As in the other Try blocks here, a failure skips the remaining steps
-                            ' but leaves Status and AlternativeID at the new phase.
+                            ' As in the other Try blocks here, a failure is rethrown and the case
+                            ' is not saved.
                             Try
                                 Call ProcessSettlementPack(ptxtStatus, pUser, pCase, pApplicationID, "Stage 2 Settlement Pack Not Agreed by Insurer", "Stage2SettlementPack")
                                 vDocName = "SettlementPack.pdf"
@@ -872,11 +874,11 @@ Partial Public Class RapidClass
                                 End If
                                 pCase.Portal_S2_Confirmed = Now
                             Catch ex As Exception
-                                ' Already done
+                                Throw
                             End Try
                         Case "Stage2SettlementPackAllDamagesAgreed"
-                            ' Status is set before the portal call so the phase is saved even if
-                            ' the call, or ProcessSettlementPack after it, throws.
+                            ' Status is set before the portal call; if the call, or
+                            ' ProcessSettlementPack after it, throws, the case is not saved.
                             Try
                                 pCase.AlternativeID = pApplicationID & "::" & pactivityEngineGuid.ToUpper()
                                 pCase.Status = pphaseCacheId
@@ -902,11 +904,10 @@ Partial Public Class RapidClass
                                     Call AddPortalCostsDueTask(pCase, "Batch", Now.AddDays(14), "2")
                                 End If
                             Catch ex As Exception
-                                ' Already done
+                                Throw
                             End Try
                         Case "Stage2SettlementPackAllDamagesAgreedCR"
-                            ' As above, a failure here is swallowed after Status and AlternativeID
-                            ' already hold the new phase.
+                            ' As above, a failure here is rethrown and the case is not saved.
                             Try
                                 pCase.AlternativeID = pApplicationID & "::" & pactivityEngineGuid.ToUpper()
                                 pCase.Status = pphaseCacheId
@@ -932,7 +933,7 @@ Partial Public Class RapidClass
                                     Call AddPortalCostsDueTask(pCase, "Batch", Now.AddDays(14), "2")
                                 End If
                             Catch ex As Exception
-                                ' Already done
+                                Throw
                             End Try
 
 

@@ -37,7 +37,7 @@ Partial Public Class RapidClass
 
         While System.IO.File.Exists(FullFilePath)
             FileNo = FileNo + 1
-            FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & FileNo.ToString & ") " & pSaveFileName
+            FileName = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & FileNo.ToString & ") " & pSaveFileName
             FullFilePath = pCase.Dir & "\" & FileName
         End While
 
@@ -107,9 +107,9 @@ Partial Public Class RapidClass
 
                             Dim Data As Byte() = Resp.attachmentResponse.attachment.dataAttachmentFileZip
 
-                            Dim Output As New FileStream(FullFilePath, FileMode.Create)
-                            Output.Write(Data, 0, Data.Length)
-                            Output.Close()
+                            Using Output As New FileStream(FullFilePath, FileMode.Create)
+                                Output.Write(Data, 0, Data.Length)
+                            End Using
 
 
                             Dim Bill As New Billing
@@ -189,7 +189,7 @@ Partial Public Class RapidClass
 
         Dim Response As RapidClassResponse
         Response = GetDocumentList(pUser, pCase, pApplicationID)
-        If Response.ResponseCode <> 0 Then
+        If Response.ResponseCode <> PIPWSWebReference.responseCode.Ok Then
             Throw New Exception(Response.Message & " : " & Response.ResponseString)
         End If
 
@@ -266,7 +266,7 @@ Partial Public Class RapidClass
         Dim FileNo As Integer
         While System.IO.File.Exists(FullFilePath)
             FileNo = FileNo + 1
-            FileName = "Case " & pCase.ID.ToString & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & FileNo.ToString & ") " & pSaveFileName
+            FileName = "Case " & pCase.ID.ToString & " " & Today.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "") & "(" & FileNo.ToString & ") " & pSaveFileName
             FullFilePath = pCase.Dir & "\" & FileName
         End While
 
@@ -294,9 +294,9 @@ Partial Public Class RapidClass
 
                         Dim Data As Byte() = Resp.attachmentResponse.attachment.dataAttachmentFileZip
 
-                        Dim Output As New FileStream(FullFilePath, FileMode.Create)
-                        Output.Write(Data, 0, Data.Length)
-                        Output.Close()
+                        Using Output As New FileStream(FullFilePath, FileMode.Create)
+                            Output.Write(Data, 0, Data.Length)
+                        End Using
 
                         Dim Bill As New Billing
                         With Bill
@@ -592,6 +592,7 @@ Partial Public Class RapidClass
 
         If pBulkTransferNotifications Then
             Dim TokenResp As PIPWSWebReference.tokenResponse = GetToken(pUser, True).ReturnData
+            If TokenResp Is Nothing Then Throw New Exception("Unable to get a Portal token for user " & pUser.ID)
             Params.accessToken = TokenResp.accessToken
             Params.A2ANotification = True
             Params.A2ANotificationSpecified = True
@@ -657,6 +658,7 @@ Partial Public Class RapidClass
 
         If pBulkTransferNotifications Then
             Dim TokenResp As PIPWSWebReference.tokenResponse = GetToken(pUser, True).ReturnData
+            If TokenResp Is Nothing Then Throw New Exception("Unable to get a Portal token for user " & pUser.ID)
             Params.accessToken = TokenResp.accessToken
             Params.A2ANotification = True
             Params.A2ANotificationSpecified = True

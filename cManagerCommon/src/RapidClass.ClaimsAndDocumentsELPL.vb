@@ -129,9 +129,9 @@ Partial Public Class RapidClass
                         ' The file is written before the billing entry and the document record are
                         ' saved. If either save throws, the file is left in the case directory
                         ' with no record pointing to it.
-                        Dim lDownloadedFileStream As New FileStream(lLocalfilename, FileMode.Create)
-                        lDownloadedFileStream.Write(lFilebytes, 0, lFilebytes.Length)
-                        lDownloadedFileStream.Close()
+                        Using lDownloadedFileStream As New FileStream(lLocalfilename, FileMode.Create)
+                            lDownloadedFileStream.Write(lFilebytes, 0, lFilebytes.Length)
+                        End Using
 
                         ' A zero-length, zero-cost entry that records the download against the
                         ' case and fee earner. EndTime equals StartTime, and units, quantity and
@@ -423,6 +423,7 @@ Partial Public Class RapidClass
             ' and reads ReturnData as an ELPL tokenResponse. It does not use the per-user claims
             ' portal token.
             Dim lToken As ELPLWSWebReference.tokenResponse = GetToken_ELPL(pUser, True).ReturnData
+            If lToken Is Nothing Then Throw New Exception("Unable to get a Claims Portal token for user " + pUser.ID)
             lgetNotificationsList.accessToken = lToken.accessToken
             lgetNotificationsList.A2ANotification = True
             ' The generated proxy sends A2ANotification only when its Specified flag is True.
@@ -490,12 +491,13 @@ Partial Public Class RapidClass
         a2a_ELPL.Timeout = 120000
         Dim lremoveNotification As New cManagerCommon.ELPLWSWebReference.removeNotification
         If pBulkTransferNotifications Then
-            Dim lToken As PIPWSWebReference.tokenResponse = GetToken_ELPL(pUser, True).ReturnData
+            Dim lToken As ELPLWSWebReference.tokenResponse = GetToken_ELPL(pUser, True).ReturnData
+            If lToken Is Nothing Then Throw New Exception("Unable to get a Claims Portal token for user " + pUser.ID)
             lremoveNotification.accessToken = lToken.accessToken
             lremoveNotification.A2ANotification = True
             lremoveNotification.A2ANotificationSpecified = True
         Else
-            lremoveNotification.accessToken = GetClaimsPortalToken(pUser, False)
+            lremoveNotification.accessToken = GetClaimsPortalToken_ELPL(pUser, False)
         End If
 
         lremoveNotification.notificationGuid = pNotificationGUID

@@ -93,15 +93,15 @@ Partial Public Class RapidClass
                     ' Only the guid is upper-cased. The application id and phase id are passed
                     ' back as the portal sent them.
                     pnewActivityEngineGuid = lresendRejectedClaimResponse.claimInfoResponse.claimInfo.activityEngineGuid.ToUpper
-                    Dim lDocumentDetail As New PIPWSWebReference.claimInfo
+                    Dim lPIPClaimInfo As New PIPWSWebReference.claimInfo
                     Dim lTargetProps As PropertyInfo() = Nothing
                     Dim lSourceProps As PropertyInfo() = GetType(ELPLWSWebReference.claimInfo).GetProperties
                     lTargetProps = GetType(PIPWSWebReference.claimInfo).GetProperties
 
                     ' The ELPL claimInfo is copied into a PIP claimInfo so that ReturnData uses
                     ' the same family of types as the ResponseCode enum.
-                    NorteVo.PropertyHandler.SetProperties(lSourceProps, lTargetProps, lresendRejectedClaimResponse.claimInfoResponse.claimInfo, lDocumentDetail)
-                    lRapidClassResponse.ReturnData = lDocumentDetail
+                    NorteVo.PropertyHandler.SetProperties(lSourceProps, lTargetProps, lresendRejectedClaimResponse.claimInfoResponse.claimInfo, lPIPClaimInfo)
+                    lRapidClassResponse.ReturnData = lPIPClaimInfo
 
 
                     'Get ClaimForms
@@ -351,9 +351,7 @@ Partial Public Class RapidClass
                     lDocument.CaseID = pCase.ID
                     lDocument.DocumentID = laddAttachmentResponse.stringResponse.value
                     lDocument.Title = pNote
-                    ' dataAttachmentTitle was set to pNote above, so Title and Description hold
-                    ' the same text.
-                    lDocument.Description = laddAttachment.attachment.dataAttachmentTitle
+                    lDocument.Description = laddAttachment.attachment.dataAttachmentDesc
                     lDocument.LastUpdatedUser = pUser.ID
                     lDocument.Status = "Downloaded"
                     lDocument.Type = "Note"
@@ -570,9 +568,9 @@ Partial Public Class RapidClass
                         Dim lBytBLOB() As Byte = lgetAttachmentResponse.attachmentResponse.attachment.dataAttachmentFileZip
                         ' FileMode.Create overwrites an existing file. The loop above picked a
                         ' name that did not exist when it ran.
-                        Dim lFileStream As New System.IO.FileStream(LFullFileMame, IO.FileMode.Create)
-                        lFileStream.Write(lBytBLOB, 0, lBytBLOB.Length)
-                        lFileStream.Close()
+                        Using lFileStream As New System.IO.FileStream(LFullFileMame, IO.FileMode.Create)
+                            lFileStream.Write(lBytBLOB, 0, lBytBLOB.Length)
+                        End Using
 
                         Dim lBilling As New Billing
                         lBilling.ID = 0 'New

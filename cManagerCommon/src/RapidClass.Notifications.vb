@@ -10,7 +10,7 @@ Partial Public Class RapidClass
     ''' if the file is present in the notify folder
     ''' Return any active instructions for the Claim too if applicable
     ''' </summary>
-    ''' <param name="pClaimTypes">"RTA" or "ELPL"</param>
+    ''' <param name="pClaimTypes">"rta" or "elpl"</param>
     ''' <param name="ptxtStatus">Add any processing messages to this string</param>
     ''' <param name="pUser">Authenticated User to access the Rapid API</param>
     ''' <param name="pCase">The Case in question</param>
@@ -20,9 +20,9 @@ Partial Public Class RapidClass
     ''' <remarks></remarks>
     Private Function ProcessNotifications(pClaimTypes As String, ByRef ptxtStatus As String, pUser As User, pCase As [Case], pApplicationID As String, ByRef pphaseCacheId As String, pphaseCacheName As String, ByRef pactivityEngineGuid As String, pSingleCase As Boolean, pBulkTransferNotifications As Boolean, pIgnoreClaimsNotOncManager As Boolean) As [Case]
 
-        ' Declared once for the whole run, not per notification, so a file name set by one branch
-        ' stays set for later notifications and is handed to CheckAndDownloadDocuments for them
-        ' too.
+        ' Declared once for the whole run and cleared at the start of each notification, so a file
+        ' name set by one branch is handed to CheckAndDownloadDocuments only for that
+        ' notification.
         Dim vAttachmentFolder As String = Nothing
 
         ' In single-case mode the caller's case object is used as given and is never re-read,
@@ -53,7 +53,7 @@ Partial Public Class RapidClass
         End If
         ' A failed fetch throws before any notification is touched, so nothing is removed from the
         ' portal and the whole batch comes back on the next run.
-        If vGetNotificationsResponse.ResponseCode <> 0 Then
+        If vGetNotificationsResponse.ResponseCode <> PIPWSWebReference.responseCode.Ok Then
             Throw New Exception(vGetNotificationsResponse.Message & " : " & vGetNotificationsResponse.ResponseString)
         Else
             Dim vNotifications As notification() = vGetNotificationsResponse.ReturnData
@@ -86,12 +86,14 @@ Partial Public Class RapidClass
                         End If
                         vMessage = vMessage & vThisNotification.notificationMessage & Environment.NewLine
                         ptxtStatus &= Now.ToLongTimeString & " Processing " & pClaimTypes & " Notification: " & vMessage
+                        Dim vLocked As Boolean = False
 
                         Try
                             ' Reset for each notification. Branches that already queried the
                             ' portal store the claim info here, so the status update at the end
                             ' reuses it instead of asking again.
                             Dim tmpClaimInfo As PIPWSWebReference.claimInfo = Nothing
+                            vAttachmentFolder = Nothing
                             If pSingleCase = False Then
                                 vCase = New [Case]
                                 ' The lookup key is the application ID and the upper-cased
@@ -131,10 +133,11 @@ Partial Public Class RapidClass
                                         Try
 
                                             Dim vClaimResponse As RapidClass.RapidClassResponse
-                                            ' The service follows CaseSubType: "A" uses the RTA
-                                            ' calls and any other value the ELPL ones. The same
-                                            ' rule picks the service everywhere below.
-                                            If vCase.CaseSubType = "A" Then
+                                            ' The case's sub-type is unknown here, so the service
+                                            ' follows the claim type of this run: "rta" uses the RTA
+                                            ' calls and any other value the ELPL ones. Elsewhere
+                                            ' CaseSubType "A" picks the RTA service.
+                                            If pClaimTypes = "rta" Then
                                                 vClaimResponse = vRapid.GetClaim(pUser, vThisNotification.applicationId)
                                             Else
                                                 vClaimResponse = vRapid.GetClaim_ELPL(pUser, vThisNotification.applicationId)
@@ -212,7 +215,7 @@ Partial Public Class RapidClass
                                             ' even when the lookup or the e-mails failed. A
                                             ' failing e-mail therefore does not make the same
                                             ' report repeat on every run.
-                                            If vCase.CaseSubType = "A" Then
+                                            If pClaimTypes = "rta" Then
                                                 vRapid.RemoveNotification(pUser, vThisNotification.notificationGuid, pBulkTransferNotifications)
                                             Else
                                                 vRapid.RemoveNotification_ELPL(pUser, vThisNotification.notificationGuid, pBulkTransferNotifications)
@@ -242,6 +245,7 @@ Partial Public Class RapidClass
                                 Else
                                     Dim vLockMsg As String = ""
                                     vLockStatus = vCase.TryLock(gConn, "BATCH", pUser.AuthorisedCaseTypes, vLockMsg)
+                                    vLocked = (vLockStatus <> -9 AndAlso vLockStatus <> -1)
                                 End If
                                 ' -9 means another user holds the lock. That user gets a
                                 ' high-priority task due now, and the notification stays on the
@@ -475,6 +479,7 @@ Partial Public Class RapidClass
                                                             End If
                                                             vContactDefendantSolicitor.Street1 = thisinsurerAddressStreet1
                                                             vContactDefendantSolicitor.Street2 = thisinsurerAddressStreet2
+                                                            vContactDefendantSolicitor.District = thisInsurerAddressDistrict
                                                             vContactDefendantSolicitor.Town = thisinsurerAddressTown
                                                             vContactDefendantSolicitor.County = thisinsurerAddressCounty
                                                             vContactDefendantSolicitor.Country = thisinsurerAddressCountry
@@ -781,6 +786,7 @@ Partial Public Class RapidClass
                                                                 End If
                                                                 vContactDefendantSolicitor.Street1 = thisinsurerAddressStreet1
                                                                 vContactDefendantSolicitor.Street2 = thisinsurerAddressStreet2
+                                                                vContactDefendantSolicitor.District = thisInsurerAddressDistrict
                                                                 vContactDefendantSolicitor.Town = thisinsurerAddressTown
                                                                 vContactDefendantSolicitor.County = thisinsurerAddressCounty
                                                                 vContactDefendantSolicitor.Country = thisinsurerAddressCountry
@@ -1013,7 +1019,7 @@ Partial Public Class RapidClass
                                             vCase.Status = pphaseCacheId
                                         End If
 
-                                        vCase.Portal_InterimPaymentRequestRejected = Now
+                                        vCase.Portal_LiabilityAdmittedWithNeg = Now()
 
                                         If pSingleCase = False Then
                                             Dim vBatchUser As New User
@@ -1414,15 +1420,15 @@ Partial Public Class RapidClass
                             End If
                         Catch ex As Exception
                             ' Any failure reaching here skips removal, so the notification is
-                            ' fetched again on the next run. The lock is released so the case is
-                            ' not left locked.
+                            ' fetched again on the next run. A lock this run took is released so
+                            ' the case is not left locked.
                             ptxtStatus &= ".........." & "An Error has occurred " & ex.Message & Environment.NewLine
                             ptxtStatus &= ex.StackTrace & Environment.NewLine
                             ' Unlike the per-branch reports, this one passes gDebug, pSingleCase
                             ' and the logged-in user ID.
                             Call ErrorHandler.UnhandledExceptionHandler(ex, vThisNotification.applicationId & Environment.NewLine & vThisNotification.notificationMessage, gDebug, pSingleCase, gUser.ID, gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, Nothing, DecryptString(vSMTPUsername), vSMTPPort, vSMTPSSL, DecryptString(vSMTPServer), DecryptString(vSMTPPassword))
                             Try
-                                If Not pSingleCase Then vCase.UnLock(gConn)
+                                If Not pSingleCase AndAlso vLocked Then vCase.UnLock(gConn)
                             Catch
                             End Try
                         End Try

@@ -382,7 +382,7 @@ Partial Public Class RapidClass
                         pnewActivityEngineGuid = Res.claimInfoResponse.claimInfo.activityEngineGuid.ToUpper
                         lReturn.ReturnData = Res.claimInfoResponse.claimInfo
                         ' Everything after the portal accepted the resend is best effort. Any
-                        ' exception while fetching or downloading documents is swallowed and the
+                        ' exception while fetching or downloading documents is traced and the
                         ' Ok result is still returned.
                         Try
                             ' The case's documents are loaded before the downloads below.
@@ -391,7 +391,7 @@ Partial Public Class RapidClass
                             Dim lDocListResponse As RapidClassResponse = GetDocumentList(pUser, pCase, pnewApplicationId)
                             ' Attachments are downloaded only when the list call returns code 0. A
                             ' missing list is skipped rather than iterated.
-                            If lDocListResponse.ResponseCode = 0 Then
+                            If lDocListResponse.ResponseCode = PIPWSWebReference.responseCode.Ok Then
                                 Dim lAttachments As attachment() = lDocListResponse.ReturnData
                                 If Not lAttachments Is Nothing Then
                                     For Each Doc As attachment In lAttachments
@@ -401,7 +401,7 @@ Partial Public Class RapidClass
                             End If
 
                         Catch ex As Exception
-
+                            System.Diagnostics.Trace.TraceError("ResendRejectedClaim: case documents could not be fetched: " & ex.ToString())
                         End Try
                     Case responseCode.Error
                         lReturn.Message = Res.claimInfoResponse.message
@@ -631,7 +631,7 @@ Partial Public Class RapidClass
                         lnote.CaseID = pCase.ID
                         lnote.DocumentID = Res.stringResponse.value
                         lnote.Title = pNote
-                        lnote.Description = Ins.attachment.dataAttachmentTitle
+                        lnote.Description = Ins.attachment.dataAttachmentDesc
                         lnote.LastUpdatedUser = pUser.ID
                         lnote.Status = "Downloaded"
                         lnote.Type = "Note"

@@ -54,7 +54,9 @@ Partial Public Class cManagerBatch
             Dim myHttpWebRequest As Net.HttpWebRequest = Net.WebRequest.Create(My.Settings.OrgListBaseURL & pOrgType & "List.txt")
             myHttpWebRequest.Timeout = 60000
             Dim myHttpWebResponse As Net.HttpWebResponse = myHttpWebRequest.GetResponse()
-            Dim myStreamReader As New StreamReader(myHttpWebResponse.GetResponseStream())
+            Dim myStreamReader As StreamReader = Nothing
+            Try
+            myStreamReader = New StreamReader(myHttpWebResponse.GetResponseStream())
             Dim lineRead As String = myStreamReader.ReadLine
             Dim buff() As String = lineRead.Split("|")
 
@@ -80,7 +82,10 @@ Partial Public Class cManagerBatch
                                 Environment.NewLine & lineRead & Environment.NewLine
                 NorteVo.ErrorHandler.UnhandledExceptionHandler(New Exception("File Format Of http://www.orglists.example/cManager/" & pOrgType & "List.txt Incorrect"), lineRead, gDebug, False, pUser.ID, gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, smtpServer:=gSystemSMTPServer, smtpServerPort:=gSystemSMTPServerPort, smtpUseSSL:=gSystemSMTPServerUseSSL, smtpUserName:=gSystemEmailUserName, smtpPassword:=gSystemEmailPassword)
             End If
-            myHttpWebResponse.Close()
+            Finally
+                If myStreamReader IsNot Nothing Then myStreamReader.Close()
+                myHttpWebResponse.Close()
+            End Try
             myHttpWebResponse = Nothing
 
         Catch ex As Exception
@@ -98,6 +103,7 @@ Partial Public Class cManagerBatch
 
         Dim objInStream As StreamReader
         objInStream = File.OpenText(strFileName)
+        Try
         Dim lineRec As String
 
         lineRec = objInStream.ReadLine
@@ -219,6 +225,9 @@ Partial Public Class cManagerBatch
 
             lineRec = objInStream.ReadLine
         End While
+        Finally
+            objInStream.Close()
+        End Try
 
         If newVersion Then
             cManagerCommon.FormSubs.MaintainDownloadedOrgs("ClearAlternateIDs", pOrgType, pOrgSubType)
@@ -236,6 +245,7 @@ Partial Public Class cManagerBatch
         Dim OICCaseMessagesResponse As New SOLMELIN.OIC.Responses.messagesResponse
 
         For Each objCase In SOLMELIN.Utilities.GetPortalCases(gConn, "1")
+            Dim lLocked As Boolean = False
             Try
                 strCurrentRecord = " Processing Case " & objCase.ID.ToString & " OIC Claim ID :" & objCase.AlternativeID
                 If gDebug Then
@@ -248,6 +258,7 @@ Partial Public Class cManagerBatch
 
                 Dim strLockMessage As String = ""
                 Dim lockResult As Integer = thisCase.TryLock(gConn, "BATCH", pUser.AuthorisedCaseTypes, strLockMessage)
+                lLocked = (lockResult <> -9 AndAlso lockResult <> -1)
                 If lockResult = -9 Then
                     txtStatus.Text &= ".........." & "Claim Not Processed. Case being updated by:  " & thisCase.LockUser & Environment.NewLine
                     Dim objTask As New SOLMELIN.Task
@@ -284,7 +295,7 @@ Partial Public Class cManagerBatch
 
                 'untinterested in sucessful attempts. only count failures
                 thisCase.PortalRetryCount = 0
-                thisCase.UnLock(gConn)
+                If lLocked Then thisCase.UnLock(gConn)
 
             Catch ex As Exception
                 Dim strResult As String = If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message)
@@ -303,7 +314,7 @@ Partial Public Class cManagerBatch
                 txtStatus.Text &= ex.StackTrace & Environment.NewLine
                 NorteVo.ErrorHandler.UnhandledExceptionHandler(ex, "Error Processing Case " & strCurrentRecord, gDebug, False, "BatchUser", gAppName, gAppVersionMajor & "." & gAppVersionMinor, gCompanyName, smtpServer:=TDES.DecryptString(s), smtpServerPort:=Port, smtpUseSSL:=SecureSSL, smtpUserName:=TDES.DecryptString(u), smtpPassword:=TDES.DecryptString(p))
                 Try
-                    If thisCase.ID > 0 Then
+                    If thisCase.ID > 0 AndAlso lLocked Then
                         thisCase.UnLock(gConn)
                     End If
                 Catch e As Exception

@@ -69,8 +69,6 @@ Partial Public Class cManagerBatch
 
             If pLineItem.AccountCode IsNot Nothing AndAlso strACs.Contains(pLineItem.AccountCode) Then
 
-                Dim id = pInvoice.InvoiceID
-                id.ToString()
                 pInvoice.InvoiceNumber.ToString
                 ' Calling .Value on an empty nullable throws. AmountDue, Total, SubTotal,
                 ' TotalTax, Date and DueDate must therefore all be set, or the catch below skips
@@ -125,7 +123,7 @@ Partial Public Class cManagerBatch
                 ' the account number.
                 lTransaction.TransactionTypeID = 2 'Disbursement
 
-                If Not String.IsNullOrWhiteSpace(pLineItem.AccountCode) Then
+                If Not String.IsNullOrWhiteSpace(pLineItem.AccountCode) AndAlso Integer.TryParse(pLineItem.AccountCode, Nothing) Then
 
                     Dim rows() As DataRow = COAdt.Select("AccountNumber = " & pLineItem.AccountCode)
 
@@ -236,7 +234,7 @@ Partial Public Class cManagerBatch
                 If oBankTrans.IsReconciled.GetValueOrDefault(True) AndAlso oBankTrans.Status = BankTransaction.StatusEnum.AUTHORISED Then
 
                     'Get the bank trans into a single memory structure
-                    Dim _BankTrans As BankTransaction
+                    Dim _BankTrans As BankTransaction = Nothing
 
                     ' Repeats only after a 401, once a new token has been fetched into
                     ' thisXeroAuthToken. A 429 sets the rate-limit flag, and any other error
@@ -366,7 +364,7 @@ Partial Public Class cManagerBatch
 
                                         Dim sWhere2 As String = "Contact.Name.StartsWith(""" & _case.ID.ToString & """)"
 
-                                        Dim oInvoices As List(Of Invoice)
+                                        Dim oInvoices As List(Of Invoice) = Nothing
 
                                         ' a) Payment on bills
 

@@ -230,7 +230,22 @@ Public Class JobTests
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Tasks WHERE CaseID = @p0 AND Task = @p1", lCase.ID, "Portal Notification: LiabilityDecisionDue")))
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Tasks WHERE CaseID = @p0 AND Task = @p1", lCase.ID, "Portal Assignment: Upload the client's signed statement of truth")))
         Assert.Contains("Processing OIC Notification: OfferReceived Claim ID: OIC-10000002" & Environment.NewLine & "..........Claim not found on cManager Database", lLog)
-        Assert.True(Date.ParseExact(ParmValue(200021, "Notification"), "yyyyMMdd'T'HHmmss'.000 GMT'", Globalization.CultureInfo.InvariantCulture) > Now.AddMinutes(-5))
+        Assert.True(Date.ParseExact(ParmValue(200021, "Notification"), "yyyyMMdd'T'HHmmss'.000 GMT'", Globalization.CultureInfo.InvariantCulture) > Date.UtcNow.AddMinutes(-5))
+    End Sub
+
+    <Fact>
+    Public Sub OICLeavesTheLockOfAUserWhoHasTheCaseOpen()
+        SetUserSettings()
+        Dim lCase As SOLMELIN.Case = NewCase()
+        Exec("UPDATE Cases SET AlternativeID = @p1, ProcessInd = '1', LockUser = 'JSMITH' WHERE ID = @p0", lCase.ID, "OIC-10000099")
+        Try
+            Dim lLog As String = RunJob("OIC")
+
+            Assert.Contains("Claim Not Processed. Case being updated by:  JSMITH", lLog)
+            Assert.Equal("JSMITH", Convert.ToString(Scalar("SELECT LockUser FROM Cases WHERE ID = @p0", lCase.ID)))
+        Finally
+            Exec("UPDATE Cases SET ProcessInd = 'N', LockUser = NULL WHERE ID = @p0", lCase.ID)
+        End Try
     End Sub
 
     <Fact>
@@ -268,6 +283,20 @@ Public Class JobTests
     End Sub
 
     ''' <summary>A case in the portal process whose AlternativeID holds the held claim RTA0000000001002 (liability admitted) with another activity GUID.</summary>
+    <Fact>
+    Public Sub ClaimsPortalKeepsThePhaseOfAnUnacknowledgedDecisionTimeout()
+        SetUserSettings()
+        Dim lCase As SOLMELIN.Case = NewCase()
+        Exec("UPDATE Cases SET AlternativeID = @p1, Status = 'Stage2SettlementPackDecision', ProcessInd = 'I' WHERE ID = @p0", lCase.ID, "RTA0000000001003::" & Guid.NewGuid().ToString.ToUpper)
+
+        ' Another portal user holds the stand-in's claim, so the acknowledgement is refused.
+        Dim lLog As String = RunJob("ClaimsPortal", "/claimslist")
+
+        Assert.Contains("is locked by OTHERFIRM01", lLog)
+        ' The case is not saved with the unacknowledged phase, so the next run acknowledges again.
+        Assert.Equal("Stage2SettlementPackDecision", Scalar("SELECT Status FROM Cases WHERE ID = @p0", lCase.ID))
+    End Sub
+
     Private Function PortalCase() As SOLMELIN.Case
         Dim lCase As SOLMELIN.Case = NewCase()
         Exec("UPDATE Cases SET AlternativeID = @p1, Status = 'ClaimSubmitted', ProcessInd = 'I' WHERE ID = @p0", lCase.ID, "RTA0000000001002::" & Guid.NewGuid().ToString.ToUpper)
