@@ -119,10 +119,11 @@ Partial Public Class ClaimsPortal
 
                         Dim tTask As New SOLMELIN.Task
 
-                        ' An attachment without a file name is a note. It is recorded through
-                        ' GetFile below, and only a task and a status line are made here.
+                        ' An attachment without a file name is a note. GetFile records it in the
+                        ' case notes and as a case document of type "Note".
                         If String.IsNullOrWhiteSpace(attachment.DataAttachmentFileName) Then
                             ptxtStatus = ptxtStatus & ".........." & "New Note Recevied:  " & pClaim.ApplicationId & " " & attachment.DataAttachmentDesc & Environment.NewLine
+                            GetFile(pUser, pCase, attachment.DataAttachmentGuid.ToString.ToUpper, attachment.DataAttachmentFileName, pAPIType, pAPIVersion)
                             ' Falls back to the description when the note has no title.
                             If attachment.DataAttachmentTitle Is Nothing Then
                                 tTask.TaskDetails = "Note Received: " & attachment.DataAttachmentDesc

@@ -264,6 +264,8 @@ Public Class JobTests
         ' The case is found by the application ID before its "::" and activity GUID, and takes the claim's phase and GUID.
         Assert.Equal("LiabilityAdmitted", Scalar("SELECT Status FROM Cases WHERE ID = @p0", lCase.ID))
         Assert.Equal("RTA0000000001002::7D0F5A52-0C3E-4B1A-9D7E-1F6B2A3C4D02", Scalar("SELECT AlternativeID FROM Cases WHERE ID = @p0", lCase.ID))
+        ' The claim's note (an attachment with no file name) is recorded, so the next run does not raise its task again.
+        Assert.Equal("Note", Scalar("SELECT Type FROM CaseDocuments WHERE CaseID = @p0 AND DocumentID = @p1", lCase.ID, "0B6A1C70-4D7E-4A51-8F00-000000001002"))
     End Sub
 
     <Fact>
