@@ -76,11 +76,11 @@ namespace NorteVo
             return (Encoding.UTF8.GetString(result), result);
         }
 
-        /// <summary>AES-CBC decryption with PKCS7 padding and a zero IV: (plaintext as UTF-8 text, plaintext bytes).</summary>
-        public static (string, byte[]) DecryptCBC(byte[] pKey, byte[] pCipher)
+        /// <summary>AES-CBC decryption with PKCS7 padding: (plaintext as UTF-8 text, plaintext bytes).</summary>
+        public static (string, byte[]) DecryptCBC(byte[] pKey, byte[] pIV, byte[] pCipher)
         {
             var cipher = new PaddedBufferedBlockCipher(new CbcBlockCipher(new AesEngine()), new Pkcs7Padding());
-            cipher.Init(false, new ParametersWithIV(new KeyParameter(pKey), new byte[16]));
+            cipher.Init(false, new ParametersWithIV(new KeyParameter(pKey), pIV));
             byte[] output = new byte[cipher.GetOutputSize(pCipher.Length)];
             int len = cipher.ProcessBytes(pCipher, 0, pCipher.Length, output, 0);
             len += cipher.DoFinal(output, len);

@@ -11,7 +11,8 @@
 //   bea_get_message {token,messageId}: subject AES-GCM with the session key; parts "project_coco" (OSCI container:
 //                                  sender card, attachment keys as MgmtData per cid:) and "beaMessage.json"
 //                                  (subject, body), each under its own key wrapped with the session key;
-//                                  attachments AES-GCM under their keys
+//                                  attachments AES-GCM under their keys (AES-CBC, the IV apart, for a held
+//                                  attachment marked "cbc": true)
 //   bea_init_message {token,postboxSafeId,messageInfo} -> messageToken, key (the message's AES key)
 //   bea_send_message {messageToken,encData}: subject and attachments decrypted and hash-checked -> validations
 //                                  (digests GCM-encrypted with the session key), validationTokenMSG
@@ -49,6 +50,14 @@ static class Bea
         byte[] iv = RandomNumberGenerator.GetBytes(12), tag = new byte[16], cipher = new byte[plain.Length];
         using (var aes = new AesGcm(key, 16)) aes.Encrypt(iv, plain, cipher, tag);
         return new JsonObject { ["iv"] = B64(iv), ["tag"] = B64(tag), [dataName] = B64(cipher) };
+    }
+
+    static JsonObject Cbc(byte[] key, byte[] plain)
+    {
+        byte[] iv = RandomNumberGenerator.GetBytes(16);
+        using var aes = Aes.Create();
+        aes.Key = key;
+        return new JsonObject { ["iv"] = B64(iv), ["tag"] = "", ["data"] = B64(aes.EncryptCbc(plain, iv)) };
     }
 
     static byte[] GcmOpen(byte[] key, string iv, string tag, string data)
@@ -303,9 +312,10 @@ static class Bea
         {
             byte[] plain = a["data"] != null ? Convert.FromBase64String((string)a["data"]) : Encoding.UTF8.GetBytes((string)a["text"] ?? "");
             byte[] key = RandomNumberGenerator.GetBytes(32);
-            var enc = Gcm(key, plain, "data");
+            bool cbc = (bool?)a["cbc"] ?? false;
+            var enc = cbc ? Cbc(key, plain) : Gcm(key, plain, "data");
             enc["reference"] = (string)a["name"]; enc["type"] = (string)a["type"]; enc["key"] = "";
-            enc["symEncAlgorithm"] = "http://www.w3.org/2009/xmlenc11#aes256-gcm";
+            enc["symEncAlgorithm"] = cbc ? "http://www.w3.org/2001/04/xmlenc#aes256-cbc" : "http://www.w3.org/2009/xmlenc11#aes256-gcm";
             enc["sizeKB"] = plain.Length / 1024; enc["hashValue"] = B64(SHA256.HashData(plain));
             attachments.Add(enc);
             refs.Append($"<xenc:EncryptedData><ds:KeyInfo><ds:MgmtData>{B64(key)}</ds:MgmtData></ds:KeyInfo><xenc:CipherData><xenc:CipherReference URI=\"cid:{Esc((string)a["name"])}\"/></xenc:CipherData></xenc:EncryptedData>");

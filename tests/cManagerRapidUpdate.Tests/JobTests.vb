@@ -320,6 +320,8 @@ Public Class JobTests
         Assert.Equal("Downloaded", lDoc.Status)
         Assert.Equal("BEATEST", lDoc.FeeEarnerID)
         Assert.Contains("Ladung zum Termin 12 C 345/24", File.ReadAllText(lEml))
+        ' The AES-CBC attachment, decrypted with its own IV.
+        Assert.Contains("Bitte bringen Sie die Unterlagen zum Termin mit.", File.ReadAllText(lEml))
     End Sub
 
     ''' <summary>

@@ -937,14 +937,13 @@ namespace SOLMELIN.beA
                                 }
 
                                 // The container key is preferred, and the attachment's own key is
-                                // used only when that is blank. _nonce is not passed to
-                                // DecryptCBC.
+                                // used only when that is blank.
                                 if (string.IsNullOrWhiteSpace(pKey))
                                     _key = Convert.FromBase64String(attachment.key);
                                 else
                                     _key = Convert.FromBase64String(pKey);
 
-                                (string decFileName, byte[] dec) = NorteVo.CryptoUtil.DecryptCBC(_key, _cipher);
+                                (string decFileName, byte[] dec) = NorteVo.CryptoUtil.DecryptCBC(_key, _nonce, _cipher);
                                 dec_key = decFileName;
                                 dec_attachment = dec;
                                 Console.WriteLine("decAttachment: {0}",dec_key);
