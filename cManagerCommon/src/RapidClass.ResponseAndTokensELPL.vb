@@ -403,7 +403,7 @@ Partial Public Class RapidClass
     End Function
 
     Private Function UpdateClaimsPortalPasswordToDatabase(ByVal pConn As String, ByVal pnewPassword As String) As Boolean
-        ' Any exception is swallowed, so one failing database does not stop
+        ' Any exception is reported and then swallowed, so one failing database does not stop
         ' UpdateClaimsPortalPassword from trying the next.
         Try
             Dim thisParm As New SOLMELIN.Parm
@@ -425,7 +425,7 @@ Partial Public Class RapidClass
                 thisParm = Nothing
             End If
         Catch ex As Exception
-
+            NorteVo.ErrorHandler.UnhandledExceptionHandler(ex, "Claims Portal password not saved for " + cManagerSettings.gRapidUserID, pAppName:=cManagerSettings.gAppName, pAppVersion:=cManagerSettings.gAppVersionMajor + "." + cManagerSettings.gAppVersionMinor, pCompanyName:=cManagerSettings.gCompanyName)
         End Try
     End Function
 
