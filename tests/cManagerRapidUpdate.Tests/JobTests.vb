@@ -284,7 +284,6 @@ Public Class JobTests
         Assert.Equal(New Date(2027, 1, 29), CDate(Scalar("SELECT raPIDTimeLimit FROM Cases WHERE ID = @p0", lCase.ID)))
     End Sub
 
-    ''' <summary>A case in the portal process whose AlternativeID holds the held claim RTA0000000001002 (liability admitted) with another activity GUID.</summary>
     <Fact>
     Public Sub ClaimsPortalKeepsThePhaseOfAnUnacknowledgedDecisionTimeout()
         SetUserSettings()
@@ -299,6 +298,7 @@ Public Class JobTests
         Assert.Equal("Stage2SettlementPackDecision", Scalar("SELECT Status FROM Cases WHERE ID = @p0", lCase.ID))
     End Sub
 
+    ''' <summary>A case in the portal process whose AlternativeID holds the held claim RTA0000000001002 (liability admitted) with another activity GUID.</summary>
     Private Function PortalCase() As SOLMELIN.Case
         Dim lCase As SOLMELIN.Case = NewCase()
         Exec("UPDATE Cases SET AlternativeID = @p1, Status = 'ClaimSubmitted', ProcessInd = 'I' WHERE ID = @p0", lCase.ID, "RTA0000000001002::" & Guid.NewGuid().ToString.ToUpper)
